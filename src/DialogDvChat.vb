@@ -125,7 +125,7 @@ Public Class DialogDvChat
 
         ReDim StrName(OPTION_DV_CHAT_TEXT10)
         num = 1
-        For Each val In tcid51filenames
+        For Each val As String In tcid51filenames
             StrName(num) = CStr(val)
             ' If a line has no "=", InStr returns 0 and Mid keeps the whole line as the value.
             ret = InStr(StrName(num), "=")

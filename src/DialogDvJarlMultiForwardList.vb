@@ -143,7 +143,7 @@ Public Class DialogDvJarlMultiForwardList
         End If
     End Sub
 
-    Private Sub DataGridViewJarlMultiForwardList_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DataGridViewJarlMultiForwardList_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridViewJarlMultiForwardList.CellContentClick
 
     End Sub
 

@@ -22,6 +22,38 @@ Public Class DialogDvRptRefMonitor
         Me.TimerDvRptRefMonitor.Enabled = True
         Return
     End Sub
+    ''' <summary>
+    ''' Refills the grid from the loaded page: one grid row per table row that has TD cells, with
+    ''' the cell texts going into the columns by position. Without a Document (no page yet, or no
+    ''' browser engine) it does nothing.
+    ''' </summary>
+    Private Sub TimerDvRptRefMonitor_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerDvRptRefMonitor.Tick
+        Dim intI As Integer
+        Dim intJ As Integer
+        Dim colWebRows As HtmlElementCollection
+        Dim colWebCells As HtmlElementCollection
+        Dim strValues() As String
+
+        If (Me.WebBrowserDvRptRefMonitor.Document Is Nothing) Then
+            Return
+        End If
+        colWebRows = Me.WebBrowserDvRptRefMonitor.Document.GetElementsByTagName("TR")
+
+        Me.DataGridViewDvRptRefMonitor.Rows.Clear()
+        For intI = 0 To colWebRows.Count - 1
+            colWebCells = colWebRows(intI).GetElementsByTagName("TD")
+            ' Header rows made of TH cells have no TD and add no grid row.
+            If (colWebCells.Count > 0) Then
+                ReDim strValues(colWebCells.Count - 1)
+                For intJ = 0 To colWebCells.Count - 1
+                    strValues(intJ) = colWebCells(intJ).InnerText
+                Next intJ
+                ' Values beyond the sixth column are dropped by Rows.Add.
+                Me.DataGridViewDvRptRefMonitor.Rows.Add(strValues)
+            End If
+        Next intI
+        Return
+    End Sub
     Private Sub DialogDvRptRefMonitor_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         Me.TimerDvRptRefMonitor.Enabled = False
         Return

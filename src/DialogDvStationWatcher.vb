@@ -524,6 +524,60 @@ Public Class DialogDvStationWatcher
         End If
     End Sub
 
+    ''' <summary>
+    ''' Looks up each watched call that is switched on in the loaded monitor page. Table row cells
+    ''' are read by position as My, UR, RPT1, RPT2 and date/time, the order of grid columns 3 to 7.
+    ''' A row for the call dated after the slot's watch start is a hit: it fills the slot's UR, R1,
+    ''' R2 and date cells and strSearchResultMyCall, and TimerBlink flashes the slot's HIT! cell.
+    ''' </summary>
+    Private Sub TimerDvStationMonitor_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim colWebRows As HtmlElementCollection
+        Dim colWebCells As HtmlElementCollection
+        Dim strMyCall As String
+        Dim intIndex As Integer
+        Dim intI As Integer
+
+        ' No page loaded, or no browser engine, leaves everything as it is.
+        If WebBrowserDvStationMonitor.Document Is Nothing Then Exit Sub
+
+        colWebRows = WebBrowserDvStationMonitor.Document.GetElementsByTagName("TR")
+
+        For intIndex = 0 To STATION_WATCHER_ARRAY
+            If BlWatchMyCall(intIndex) = True And strWatchMyCall(intIndex) <> Nothing Then
+                ' The page lists the newest first, so the first matching row is the latest one.
+                For intI = 0 To colWebRows.Count - 1
+                    colWebCells = colWebRows(intI).GetElementsByTagName("TD")
+                    ' A row that throws, for example one with fewer than five cells or no date in
+                    ' the fifth, is skipped.
+                    Try
+                        ' A suffix such as "/ID51" is dropped before comparing.
+                        strMyCall = Trim(Split(colWebCells(0).InnerText, "/")(0))
+                        If strMyCall = strWatchMyCall(intIndex) And CDate(colWebCells(4).InnerText) > dtWatchDateTimeStart(intIndex) Then
+                            strSearchResultMyCall(intIndex) = strMyCall
+                            strWatchUrCall(intIndex) = Trim(colWebCells(1).InnerText)
+                            strWatchRpt1Call(intIndex) = Trim(colWebCells(2).InnerText)
+                            strWatchRpt2Call(intIndex) = Trim(colWebCells(3).InnerText)
+                            strWatchDateTimeHit(intIndex) = Trim(colWebCells(4).InnerText)
+
+                            DataGridViewDvStationWatcher.Rows(intIndex).Cells(4).Value = strWatchUrCall(intIndex)
+                            DataGridViewDvStationWatcher.Rows(intIndex).Cells(5).Value = strWatchRpt1Call(intIndex)
+                            DataGridViewDvStationWatcher.Rows(intIndex).Cells(6).Value = strWatchRpt2Call(intIndex)
+                            DataGridViewDvStationWatcher.Rows(intIndex).Cells(7).Value = strWatchDateTimeHit(intIndex)
+
+                            ' Slot i backs grid row i. TimerBlink restarts the watch time when the
+                            ' flashing ends, so the same row is not a hit again.
+                            intWatchMyCallHit(intIndex) = intIndex
+                            TimerBlink.Enabled = True
+                            Exit For
+                        End If
+                    Catch
+                    End Try
+                Next
+            End If
+        Next
+
+    End Sub
+
     Private Sub TimerDvStationMonitorInterval_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerDvStationMonitorInterval.Tick
         ' Sets the flag again so the next navigation is allowed through.
         If FormMain.BlDvStationMonitorGo = False Then

@@ -125,6 +125,7 @@ Partial Public Class FormMain
 
             Try
                 SerialPort1.Open()
+                PvStartSerialPoll()
                 ButtonConnect.Enabled = False
 
                 ' The address box is read as hex, so "A4" gives 164. Non-hex text, or a value
@@ -388,7 +389,7 @@ Partial Public Class FormMain
                         Array.Clear(BytRxBufRig2, 0, BytRxBufRig2.Length)
 
                         Try
-                            RcvDataToRadio = New Delegate_RcvDataToRadio(AddressOf PvRcvDataToRadio2)
+                            RcvDataToRadio = New Delegate_RcvDataToRadio(AddressOf RcvDataToRadio1)
 
                             ' Invoke blocks this serial port thread until the handler has finished
                             ' on the UI thread.
@@ -410,7 +411,7 @@ Partial Public Class FormMain
                         Call Array.Clear(BytRxBufRig3, 0, BytRxBufRig3.Length)
 
                         Try
-                            RcvDataToRadio = New Delegate_RcvDataToRadio(AddressOf PvRcvDataToRadio3)
+                            RcvDataToRadio = New Delegate_RcvDataToRadio(AddressOf RcvDataToRadio2)
 
                             Me.Invoke(RcvDataToRadio, BytRxBufRig2)
 
@@ -432,7 +433,7 @@ Partial Public Class FormMain
 
 
                         Try
-                            RcvDataToRadio = New Delegate_RcvDataToRadio(AddressOf PvRcvDataToRadio1)
+                            RcvDataToRadio = New Delegate_RcvDataToRadio(AddressOf RcvDataToRadio3)
 
                             Me.Invoke(RcvDataToRadio, BytRxBufRig3)
 

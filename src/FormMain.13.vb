@@ -399,12 +399,12 @@ Partial Public Class FormMain
             TimerTxTot.Enabled = False                    '   PTT off タイマKill
             TimerTxTot.Interval = 10
             NumericUpDownTxTot.BackColor = Color.White
-            ' The range is reset to 1–10 before Value is assigned, so StrTxTot must convert to a
+            ' The range is reset to 1–10 before Value is assigned, so StrOptionTxTot must convert to a
             ' number in that range. This runs outside the Try.
             NumericUpDownTxTot.Maximum = 10
             NumericUpDownTxTot.Minimum = 1
             LabelTxTot.Text = "min"
-            NumericUpDownTxTot.Value = StrTxTot
+            NumericUpDownTxTot.Value = StrOptionTxTot
         End If
         If (RadioButtonModeDv.Checked = True Or RadioButtonModeDr.Checked = True) And CheckBoxDvTxMessageRandom.CheckState = CheckState.Checked And ComboBoxDvTxMessage.Items.Count > 0 Then      '  選択肢数次第で再度選択
             Dim intItem As Integer = Me.ComboBoxDvTxMessage.Items.Count
@@ -420,7 +420,7 @@ Partial Public Class FormMain
     '*   ChekedChanged: Memo
     '   メモＣＨ
     '**********************************************************************
-    Private Sub CheckBoxChMemo_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBoxChMemo_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxChMemo.CheckedChanged
         Select Case CheckBoxChMemo.CheckState
             ' Checked saves the current frequency for a later restore. Indeterminate (2) changes
             ' nothing.
@@ -460,7 +460,7 @@ Partial Public Class FormMain
 
 
     '----- CheckedChanged: Memo-Ch1 -------------------------------
-    Private Sub RadioButtonChMemo1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButtonChMemo1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonChMemo1.CheckedChanged
         ' Empty memo text does nothing, not even stopping polling.
         If RadioButtonChMemo1.Checked = True And TextBoxChMemo1.Text <> "" Then
             PvStopGetSignal()

@@ -27,7 +27,7 @@ Partial Public Class FormMain
     ''' Tunes the radio to the frequency in TextBoxChMemo2 when this button becomes checked; empty
     ''' text sends nothing.
     ''' </summary>
-    Private Sub RadioButtonChMemo2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButtonChMemo2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonChMemo2.CheckedChanged
         If RadioButtonChMemo2.Checked = True And Me.TextBoxChMemo2.Text <> "" Then
             PvStopGetSignal()
             Dim StrChFreq() As Byte
@@ -75,7 +75,7 @@ Partial Public Class FormMain
     ''' <summary>
     ''' Same frame as RadioButtonChMemo2_CheckedChanged, built from TextBoxChMemo3.
     ''' </summary>
-    Private Sub RadioButtonChMemo3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButtonChMemo3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonChMemo3.CheckedChanged
         If RadioButtonChMemo3.Checked = True And Me.TextBoxChMemo3.Text <> "" Then
             PvStopGetSignal()
             Dim StrChFreq() As Byte
@@ -112,7 +112,7 @@ Partial Public Class FormMain
     ''' <summary>
     ''' Same frame as RadioButtonChMemo2_CheckedChanged, built from TextBoxChMemo4.
     ''' </summary>
-    Private Sub RadioButtonChMemo4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButtonChMemo4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonChMemo4.CheckedChanged
         If RadioButtonChMemo4.Checked = True And Me.TextBoxChMemo4.Text <> "" Then
             PvStopGetSignal()
             Dim StrChFreq() As Byte
@@ -146,7 +146,7 @@ Partial Public Class FormMain
         End If
     End Sub
 
-    Private Sub CheckBoxVolMute_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBoxVolMute_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxVolMute.CheckedChanged
         If CheckBoxVolMute.CheckState = CheckState.Checked Then
             PvStopGetSignal()
             ' The volume before muting is kept as text so that unmuting can put it back.
@@ -159,11 +159,11 @@ Partial Public Class FormMain
         End If
     End Sub
 
-    Private Sub CheckBoxTxTot_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBoxTxTot_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxTxTot.CheckedChanged
         ' The copied value is what a finished or restarted countdown returns to.
         If CheckBoxTxTot.CheckState = CheckState.Checked Then
             '値の控えだけ
-            StrTxTot = NumericUpDownTxTot.Value
+            StrOptionTxTot = NumericUpDownTxTot.Value
         ElseIf CheckBoxTxTot.CheckState = CheckState.Unchecked And TimerTxTot.Enabled = True Then
         End If
     End Sub
@@ -172,7 +172,7 @@ Partial Public Class FormMain
     ''' Counts down the transmit time limit and sends the stop frame when it reaches 0 in seconds
     ''' mode.
     ''' </summary>
-    Private Sub TimerTxTot_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TimerTxTot_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerTxTot.Tick
         '対象バイナリ
         Dim StrChOff() As Byte
 
@@ -247,8 +247,8 @@ Partial Public Class FormMain
             NumericUpDownTxTot.Maximum = 10
             NumericUpDownTxTot.Minimum = 1
             ' Restores the minute count copied when the box was checked or when transmission was
-            ' keyed; an empty StrTxTot cannot convert to Decimal.
-            NumericUpDownTxTot.Value = StrTxTot
+            ' keyed; an empty StrOptionTxTot cannot convert to Decimal.
+            NumericUpDownTxTot.Value = StrOptionTxTot
             NumericUpDownTxTot.BackColor = Color.White
 
             ' Signal polling, stopped when keying, resumes only if the receive display is switched
@@ -259,26 +259,26 @@ Partial Public Class FormMain
 
     End Sub
 
-    Private Sub ButtonTotRestart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonTotRestart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonTotRestart.Click
         ' Restarts the countdown only while transmitting. Interval 10 makes the next tick come at
         ' once and take off the first minute again, as when keying.
         If LabelPTTLock.Text = "ON AIR" Then
             NumericUpDownTxTot.Maximum = 10
             NumericUpDownTxTot.Minimum = 1
-            NumericUpDownTxTot.Value = StrTxTot
+            NumericUpDownTxTot.Value = StrOptionTxTot
             NumericUpDownTxTot.BackColor = Color.White
             TimerTxTot.Interval = 10
             LabelTxTot.Text = "min"
         End If
     End Sub
 
-    Private Sub NumericUpDownTxTot_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NumericUpDownTxTot_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDownTxTot.ValueChanged
     End Sub
 
     ''' <summary>
     ''' Loads the radio's state one step per enabled run of this timer.
     ''' </summary>
-    Private Sub TimerStepTask_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TimerStepTask_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerStepTask.Tick
 
         ' The first tick only arms the sequence: the interval becomes 100 ms, and step 0 runs on
         ' the next tick.
@@ -359,7 +359,7 @@ Partial Public Class FormMain
     ''' Keys the transmitter. It shows the power level, starts the countdown if enabled, applies the
     ''' repeater offset to the displayed frequency, then sends the on frame.
     ''' </summary>
-    Private Sub PanelPTTLock_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub PanelPTTLock_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PanelPTTLock.MouseDoubleClick
 
         Dim sendList As New List(Of Byte)
         Dim i As Integer
@@ -399,7 +399,7 @@ Partial Public Class FormMain
 
         ' The countdown starts before the offset and send steps below.
         If CheckBoxTxTot.CheckState = CheckState.Checked Then
-            StrTxTot = NumericUpDownTxTot.Value
+            StrOptionTxTot = NumericUpDownTxTot.Value
             TimerTxTot.Enabled = True
         End If
 
@@ -460,7 +460,7 @@ Partial Public Class FormMain
     ''' <summary>
     ''' Same keying sequence as PanelPTTLock_MouseDoubleClick, for a double-click on the label.
     ''' </summary>
-    Private Sub LabelPTTLock_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub LabelPTTLock_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LabelPTTLock.MouseDoubleClick
 
         Dim sendList As New List(Of Byte)
         Dim i As Integer
@@ -496,7 +496,7 @@ Partial Public Class FormMain
         StrChOn(2) = &H1 '発信状態
 
         If CheckBoxTxTot.CheckState = CheckState.Checked Then
-            StrTxTot = NumericUpDownTxTot.Value
+            StrOptionTxTot = NumericUpDownTxTot.Value
             TimerTxTot.Enabled = True
         End If
 

@@ -11,7 +11,7 @@ Partial Public Class FormMain
     ''' frame is header, two command bytes, payload, footer. A write error is shown in a box, and
     ''' the method still goes on to the next frame.
     ''' </summary>
-    Private Sub ButtonDoDvSetting_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonDoDvSetting_Click(sender As Object, e As EventArgs) Handles ButtonDoDvSetting.Click
 
         Dim data_out() As Byte
         Dim list_send As New List(Of Byte)
@@ -378,7 +378,7 @@ Partial Public Class FormMain
     ''' The first tick only sets the flag, so the request goes out one interval later. The timer
     ''' turns itself off after a successful write.
     ''' </summary>
-    Private Sub TimerGetDvMyCall_Tick(sender As Object, e As EventArgs)
+    Private Sub TimerGetDvMyCall_Tick(sender As Object, e As EventArgs) Handles TimerGetDvMyCall.Tick
 
         If BlNowReceivingDvCallCs = False Then
             BlNowReceivingDvCallCs = True
@@ -423,7 +423,7 @@ Partial Public Class FormMain
     ''' <summary>
     ''' Does nothing when BlTrial is set. IntSelectDrMode is set before the dialog opens.
     ''' </summary>
-    Private Sub TextBoxDvAccessR1_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub TextBoxDvAccessR1_DoubleClick(sender As Object, e As EventArgs) Handles TextBoxDvAccessR1.DoubleClick
 
         If BlTrial = True Then
         Else
@@ -434,13 +434,13 @@ Partial Public Class FormMain
 
     End Sub
 
-    Private Sub TextBoxDvAccessR1_DragDrop(sender As Object, e As DragEventArgs)
+    Private Sub TextBoxDvAccessR1_DragDrop(sender As Object, e As DragEventArgs) Handles TextBoxDvAccessR1.DragDrop
     End Sub
 
     ''' <summary>
     ''' Invariant upper-casing avoids culture-specific case rules.
     ''' </summary>
-    Private Sub TextBoxDvAccessR1_LostFocus(sender As Object, e As EventArgs)
+    Private Sub TextBoxDvAccessR1_LostFocus(sender As Object, e As EventArgs) Handles TextBoxDvAccessR1.LostFocus
 
         TextBoxDvAccessR1.Text = TextBoxDvAccessR1.Text.ToUpperInvariant
 
@@ -449,7 +449,7 @@ Partial Public Class FormMain
     ''' <summary>
     ''' In DR mode an edit marks settings as pending: new caption, button enabled, blinking on.
     ''' </summary>
-    Private Sub TextBoxDvAccessR1_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBoxDvAccessR1_TextChanged(sender As Object, e As EventArgs) Handles TextBoxDvAccessR1.TextChanged
 
         If RadioButtonModeDr.Checked = True Then
             ButtonDoDvSetting.Text = "Change Setting"
@@ -462,7 +462,7 @@ Partial Public Class FormMain
     ''' <summary>
     ''' Does nothing when BlTrial is set.
     ''' </summary>
-    Private Sub TextBoxDvUrCall_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub TextBoxDvUrCall_DoubleClick(sender As Object, e As EventArgs) Handles TextBoxDvUrCall.DoubleClick
 
         If BlTrial = True Then
         Else
@@ -471,10 +471,10 @@ Partial Public Class FormMain
 
     End Sub
 
-    Private Sub ButtonDvTxMessageAdd_BackgroundImageChanged(sender As Object, e As EventArgs)
+    Private Sub ButtonDvTxMessageAdd_BackgroundImageChanged(sender As Object, e As EventArgs) Handles ButtonDvTxMessageAdd.BackgroundImageChanged
     End Sub
 
-    Private Sub ButtonDvTxMessageAdd_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonDvTxMessageAdd_Click(sender As Object, e As EventArgs) Handles ButtonDvTxMessageAdd.Click
 
 
         Dim count As Integer = ComboBoxDvTxMessage.Items.Count
@@ -513,7 +513,7 @@ Partial Public Class FormMain
 
     End Sub
 
-    Private Sub ButtonDvTxMessageDelete_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonDvTxMessageDelete_Click(sender As Object, e As EventArgs) Handles ButtonDvTxMessageDelete.Click
 
         Dim delete_index As Integer = ComboBoxDvTxMessage.SelectedIndex
 
@@ -539,7 +539,7 @@ Partial Public Class FormMain
 
     End Sub
 
-    Private Sub CheckBoxDvTxMessageRandom_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBoxDvTxMessageRandom_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBoxDvTxMessageRandom.CheckedChanged
 
 
         ' The flag turns on only in DV or DR mode with at least one message. An indeterminate
@@ -553,7 +553,7 @@ Partial Public Class FormMain
 
     End Sub
 
-    Private Sub RadioButtonModeDr_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButtonModeDr_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButtonModeDr.CheckedChanged
 
         '---
         'DvSettingBlock
@@ -662,7 +662,7 @@ Partial Public Class FormMain
 
     End Sub
 
-    Private Sub ToolStripProgressBar1_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripProgressBar1_Click(sender As Object, e As EventArgs) Handles ToolStripProgressBar1.Click
     End Sub
 
     ''' <summary>
@@ -689,31 +689,31 @@ Partial Public Class FormMain
 
     End Sub
 
-    Private Sub TextBoxDvMyCall_LostFocus(sender As Object, e As EventArgs)
+    Private Sub TextBoxDvMyCall_LostFocus(sender As Object, e As EventArgs) Handles TextBoxDvMyCall.LostFocus
 
         TextBoxDvMyCall.Text = TextBoxDvMyCall.Text.ToUpperInvariant
 
     End Sub
 
-    Private Sub TextBoxDvCallMemo_LostFocus(sender As Object, e As EventArgs)
+    Private Sub TextBoxDvCallMemo_LostFocus(sender As Object, e As EventArgs) Handles TextBoxDvCallMemo.LostFocus
 
         TextBoxDvCallMemo.Text = TextBoxDvCallMemo.Text.ToUpperInvariant
 
     End Sub
 
-    Private Sub TextBoxDvUrCall_LostFocus(sender As Object, e As EventArgs)
+    Private Sub TextBoxDvUrCall_LostFocus(sender As Object, e As EventArgs) Handles TextBoxDvUrCall.LostFocus
 
         TextBoxDvUrCall.Text = TextBoxDvUrCall.Text.ToUpperInvariant
 
     End Sub
 
-    Private Sub TextBoxDvGatewayR2_LostFocus(sender As Object, e As EventArgs)
+    Private Sub TextBoxDvGatewayR2_LostFocus(sender As Object, e As EventArgs) Handles TextBoxDvGatewayR2.LostFocus
 
         TextBoxDvGatewayR2.Text = TextBoxDvGatewayR2.Text.ToUpperInvariant
 
     End Sub
 
-    Private Sub TextBoxDvUrCall_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBoxDvUrCall_TextChanged(sender As Object, e As EventArgs) Handles TextBoxDvUrCall.TextChanged
 
         ' Both branches do the same thing: any UR change in DR mode marks settings as pending.
         If RadioButtonModeDr.Checked = True And (TextBoxDvUrCall.Text Like "       u" Xor TextBoxDvUrCall.Text Like "       U" Xor _
@@ -729,7 +729,7 @@ Partial Public Class FormMain
 
     End Sub
 
-    Private Sub TextBoxDvGatewayR2_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBoxDvGatewayR2_TextChanged(sender As Object, e As EventArgs) Handles TextBoxDvGatewayR2.TextChanged
 
         If RadioButtonModeDr.Checked = True Then
             ButtonDoDvSetting.Text = "Change Settings"
@@ -739,7 +739,7 @@ Partial Public Class FormMain
 
     End Sub
 
-    Private Sub TextBoxDvCallMemo_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBoxDvCallMemo_TextChanged(sender As Object, e As EventArgs) Handles TextBoxDvCallMemo.TextChanged
 
         If RadioButtonModeDr.Checked = True Then
             ButtonDoDvSetting.Text = "Change Settings"
@@ -749,7 +749,7 @@ Partial Public Class FormMain
 
     End Sub
 
-    Private Sub ComboBoxDvCallAtoF_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ComboBoxDvCallAtoF_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBoxDvCallAtoF.SelectedIndexChanged
 
         If RadioButtonModeDr.Checked = True Then
             ButtonDoDvSetting.Text = "Change Settings"
@@ -759,7 +759,7 @@ Partial Public Class FormMain
 
     End Sub
 
-    Private Sub ComboBoxDvTxMessage_BackColorChanged(sender As Object, e As EventArgs)
+    Private Sub ComboBoxDvTxMessage_BackColorChanged(sender As Object, e As EventArgs) Handles ComboBoxDvTxMessage.BackColorChanged
     End Sub
 
 

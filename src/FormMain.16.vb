@@ -2,7 +2,7 @@ Partial Public Class FormMain
     Inherits System.Windows.Forms.Form
 
     ' TX Message
-    Private Sub ComboBoxDvTxMessage_SelectedIndexChanged(sender As Object, e As System.EventArgs)
+    Private Sub ComboBoxDvTxMessage_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles ComboBoxDvTxMessage.SelectedIndexChanged
         If CheckBoxDvTxMessageRandom.Checked = True Then   ' チェックがはいっているとき
             ' 実行中の Hidden_RxSignal() を中止する
             PvStopGetSignal()
@@ -601,7 +601,7 @@ Partial Public Class FormMain
         System.Diagnostics.Process.Start(ONLINE_MANUAL_URL)
     End Sub
 
-    Private Sub TextBoxChMemo2_TextChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub TextBoxChMemo2_TextChanged(sender As System.Object, e As System.EventArgs) Handles TextBoxChMemo2.TextChanged
 
     End Sub
 
@@ -637,7 +637,7 @@ Partial Public Class FormMain
         End If
     End Sub
 
-    Private Sub TextBoxDvMyCall_TextChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub TextBoxDvMyCall_TextChanged(sender As System.Object, e As System.EventArgs) Handles TextBoxDvMyCall.TextChanged
 
     End Sub
 

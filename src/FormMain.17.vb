@@ -78,7 +78,7 @@ Partial Public Class FormMain
     Public footer() As Byte = {253}
 
     Private Sub ComboBoxDvTxMessage_SelectedValueChanged(ByVal sender As System.Object,
-                                                        ByVal e As System.EventArgs)
+                                                        ByVal e As System.EventArgs) Handles ComboBoxDvTxMessage.SelectedValueChanged
         ' With random rotation on, this only records the choice and nothing is sent.
         If CheckBoxDvTxMessageRandom.Checked = True Then
             BlDvTxMessageRandom = True

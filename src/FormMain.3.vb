@@ -7,7 +7,8 @@ Partial Public Class FormMain
     Public Sub PlSaveOptions()
         ' Index 0 is unused. Lines go out as KEY=value in the order PlLoadOptions reads them.
         ' TxTot, the gateway call, the repeater duplex and the file path are not taken from
-        ' controls here, so they are written as last set elsewhere.
+        ' controls here, so they are written as last set elsewhere; TxTot falls back to the
+        ' control until it has been checked or keyed once.
         Dim StrBuf(24) As String
 
         StrOptionUseRig = CStr(ComboBoxSelectRig.SelectedIndex)
@@ -17,6 +18,7 @@ Partial Public Class FormMain
         If RadioButtonModeDr.Checked = True Then StrOptionSelectDr = CStr(1) Else If RadioButtonModeDr.Checked = False Then StrOptionSelectDr = CStr(0)
         If CheckBoxChMemo.CheckState = CheckState.Checked Then StrOptionFreqMemoOn = CStr(1) Else If CheckBoxChMemo.CheckState = CheckState.Unchecked Then StrOptionFreqMemoOn = CStr(0)
         If CheckBoxTxTot.CheckState = CheckState.Checked Then StrOptionTxTotOn = CStr(1) Else If CheckBoxTxTot.CheckState = CheckState.Unchecked Then StrOptionTxTotOn = CStr(0)
+        If StrOptionTxTot = "" Then StrOptionTxTot = CStr(NumericUpDownTxTot.Value)
         StrOptionDvMyCall = TextBoxDvMyCall.Text
         StrOptionDvMyCallTl = CStr(ComboBoxDvCallAtoF.SelectedItem)
         StrOptionDvMyCallMemo = TextBoxDvCallMemo.Text

@@ -966,7 +966,7 @@ Partial Public Class FormMain
 
                             ' In this branch, signal, call-data, message and status frames go to
                             ' the routines ending in 2.
-                            Dim dlgSignal As New Delegate_RcvDataToRadioSignal(AddressOf RcvDataToRadioSignal2)
+                            Dim dlgSignal As New Delegate_RcvDataToRadioSignal(AddressOf RcvDataToRadioSignal)
                             Me.Invoke(dlgSignal, New Object() {BytRxBufRig2})
 
                         Catch ex As Exception
@@ -979,7 +979,7 @@ Partial Public Class FormMain
 
                         Try
 
-                            Dim dlgCallData As New Delegate_RcvDataToRadioDvRxCallData(AddressOf RcvDataToRadioDvRxCallData2)
+                            Dim dlgCallData As New Delegate_RcvDataToRadioDvRxCallData(AddressOf RcvDataToRadioDvRxCallData)
                             Me.Invoke(dlgCallData, New Object() {BytRxBufRig2})
 
                         Catch ex As Exception
@@ -995,7 +995,7 @@ Partial Public Class FormMain
                             Application.DoEvents()
                             Delay(50)
 
-                            Dim dlgCallMessage As New Delegate_RcvDataToRadioDvRxCallMessage(AddressOf RcvDataToRadioDvRxCallMessage2)
+                            Dim dlgCallMessage As New Delegate_RcvDataToRadioDvRxCallMessage(AddressOf RcvDataToRadioDvRxCallMessage)
                             Me.Invoke(dlgCallMessage, New Object() {BytRxBufRig2})
 
                         Catch ex As Exception
@@ -1008,7 +1008,7 @@ Partial Public Class FormMain
 
                         Try
 
-                            Dim dlgCallStatus As New Delegate_RcvDataToRadioDvRxCallStatus(AddressOf RcvDataToRadioDvRxCallStatus2)
+                            Dim dlgCallStatus As New Delegate_RcvDataToRadioDvRxCallStatus(AddressOf RcvDataToRadioDvRxCallStatus)
                             Me.Invoke(dlgCallStatus, New Object() {BytRxBufRig2})
 
                         Catch ex As Exception

@@ -299,7 +299,7 @@ Partial Public Class FormMain
                         ' IntTaskPass and the progress bar unchanged.
                         Try
                             Dim DelegateSignal As New Delegate_RcvDataToRadioSignal(
-                            AddressOf PvRcvDataToRadioSignal)
+                            AddressOf RcvDataToRadioSignal)
                             ' Invoke runs the handler on the form's UI thread and waits for it to
                             ' return. The handler receives the BytRxBufRig3 array itself, not a
                             ' snapshot of it.
@@ -311,7 +311,7 @@ Partial Public Class FormMain
                             intCivadress And BytRxBufRig3(4) = &H20 And BytRxBufRig3(5) = &H0 And BytRxBufRig3(6) = &H1 Then 'DV_RX_CALL_ALL
                         Try
                             Dim DelegateCallData As New Delegate_RcvDataToRadioDvRxCallData(
-                            AddressOf PvRcvDataToRadioDvRxCallData)
+                            AddressOf RcvDataToRadioDvRxCallData)
                             Me.Invoke(DelegateCallData, New Object() {BytRxBufRig3})
                         Catch ex As Exception
                             MsgBox(ex.Message)
@@ -320,7 +320,7 @@ Partial Public Class FormMain
                             intCivadress And BytRxBufRig3(4) = &H20 And BytRxBufRig3(5) = &H1 And BytRxBufRig3(6) = &H1 Then    'DV_RX_CALL_MESSAGE
                         Try
                             Dim DelegateCallMessage As New Delegate_RcvDataToRadioDvRxCallMessage(
-                            AddressOf PvRcvDataToRadioDvRxCallMessage)
+                            AddressOf RcvDataToRadioDvRxCallMessage)
                             Me.Invoke(DelegateCallMessage, New Object() {BytRxBufRig3})
                         Catch ex As Exception
                             MsgBox(ex.Message)
@@ -329,7 +329,7 @@ Partial Public Class FormMain
                             intCivadress And BytRxBufRig3(4) = &H20 And BytRxBufRig3(5) = &H2 And BytRxBufRig3(6) = &H1 Then    'DV_RX_CALL_STATUS
                         Try
                             Dim DelegateCallStatus As New Delegate_RcvDataToRadioDvRxCallStatus(
-                            AddressOf PvRcvDataToRadioDvRxCallStatus)
+                            AddressOf RcvDataToRadioDvRxCallStatus)
                             Me.Invoke(DelegateCallStatus, New Object() {BytRxBufRig3})
                         Catch ex As Exception
                             MsgBox(ex.Message)
@@ -795,7 +795,7 @@ Partial Public Class FormMain
                     ElseIf BytRxBufRig3(&H6 + 1) = &HFE And BytRxBufRig3(&H7 + 1) = &HFE And BytRxBufRig3(&H8 + 1) = &HE0 And BytRxBufRig3(&H9 + 1) = intCivadress And BytRxBufRig3(&HA + 1) = OPTION_DVREPEATEROFFSET And BytRxBufRig3(&HB + 1) = &H2 Then 'RESPONSE SIGNAL
                         Try
                             Dim DelegateSignal As New Delegate_RcvDataToRadioSignal(
-                            AddressOf PvRcvDataToRadioSignal)
+                            AddressOf RcvDataToRadioSignal)
                             Me.Invoke(DelegateSignal, New Object() {BytRxBufRig3})
                         Catch ex As Exception
                             MsgBox(ex.Message)
@@ -806,7 +806,7 @@ Partial Public Class FormMain
                     BytRxBufRig3(&H6) = &H1 Then                                                                                         'DV_RX_CALL_ALL
                         Try
                             Dim DelegateCallData As New Delegate_RcvDataToRadioDvRxCallData(
-                            AddressOf PvRcvDataToRadioDvRxCallData)
+                            AddressOf RcvDataToRadioDvRxCallData)
                             Me.Invoke(DelegateCallData, New Object() {BytRxBufRig3})
                         Catch ex As Exception
                             MsgBox(ex.Message)
@@ -820,7 +820,7 @@ Partial Public Class FormMain
                             System.Windows.Forms.Application.DoEvents()
                             Module_Delay.Delay(50)
                             Dim DelegateCallMessage As New Delegate_RcvDataToRadioDvRxCallMessage(
-                            AddressOf PvRcvDataToRadioDvRxCallMessage)
+                            AddressOf RcvDataToRadioDvRxCallMessage)
                             Me.Invoke(DelegateCallMessage, New Object() {BytRxBufRig3})
                         Catch ex As Exception
                             MsgBox(ex.Message)
@@ -831,7 +831,7 @@ Partial Public Class FormMain
                          BytRxBufRig3(6) = &H1 Then                                                                                     'DV_RX_CALL_STATUS
                         Try
                             Dim DelegateCallStatus As New Delegate_RcvDataToRadioDvRxCallStatus(
-                            AddressOf PvRcvDataToRadioDvRxCallStatus)
+                            AddressOf RcvDataToRadioDvRxCallStatus)
                             Me.Invoke(DelegateCallStatus, New Object() {BytRxBufRig3})
                         Catch ex As Exception
                             MsgBox(ex.Message)

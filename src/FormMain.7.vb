@@ -245,7 +245,11 @@ Partial Public Class FormMain
 
     End Sub
 
-    Private Sub RcvDataToRadioSignal()
+    ''' <summary>
+    ''' Decodes the receive buffer that the parser hands over, so the name BytRxBufRig1 stands for
+    ''' that buffer here.
+    ''' </summary>
+    Private Sub RcvDataToRadioSignal(ByVal BytRxBufRig1 As Byte())
         Dim Data As Integer = 0
         Dim Data1 As String = ""
 
@@ -300,15 +304,6 @@ Partial Public Class FormMain
                 End If
 
             Case RIG_ID51
-                If BytRxBufRig2(0) = 254 Then
-                    ' This assignment shares the array rather than copying it, so later writes
-                    ' through either name change the same bytes. A buffer whose first byte is 254
-                    ' is taken as holding the reply.
-                    BytRxBufRig1 = BytRxBufRig2
-                ElseIf BytRxBufRig3(0) = 254 Then
-                    BytRxBufRig1 = BytRxBufRig3
-                End If
-
                 If BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = 0 Then
                     Data1 = Convert.ToString(BytRxBufRig1(OPTION_DVURCALL), 16)
                 ElseIf BytRxBufRig1(OPTION_DVMYTEXTRANDOM) > 0 Then

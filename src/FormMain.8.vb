@@ -73,7 +73,7 @@ Partial Public Class FormMain
     ''' Decodes a received call frame from BytRxBufRig1 into caller, memo, called and repeater
     ''' fields. It then drives the map lookup, the balloon and the status bar.
     ''' </summary>
-    Private Sub RcvDataToRadioDvRxCallData()
+    Private Sub RcvDataToRadioDvRxCallData(ByVal BytRxBufRig1 As Byte())
         Dim BlMatchCall As Boolean = True
         Dim BlMatchCall2 As Boolean
         Dim IntCount As Integer = 0
@@ -121,19 +121,6 @@ Partial Public Class FormMain
         BlTaskClick = True
         ToolStripStatusLabel1.Text = Nothing
 
-        ' A buffer whose first byte is 254 becomes the frame to decode. Rig2 is tested first and
-        ' wins when both qualify. The array reference is shared, not copied. When neither
-        ' qualifies, BytRxBufRig1 is decoded as it stands.
-        If BytRxBufRig2(0) = 254 Then
-            BytRxBufRig1 = BytRxBufRig2
-            GoTo LabelRcvDvRxData
-        End If
-
-
-        If BytRxBufRig3(0) = 254 Then
-            BytRxBufRig1 = BytRxBufRig3
-            GoTo LabelRcvDvRxData
-        End If
 
 LabelRcvDvRxData:
 
@@ -456,7 +443,7 @@ LabelRcvDvRxData:
     ''' Decodes a received message (text, caller, memo) and sends it either to the chat window or to
     ''' the balloon and status bar.
     ''' </summary>
-    Private Sub RcvDataToRadioDvRxCallMessage()
+    Private Sub RcvDataToRadioDvRxCallMessage(ByVal BytRxBufRig1 As Byte())
         Dim IntCount As Integer = 0
         Dim StrMsg As String = ""
         Dim StrL1 As String
@@ -481,16 +468,6 @@ LabelRcvDvRxData:
         BlTaskClick = True
         '==============================================================================
 
-        If BytRxBufRig2(0) = 254 Then
-            BytRxBufRig1 = BytRxBufRig2
-            GoTo LabelRcvDvRxData
-        End If
-
-
-        If BytRxBufRig3(0) = 254 Then
-            BytRxBufRig1 = BytRxBufRig3
-            GoTo LabelRcvDvRxData
-        End If
 
         '==============================================================================
 LabelRcvDvRxData:
@@ -702,7 +679,7 @@ LabelRcvDvRxData:
     ''' <summary>
     ''' Shows the receive status code from byte 7 in the status bar.
     ''' </summary>
-    Private Sub RcvDataToRadioDvRxCallStatus()
+    Private Sub RcvDataToRadioDvRxCallStatus(ByVal BytRxBufRig1 As Byte())
         Dim IntCount As Integer = 0
         Dim StrDvRxData As String = ""
         Dim Rtn(0) As Byte
@@ -713,15 +690,6 @@ LabelRcvDvRxData:
         BlTaskClick = True
         '==============================================================================
 
-        If BytRxBufRig2(0) = 254 Then
-            BytRxBufRig1 = BytRxBufRig2
-            GoTo LabelRcvDvRxData
-        End If
-
-        If BytRxBufRig3(0) = 254 Then
-            BytRxBufRig1 = BytRxBufRig3
-            GoTo LabelRcvDvRxData
-        End If
         '==============================================================================
 
 

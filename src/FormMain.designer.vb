@@ -1644,4 +1644,20 @@ Partial Class FormMain
         Me.PerformLayout()
 
     End Sub
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox10 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox11 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox12 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox13 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox14 As System.Windows.Forms.GroupBox
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents ButtonDvTxMessageAdd As System.Windows.Forms.Button
+    Friend WithEvents ButtonDvTxMessageDelete As System.Windows.Forms.Button
+    Friend WithEvents ComboBoxDvCallAtoF As System.Windows.Forms.ComboBox
+    Friend WithEvents RadioButtonChMemo1 As System.Windows.Forms.RadioButton
+    Friend WithEvents TextBoxChMemo1 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBoxDvCallMemo As System.Windows.Forms.TextBox
+    Friend WithEvents TimerGetDvMyCall As System.Windows.Forms.Timer
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
 End Class

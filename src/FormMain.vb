@@ -67,8 +67,121 @@ Partial Public Class FormMain
     Private Sub FormMain_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         Call EndTask()
     End Sub
+    Private ThreadSerialPoll As Thread
+
+    ''' <summary>
+    ''' Mono's SerialPort never raises DataReceived. There, and only there, a background thread
+    ''' calls SerialPort1_DataReceived whenever bytes wait on the open port.
+    ''' </summary>
+    Private Sub PvStartSerialPoll()
+        If Type.GetType("Mono.Runtime") Is Nothing OrElse ThreadSerialPoll IsNot Nothing Then Return
+        ThreadSerialPoll = New Thread(AddressOf PvSerialPoll)
+        ThreadSerialPoll.IsBackground = True
+        ThreadSerialPoll.Start()
+    End Sub
+
+    Private Sub PvSerialPoll()
+        Do
+            Try
+                If SerialPort1.IsOpen AndAlso SerialPort1.BytesToRead > 0 Then SerialPort1_DataReceived(SerialPort1, Nothing)
+            Catch ex As Exception
+                ' The port was closed under the read.
+            End Try
+            Thread.Sleep(5)
+        Loop
+    End Sub
     Friend WithEvents LabelVolume As System.Windows.Forms.Label
     Friend WithEvents LabelSquerch As System.Windows.Forms.Label
     Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
+
+    ' Option files, each appended to Application.StartupPath.
+    Private Const StrSaveMainOptionsPath As String = "\mainoption.ini"
+    Private Const StrSaveFreqMemoryOptionPath As String = "\freqmemory.ini"
+    Private Const StrSaveDvTextOptionPath As String = "\dvtext.ini"
+
+    Public Const ONLINE_MANUAL_URL As String = "http://manual.example/garrefen/"
+
+    Public Const TASK_POWER_ON As Integer = 901
+    Public Const TASK_POWER_OFF As Integer = 902
+    Public Const TASK_RX_ON As Integer = 904
+    Public Const TASK_END As Integer = 999
+
+    Public StrOptionUseRig As String
+    Public StrOptionComPort As String
+    Public StrOptionBaudrate As String
+    Public StrOptionCivAdress As String
+    Public StrOptionFreqMemoOn As String
+    Public StrOptionTxTotOn As String
+    Public StrOptionTxTot As String
+    Public StrOptionDvMyCall As String
+    Public StrOptionDvMyCallTl As String
+    Public StrOptionDvMyCallMemo As String
+    Public StrOptionDvMyText As String
+    Public StrOptionDvUrCall As String
+    Public StrOptionDvUrCallName As String
+    Public StrOptionDvAccessCall As String
+    Public StrOptionDvAccessCallName As String
+    Public StrOptionDvAccessCallFreq As String
+    Public StrOptionDvGatewayCall As String
+    Public StrOptionDvRepeaterOffset As String
+    Public StrOptionDvRepeaterFilePath As String
+    Public StrOptionFreqStep As String
+    Public StrOptionFreqMemo1 As String
+    Public StrOptionFreqMemo2 As String
+    Public StrOptionFreqMemo3 As String
+    Public StrOptionFreqMemo4 As String
+    Public StrOptionDvText1 As String
+    Public StrOptionDvText2 As String
+    Public StrOptionDvText3 As String
+    Public StrOptionDvText4 As String
+    Public StrOptionDvText5 As String
+    Public StrOptionDvText6 As String
+    Public StrOptionDvText7 As String
+    Public StrOptionDvText8 As String
+    Public StrOptionDvText9 As String
+    Public StrOptionDvText10 As String
+
+    ''' <summary>
+    ''' How DialogDrSet hands the picked repeater back: 2 CQ, 3 UR through a gateway, 4 access
+    ''' repeater, 5 R1.
+    ''' </summary>
+    Public IntSelectDrMode As Integer
+    Public StrDvGatewayRepeaterCall As String
+    Public BlDvStationMonitorGo As Boolean
+
+    Private IntSelectBuffer As Integer
+    Private RxBufLenRig As Integer
+    Private IntSearch253_2 As Integer
+    Private IntSearch253_3 As Integer
+    Private IntArraySentCiv As Integer
+    Private FirstBoot As Boolean
+    Private BytCivAd As Byte
+    Private TaskResult As String
+    Private BytAryPowerOn() As Byte
+    Private IntRxSignalMemory As Integer
+    Private StrMemoCh As String
+    Private StrPrevFreqMemo As String
+    Private bs As Integer
+    Private cntPowerOn As Integer
+    Private cntPowerOff As Integer
+
+    Private BlBalloonTipClicked As Boolean
+    Private BlBlinkStop As Boolean
+    Private BlDisplayFmLogoPass As Boolean
+    Private BlDoneDvRxListAdd As Boolean
+    Private BlDvReceived As Boolean
+    Private BlNowReceivingDv1stCs As Boolean
+    Private BlNowReceivingDvCallCs As Boolean
+    Private BlTimerResetRxCall_sub As Boolean
+    Private BlTimerSetRxCall_sub As Boolean
+    Private TimerGetRxCallData_sub As Boolean
+    Private TimerGetModeBusy As Boolean
+    Private TimerGetIntervalBusy As Boolean
+    Private TimerGetFreqBusy As Boolean
+    Private axCheck As Boolean
+    Private ayCheck As Boolean
+    Private azCheck As Boolean
+    Private blFirstTimeOpenPort As Boolean
+    Private blGetControlTask As Boolean
 
 End Class
