@@ -1,0 +1,36 @@
+''' <summary>
+''' Entry point of the test assembly run as a program: a test that needs the program in a process
+''' of its own (a first start, or the End menu, which ends the process) runs it here.
+''' Usage: GARREFEN.Tests.exe SCENARIO; prints what the test checks and exits 0 when done.
+''' </summary>
+Public Module Child
+    Public Function Main(args As String()) As Integer
+        Select Case args(0)
+            Case "options-save"
+                ' A first start with no option files, values set by hand, then End.
+                Using run As New ProgramRun(echo:=False)
+                    run.UI(Sub()
+                               run.Form.ComboBoxSelectRig.SelectedIndex = 0
+                               run.Form.ComboBoxCom.SelectedItem = run.Port
+                               run.Form.ComboBoxBaudrate.SelectedItem = "9600"
+                               run.Form.TextBoxCivadress.Text = "88"
+                               run.Form.NumericUpDownTxTot.Value = 7
+                               run.Form.TextBoxDvMyCall.Text = "JA1TEST"
+                               run.Form.TextBoxChMemo1.Text = "145.000"
+                               run.Form.ComboBoxDvTxMessage.Items.Add("HELLO")
+                               run.Form.RadioButtonFreqStep10k.Checked = True
+                               run.Form.EToolStripMenuItem.PerformClick()
+                           End Sub)
+                End Using
+                Return 1
+            Case "options-load"
+                Using run As New ProgramRun(echo:=False)
+                    Console.WriteLine(run.UI(Function() String.Join("|", run.Form.ComboBoxSelectRig.Text,
+                        run.Form.ComboBoxBaudrate.Text, run.Form.TextBoxCivadress.Text, run.Form.NumericUpDownTxTot.Value,
+                        run.Form.TextBoxDvMyCall.Text, run.Form.TextBoxChMemo1.Text, run.Form.ComboBoxDvTxMessage.Items(0),
+                        run.Form.RadioButtonFreqStep10k.Checked)))
+                End Using
+        End Select
+        Return 0
+    End Function
+End Module

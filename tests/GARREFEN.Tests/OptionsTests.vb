@@ -1,0 +1,24 @@
+Public Class OptionsTests
+    Private Shared Function RunChild(scenario As String) As String
+        Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
+        Dim info As New ProcessStartInfo("mono", """" & Path.Combine(dir, "GARREFEN.Tests.exe") & """ " & scenario)
+        info.UseShellExecute = False
+        info.RedirectStandardOutput = True
+        info.WorkingDirectory = dir
+        Using p As Process = Process.Start(info)
+            Dim output As String = p.StandardOutput.ReadToEnd()
+            ' Not the exit code: Mono's Windows Forms may throw from a finalizer as the process ends.
+            Assert.True(p.WaitForExit(60000), scenario & " did not end")
+            Return output.Trim()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub OptionsSavedAtTheEndMenuComeBackOnTheNextStart()
+        For Each f As String In ProgramRun.OptionFiles
+            File.Delete(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & f)
+        Next
+        RunChild("options-save")
+        Assert.Equal("ID-51 Plus1,2|9600|88|7|JA1TEST|145.000|HELLO|True", RunChild("options-load"))
+    End Sub
+End Class

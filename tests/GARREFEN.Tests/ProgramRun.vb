@@ -1,0 +1,113 @@
+''' <summary>
+''' The program as a user runs it: the radio stand-in on a socat pseudo-terminal pair
+''' (/dev/ttyUSB&lt;n&gt; for the program), then GARREFEN's own start (My.MyApplication, FormMain
+''' as the main form) on a UI thread of its own. Tests act on the window through UI().
+''' </summary>
+Public Class ProgramRun
+    Implements IDisposable
+
+    Public ReadOnly Radio As New GARREFEN.RadioStandIn.Radio()
+    Public ReadOnly Port As String
+    Public ReadOnly RadioLog As New StringWriter()
+    Public Form As FormMain
+    Private ReadOnly RadioEnd As String
+    Private ReadOnly Socat As Process
+
+    Public Shared ReadOnly OptionFiles As String() = {"\mainoption.ini", "\freqmemory.ini", "\dvtext.ini"}
+
+    Public Sub New(echo As Boolean, Optional mainOptions As String() = Nothing)
+        Dim n As Integer = 90
+        Do While File.Exists("/dev/ttyUSB" & n)
+            n += 1
+        Loop
+        Port = "/dev/ttyUSB" & n
+        RadioEnd = Path.Combine(Path.GetTempPath(), "garrefen-radio" & n)
+        Dim info As New ProcessStartInfo("socat", String.Format("pty,raw,echo=0,link={0} pty,raw,echo=0,link={1}", Port, RadioEnd))
+        ' Its own pipes, so that it holds none of this process's output open.
+        info.UseShellExecute = False
+        info.RedirectStandardInput = True
+        info.RedirectStandardOutput = True
+        info.RedirectStandardError = True
+        Socat = Process.Start(info)
+        ' The End menu ends the process at once; the link goes with it.
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() Dispose()
+        WaitFor(Function() File.Exists(Port) AndAlso File.Exists(RadioEnd), "socat's pty pair", onUi:=False)
+        Radio.Echo = echo
+        Radio.Log = TextWriter.Synchronized(RadioLog)
+        Radio.Start(RadioEnd)
+
+        ' Given options replace whatever an earlier run left in the program's folder.
+        If mainOptions IsNot Nothing Then
+            For Each f As String In OptionFiles
+                File.Delete(Application.StartupPath & f)
+            Next
+            File.WriteAllLines(Application.StartupPath & OptionFiles(0), mainOptions)
+        End If
+
+        Dim ui As New Thread(Sub()
+                                 Dim app As New GARREFEN.My.MyApplication()
+                                 AddHandler app.Startup, Sub() AddHandler Application.Idle, AddressOf Shown
+                                 app.Run(New String() {})
+                             End Sub)
+        ui.SetApartmentState(ApartmentState.STA)
+        ui.IsBackground = True
+        ui.Start()
+        WaitFor(Function() Form IsNot Nothing, "the main window", onUi:=False)
+    End Sub
+
+    Private Sub Shown(sender As Object, e As EventArgs)
+        RemoveHandler Application.Idle, AddressOf Shown
+        Form = Application.OpenForms.OfType(Of FormMain)().First()
+    End Sub
+
+    ''' <summary>The main options file as the program writes it, with the values a test names.</summary>
+    Public Shared Function MainOptions(port As String, rig As String, Optional repeaterList As String = "",
+                                       Optional myCall As String = "") As String()
+        Return {"RIG=" & rig, "COMPORT=" & port, "BAUDRATE=19200", "CIV=86", "DRMODEON=0", "FREQMEMON=0",
+                "TXTOTON=0", "TXTOT=3", "DVMYCALL=" & myCall, "DVMYCALLTL=", "DVMYCALLMEMO=", "DVMYTEXT=",
+                "DVMYTEXTRANDOM=0", "DVURCALL=CQCQCQ", "DVURCALLNAME=", "DVACCESSCALL=", "DVACCESSCALLNAME=",
+                "DVACCESSCALLFREQ=", "DVGATEWAYCALL=", "DVREPEATERDUP=", "DVREPEATEROFFSET=5",
+                "DVREPEATERFILEPATH=" & repeaterList, "FREQ_STEP=20k", "BALOONDISP=10"}
+    End Function
+
+    ''' <summary>Runs f on the program's UI thread and returns its result.</summary>
+    Public Function UI(Of T)(f As Func(Of T)) As T
+        Return CType(Form.Invoke(f), T)
+    End Function
+
+    Public Sub UI(a As Action)
+        Form.Invoke(a)
+    End Sub
+
+    ''' <summary>Starts a, which opens a modal dialog, without waiting for it to return.</summary>
+    Public Sub UIBegin(a As Action)
+        Form.BeginInvoke(a)
+    End Sub
+
+    ''' <summary>Waits until the condition holds (tested on the UI thread); fails after the time.</summary>
+    Public Sub WaitFor(condition As Func(Of Boolean), what As String, Optional seconds As Integer = 20,
+                       Optional onUi As Boolean = True)
+        Dim deadline As DateTime = DateTime.Now.AddSeconds(seconds)
+        Do
+            If If(onUi, UI(condition), condition()) Then Return
+            If DateTime.Now > deadline Then
+                Throw New TimeoutException("Timed out waiting for " & what & ". Radio:" & vbLf & RadioLog.ToString())
+            End If
+            Thread.Sleep(50)
+        Loop
+    End Sub
+
+    ''' <summary>Clicks Connect and waits for the end of loading.</summary>
+    Public Sub Connect()
+        UI(Sub() Form.ButtonConnect.PerformClick())
+        WaitFor(Function() Form.ToolStripStatusLabel1.Text = "Loading Completed.", "loading", 40)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Radio.Stop()
+        If Not Socat.HasExited Then Socat.Kill()
+        Socat.WaitForExit(5000)
+        File.Delete(Port)
+        File.Delete(RadioEnd)
+    End Sub
+End Class
