@@ -338,6 +338,7 @@ Partial Public Class FormMain
                             ' Frequency is the last value read by this chain. The receive-call
                             ' timer is started only after it parses and is set without error.
                             TimerSetRxCall.Enabled = True
+                            TimerTaskClick.Enabled = True
 
                         Catch ex As Exception
 
@@ -950,6 +951,7 @@ Partial Public Class FormMain
                             BlDvRxCallReceived = True
 
                             TimerSetRxCall.Enabled = True
+                            TimerTaskClick.Enabled = True
                             ' Setting 50 here makes the block at the end of this branch move the
                             ' bar 50 → 60 → 80 → 100 on later passes.
                             ToolStripProgressBar1.Value = 50

@@ -290,6 +290,7 @@ Partial Public Class FormMain
                             ' started in place of another Pv request.
                             Me.BlDvRxCallReceived = True
                             Me.TimerSetRxCall.Enabled = True
+                            Me.TimerTaskClick.Enabled = True
                         Catch ex As Exception
                             MsgBox(ex.Message)
                         End Try
@@ -788,6 +789,7 @@ Partial Public Class FormMain
                             Me.ButtonTotRestart.Enabled = True
                             Me.BlDvRxCallReceived = True
                             Me.TimerSetRxCall.Enabled = True
+                            Me.TimerTaskClick.Enabled = True
                             Me.ToolStripProgressBar1.Value = 50
                         Catch ex As Exception
                             MsgBox(ex.Message)

@@ -15,7 +15,7 @@ Public Class ProgramRun
 
     Public Shared ReadOnly OptionFiles As String() = {"\mainoption.ini", "\freqmemory.ini", "\dvtext.ini"}
 
-    Public Sub New(echo As Boolean, Optional mainOptions As String() = Nothing)
+    Public Sub New(echo As Boolean, Optional mainOptions As Func(Of String, String()) = Nothing)
         Dim n As Integer = 90
         Do While File.Exists("/dev/ttyUSB" & n)
             n += 1
@@ -41,7 +41,7 @@ Public Class ProgramRun
             For Each f As String In OptionFiles
                 File.Delete(Application.StartupPath & f)
             Next
-            File.WriteAllLines(Application.StartupPath & OptionFiles(0), mainOptions)
+            File.WriteAllLines(Application.StartupPath & OptionFiles(0), mainOptions(Port))
         End If
 
         Dim ui As New Thread(Sub()
@@ -53,6 +53,7 @@ Public Class ProgramRun
         ui.IsBackground = True
         ui.Start()
         WaitFor(Function() Form IsNot Nothing, "the main window", onUi:=False)
+        WaitFor(Function() Form.ButtonConnect.CanSelect, "the main window on screen")
     End Sub
 
     Private Sub Shown(sender As Object, e As EventArgs)
@@ -69,6 +70,13 @@ Public Class ProgramRun
                 "DVACCESSCALLFREQ=", "DVGATEWAYCALL=", "DVREPEATERDUP=", "DVREPEATEROFFSET=5",
                 "DVREPEATERFILEPATH=" & repeaterList, "FREQ_STEP=20k", "BALOONDISP=10"}
     End Function
+
+    ''' <summary>Writes bytes to the program as if the radio had sent them.</summary>
+    Public Sub SendRaw(ParamArray bytes As Byte())
+        Using s As New FileStream(RadioEnd, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
+            s.Write(bytes, 0, bytes.Length)
+        End Using
+    End Sub
 
     ''' <summary>Runs f on the program's UI thread and returns its result.</summary>
     Public Function UI(Of T)(f As Func(Of T)) As T
@@ -91,7 +99,9 @@ Public Class ProgramRun
         Do
             If If(onUi, UI(condition), condition()) Then Return
             If DateTime.Now > deadline Then
-                Throw New TimeoutException("Timed out waiting for " & what & ". Radio:" & vbLf & RadioLog.ToString())
+                Dim lines As String() = RadioLog.ToString().Split(ChrW(10))
+                Throw New TimeoutException("Timed out waiting for " & what & ". The radio's last lines:" & vbLf &
+                                           String.Join(vbLf, lines.Skip(Math.Max(0, lines.Length - 30))))
             End If
             Thread.Sleep(50)
         Loop

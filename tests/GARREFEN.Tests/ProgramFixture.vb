@@ -1,0 +1,21 @@
+''' <summary>
+''' One program for the tests of the "program" collection: started with options for the stand-in's
+''' port, rig "ID-51" (echo layout) and the test repeater list, and connected once. Each test
+''' leaves the window as it found it.
+''' </summary>
+Public Class ProgramFixture
+    Inherits ProgramRun
+
+    Public Shared ReadOnly RepeaterList As String = Path.GetFullPath(Path.Combine(
+        AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "data", "repeaters.csv"))
+
+    Public Sub New()
+        MyBase.New(echo:=True, mainOptions:=Function(port) MainOptions(port, "1", RepeaterList, "JA1TEST"))
+        Connect()
+    End Sub
+End Class
+
+<CollectionDefinition("program")>
+Public Class ProgramCollection
+    Implements ICollectionFixture(Of ProgramFixture)
+End Class
