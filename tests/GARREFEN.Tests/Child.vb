@@ -30,6 +30,19 @@ Public Module Child
                         run.Form.TextBoxDvMyCall.Text, run.Form.TextBoxChMemo1.Text, run.Form.ComboBoxDvTxMessage.Items(0),
                         run.Form.RadioButtonFreqStep10k.Checked)))
                 End Using
+            Case "connect-plus"
+                ' Rig "ID-51 Plus1,2": the radio answers without echo.
+                Using run As New ProgramRun(echo:=False, mainOptions:=Function(port) ProgramRun.MainOptions(port, "0"))
+                    run.Radio.FrequencyHz = 145280000
+                    run.Radio.Volume = 128
+                    run.Radio.Squelch = 100
+                    run.Radio.Mode = {&H17, 1}
+                    run.Radio.RfPower = {1, &H35}
+                    run.Connect()
+                    Console.WriteLine(run.UI(Function() String.Join("|", run.Form.NumericUpDownFreq.Value,
+                        run.Form.NumericUpDownVolume.Value, run.Form.NumericUpDownSquelch.Value,
+                        run.Form.RadioButtonModeDv.Checked, run.Form.RadioButtonRfLow2.Checked)))
+                End Using
         End Select
         Return 0
     End Function

@@ -1,3 +1,6 @@
+' The tests share one program and its windows, and the child processes take ports too: one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' One program for the tests of the "program" collection: started with options for the stand-in's
 ''' port, rig "ID-51" (echo layout) and the test repeater list, and connected once. Each test

@@ -71,13 +71,6 @@ Public Class ProgramRun
                 "DVREPEATERFILEPATH=" & repeaterList, "FREQ_STEP=20k", "BALOONDISP=10"}
     End Function
 
-    ''' <summary>Writes bytes to the program as if the radio had sent them.</summary>
-    Public Sub SendRaw(ParamArray bytes As Byte())
-        Using s As New FileStream(RadioEnd, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
-            s.Write(bytes, 0, bytes.Length)
-        End Using
-    End Sub
-
     ''' <summary>Runs f on the program's UI thread and returns its result.</summary>
     Public Function UI(Of T)(f As Func(Of T)) As T
         Return CType(Form.Invoke(f), T)

@@ -29,6 +29,19 @@ Public Class RadioLinkTests
     End Sub
 
     <Fact>
+    Public Sub SpinBoxTunesTheRadio()
+        Dim before As Long = P.Radio.FrequencyHz
+        Dim r1 As String = P.UI(Function() P.Form.TextBoxDvAccessR1.Text)
+        P.UI(Sub()
+                 P.Form.TextBoxDvAccessR1.Text = "JP1YAA A"
+                 P.Form.NumericUpDownFreq.UpButton()
+             End Sub)
+        P.WaitFor(Function() P.Radio.FrequencyHz <> before, "a new frequency")
+        Assert.Equal(P.UI(Function() P.Form.NumericUpDownFreq.Value) * 1000000, CDec(P.Radio.FrequencyHz))
+        P.UI(Sub() P.Form.TextBoxDvAccessR1.Text = r1)
+    End Sub
+
+    <Fact>
     Public Sub ModeButtonsSetTheRadioMode()
         P.UI(Sub() P.Form.RadioButtonModeFmN.Checked = True)
         P.WaitFor(Function() P.Radio.Mode.SequenceEqual({5, 2}), "FM-N")
@@ -104,5 +117,17 @@ Public Class RadioLinkTests
         P.WaitFor(Function() P.Form.ToolStripStatusLabel1.Text Like "*CALLER: JA1ABC*", "the caller in the status bar")
         P.WaitFor(Function() GARREFEN.My.MyProject.Forms.DialogDvRxList.DataGridViewDvRxList.Rows.Count > rows, "a row in the Rx list")
         sender.Join()
+    End Sub
+
+    <Fact>
+    Public Sub FramesFromAnotherAddressAreIgnored()
+        P.Radio.CivAddress = &H88
+        Try
+            P.Radio.SendDvCall("JA9XYZ", "", "CQCQCQ", "", "", "", 1)
+            Thread.Sleep(1500)
+            Assert.False(P.UI(Function() P.Form.ToolStripStatusLabel1.Text Like "*JA9XYZ*"))
+        Finally
+            P.Radio.CivAddress = &H86
+        End Try
     End Sub
 End Class

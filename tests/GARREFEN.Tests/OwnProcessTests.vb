@@ -1,4 +1,5 @@
-Public Class OptionsTests
+''' <summary>Tests that need the program in a process of its own (see Child.vb).</summary>
+Public Class OwnProcessTests
     Private Shared Function RunChild(scenario As String) As String
         Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
         Dim info As New ProcessStartInfo("mono", """" & Path.Combine(dir, "GARREFEN.Tests.exe") & """ " & scenario)
@@ -20,5 +21,11 @@ Public Class OptionsTests
         Next
         RunChild("options-save")
         Assert.Equal("ID-51 Plus1,2|9600|88|7|JA1TEST|145.000|HELLO|True", RunChild("options-load"))
+    End Sub
+
+    <Fact>
+    Public Sub PlusRigLoadsFromRepliesWithoutEcho()
+        ' BCD: 145.28 MHz is 00 00 28 45 01, volume 128 is 01 28.
+        Assert.Equal("145.28|128|100|True|True", RunChild("connect-plus"))
     End Sub
 End Class
