@@ -13,7 +13,7 @@ Public Class ProgramFixture
         AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "data", "repeaters.csv"))
 
     Public Sub New()
-        MyBase.New(echo:=True, mainOptions:=Function(port) MainOptions(port, "1", RepeaterList, "JA1TEST"))
+        MyBase.New(echo:=True, mainOptions:=Function(port) MainOptions(port, "1", RepeaterList, "JA1ABC"))
         Connect()
     End Sub
 End Class

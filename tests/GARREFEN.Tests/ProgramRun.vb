@@ -85,6 +85,20 @@ Public Class ProgramRun
         Form.BeginInvoke(a)
     End Sub
 
+    ''' <summary>Raises one of a control's events as the user's mouse would, e.g. "OnDoubleClick".</summary>
+    Public Shared Sub Raise(c As Control, method As String, e As EventArgs)
+        c.GetType().GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic,
+                              Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
+    End Sub
+
+    Public Shared ReadOnly Mouse As New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0)
+
+    ''' <summary>Waits for a window of type T to be on screen (a modal one too) and returns it.</summary>
+    Public Function OpenWindow(Of T As Form)() As T
+        WaitFor(Function() Application.OpenForms.OfType(Of T)().Any(Function(f) f.Visible), GetType(T).Name)
+        Return UI(Function() Application.OpenForms.OfType(Of T)().First(Function(f) f.Visible))
+    End Function
+
     ''' <summary>Waits until the condition holds (tested on the UI thread); fails after the time.</summary>
     Public Sub WaitFor(condition As Func(Of Boolean), what As String, Optional seconds As Integer = 20,
                        Optional onUi As Boolean = True)

@@ -79,12 +79,9 @@ Public Class RadioLinkTests
 
     <Fact>
     Public Sub PttKeysTheRadioWhileHeld()
-        Dim press As Reflection.MethodInfo = GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        Dim release As Reflection.MethodInfo = GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        Dim args As New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)
-        P.UI(Sub() press.Invoke(P.Form.ButtonPttOnOff, {args}))
+        P.UI(Sub() ProgramRun.Raise(P.Form.ButtonPttOnOff, "OnMouseDown", ProgramRun.Mouse))
         P.WaitFor(Function() P.Radio.Ptt, "PTT on")
-        P.UI(Sub() release.Invoke(P.Form.ButtonPttOnOff, {args}))
+        P.UI(Sub() ProgramRun.Raise(P.Form.ButtonPttOnOff, "OnMouseUp", ProgramRun.Mouse))
         P.WaitFor(Function() Not P.Radio.Ptt, "PTT off")
     End Sub
 
