@@ -3,7 +3,9 @@ Partial Public Class FormMain
 
     ' TX Message
     Private Sub ComboBoxDvTxMessage_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles ComboBoxDvTxMessage.SelectedIndexChanged
-        If CheckBoxDvTxMessageRandom.Checked = True Then   ' チェックがはいっているとき
+        ' Mono raises the selection events when the selected item is deleted too; with no item
+        ' selected there is nothing to send (here and in SelectedValueChanged).
+        If CheckBoxDvTxMessageRandom.Checked = True And ComboBoxDvTxMessage.SelectedItem IsNot Nothing Then   ' チェックがはいっているとき
             ' 実行中の Hidden_RxSignal() を中止する
             PvStopGetSignal()
 

@@ -84,7 +84,7 @@ Partial Public Class FormMain
             BlDvTxMessageRandom = True
             StroptionDvTextRandomOn = CStr(1)
         ElseIf CheckBoxDvTxMessageRandom.Checked = False And
-            ButtonConnect.Text = "Disconnect" Then
+            ButtonConnect.Text = "Disconnect" And ComboBoxDvTxMessage.SelectedItem IsNot Nothing Then
             BlDvTxMessageRandom = False
             StroptionDvTextRandomOn = CStr(0)
             ' PvStopGetSignal runs before the write, and nothing in this handler calls anything to

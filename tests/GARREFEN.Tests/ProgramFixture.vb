@@ -15,6 +15,14 @@ Public Class ProgramFixture
     Public Sub New()
         MyBase.New(echo:=True, mainOptions:=Function(port) MainOptions(port, "1", RepeaterList, "JA1ABC"))
         Connect()
+        ' The repeater list opens at the end of loading; a click on it loads it, and it closes.
+        CloseRepeaterList()
+    End Sub
+
+    Private Sub CloseRepeaterList()
+        Dim list As DialogDrSet = OpenWindow(Of DialogDrSet)()
+        UI(Sub() list.Activate())
+        WaitFor(Function() Not list.Visible, "the repeater list to load and close")
     End Sub
 End Class
 

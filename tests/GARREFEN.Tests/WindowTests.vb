@@ -107,4 +107,11 @@ Public Class WindowTests
                  moni.Close()
              End Sub)
     End Sub
+
+    <Fact>
+    Public Sub OnlineManualHandsItsAddressToProcessStart()
+        ' Mono here finds no browser for the address: Process.Start then throws, from the handler.
+        Dim ex As Exception = Record.Exception(Sub() P.UI(Sub() P.Form.OnlineManualMToolStripMenuItem.PerformClick()))
+        Assert.True(ex Is Nothing OrElse ex.ToString() Like "*System.Diagnostics.Process.Start*OnlineManualMToolStripMenuItem_Click*", ex?.ToString())
+    End Sub
 End Class
