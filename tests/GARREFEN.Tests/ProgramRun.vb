@@ -1,5 +1,5 @@
 ''' <summary>
-''' The program as a user runs it: the radio stand-in on a socat pseudo-terminal pair
+''' The program as a user runs it: the radio stand-in behind a socat pseudo-terminal
 ''' (/dev/ttyUSB&lt;n&gt; for the program), then GARREFEN's own start (My.MyApplication, FormMain
 ''' as the main form) on a UI thread of its own. Tests act on the window through UI().
 ''' </summary>
@@ -10,7 +10,6 @@ Public Class ProgramRun
     Public ReadOnly Port As String
     Public ReadOnly RadioLog As New StringWriter()
     Public Form As FormMain
-    Private ReadOnly RadioEnd As String
     Private ReadOnly Socat As Process
 
     Public Shared ReadOnly OptionFiles As String() = {"\mainoption.ini", "\freqmemory.ini", "\dvtext.ini"}
@@ -21,20 +20,18 @@ Public Class ProgramRun
             n += 1
         Loop
         Port = "/dev/ttyUSB" & n
-        RadioEnd = Path.Combine(Path.GetTempPath(), "garrefen-radio" & n)
-        Dim info As New ProcessStartInfo("socat", String.Format("pty,raw,echo=0,link={0} pty,raw,echo=0,link={1}", Port, RadioEnd))
-        ' Its own pipes, so that it holds none of this process's output open.
+        ' socat links the port to a pseudo-terminal and passes its bytes through its own standard
+        ' input and output, which the stand-in takes. When this process ends, socat ends too.
+        Dim info As New ProcessStartInfo("socat", "pty,raw,echo=0,link=" & Port & " STDIO")
         info.UseShellExecute = False
         info.RedirectStandardInput = True
         info.RedirectStandardOutput = True
         info.RedirectStandardError = True
         Socat = Process.Start(info)
-        ' The End menu ends the process at once; the link goes with it.
-        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() Dispose()
-        WaitFor(Function() File.Exists(Port) AndAlso File.Exists(RadioEnd), "socat's pty pair", onUi:=False)
+        WaitFor(Function() File.Exists(Port), "socat's pty", onUi:=False)
         Radio.Echo = echo
         Radio.Log = TextWriter.Synchronized(RadioLog)
-        Radio.Start(RadioEnd)
+        Radio.Start(Socat.StandardOutput.BaseStream, Socat.StandardInput.BaseStream)
 
         ' Given options replace whatever an earlier run left in the program's folder.
         If mainOptions IsNot Nothing Then
@@ -125,6 +122,5 @@ Public Class ProgramRun
         If Not Socat.HasExited Then Socat.Kill()
         Socat.WaitForExit(5000)
         File.Delete(Port)
-        File.Delete(RadioEnd)
     End Sub
 End Class
