@@ -99,7 +99,7 @@ Partial Public Class FormMain
     Private Const StrSaveFreqMemoryOptionPath As String = "\freqmemory.ini"
     Private Const StrSaveDvTextOptionPath As String = "\dvtext.ini"
 
-    Public Const ONLINE_MANUAL_URL As String = "http://manual.example/garrefen/"
+    Public Const ONLINE_MANUAL_URL As String = "http://manual.example/"
 
     Public Const TASK_POWER_ON As Integer = 901
     Public Const TASK_POWER_OFF As Integer = 902

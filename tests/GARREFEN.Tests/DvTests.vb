@@ -38,6 +38,12 @@ Public Class DvTests
         P.WaitFor(Function() Not list.Visible, "the repeater list to close")
     End Sub
 
+    ''' <summary>Double-clicks UR, which asks what the repeater to pick is for.</summary>
+    Private Function OpenUrChoice() As DialogSelectDr
+        P.UIBegin(Sub() ProgramRun.Raise(P.Form.TextBoxDvUrCall, "OnDoubleClick", EventArgs.Empty))
+        Return P.OpenWindow(Of DialogSelectDr)()
+    End Function
+
     Private Shared Function FindNode(nodes As TreeNodeCollection, name As String) As TreeNode
         For Each node As TreeNode In nodes
             If node.Text = name Then Return node
@@ -78,8 +84,7 @@ Public Class DvTests
     Public Sub UrDoubleClickRoutesARepeaterThroughTheGateway()
         EnterDr()
         Try
-            P.UIBegin(Sub() ProgramRun.Raise(P.Form.TextBoxDvUrCall, "OnDoubleClick", EventArgs.Empty))
-            Dim choice As DialogSelectDr = P.OpenWindow(Of DialogSelectDr)()
+            Dim choice As DialogSelectDr = OpenUrChoice()
             P.UIBegin(Sub()
                           choice.RadioButtonSelectDrGateway.Checked = True
                           choice.OK_Button.PerformClick()
@@ -95,8 +100,7 @@ Public Class DvTests
     Public Sub UrDoubleClickCanSetTheAccessRepeater()
         EnterDr()
         Try
-            P.UIBegin(Sub() ProgramRun.Raise(P.Form.TextBoxDvUrCall, "OnDoubleClick", EventArgs.Empty))
-            Dim choice As DialogSelectDr = P.OpenWindow(Of DialogSelectDr)()
+            Dim choice As DialogSelectDr = OpenUrChoice()
             P.UIBegin(Sub()
                           choice.RadioButtonSelectDrAccess.Checked = True
                           choice.OK_Button.PerformClick()
@@ -115,8 +119,7 @@ Public Class DvTests
     Public Sub CancelInTheUrChoiceChangesNothing()
         EnterDr()
         Try
-            P.UIBegin(Sub() ProgramRun.Raise(P.Form.TextBoxDvUrCall, "OnDoubleClick", EventArgs.Empty))
-            Dim choice As DialogSelectDr = P.OpenWindow(Of DialogSelectDr)()
+            Dim choice As DialogSelectDr = OpenUrChoice()
             P.UI(Sub() choice.Cancel_Button.PerformClick())
             P.WaitFor(Function() Not choice.Visible, "the choice to close")
             Assert.False(P.UI(Function() Application.OpenForms.OfType(Of DialogDrSet)().Any(Function(f) f.Visible)))
