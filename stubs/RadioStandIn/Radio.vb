@@ -51,6 +51,8 @@ Public Class Radio
     Public Property RxCallDataOn As Boolean
     Public Property RxMessageOn As Boolean
     Public Property RxStatusOn As Boolean
+    ''' <summary>How many of the next frames to refuse with FA (NG), as a busy radio would.</summary>
+    Public Property RefuseNext As Integer
 
     Public ReadOnly Property MyCallText As String
         Get
@@ -224,6 +226,9 @@ Public Class Radio
                     Note("   (radio is off: no answer)")
                     Return Nothing
                 End If
+            ElseIf RefuseNext > 0 Then
+                RefuseNext -= 1
+                reply = {NG}
             Else
                 reply = Handle(body)
             End If

@@ -38,10 +38,12 @@ Public Module Child
                     run.Radio.Squelch = 100
                     run.Radio.Mode = {&H17, 1}
                     run.Radio.RfPower = {1, &H35}
+                    run.Radio.RefuseNext = 1
                     run.Connect()
                     Console.WriteLine(run.UI(Function() String.Join("|", run.Form.NumericUpDownFreq.Value,
                         run.Form.NumericUpDownVolume.Value, run.Form.NumericUpDownSquelch.Value,
-                        run.Form.RadioButtonModeDv.Checked, run.Form.RadioButtonRfLow2.Checked)))
+                        run.Form.RadioButtonModeDv.Checked, run.Form.RadioButtonRfLow2.Checked)) &
+                        "|volume asked " & Split(run.RadioLog.ToString(), "<- FE FE 86 E0 14 01 FD").Length - 1)
                 End Using
         End Select
         Return 0

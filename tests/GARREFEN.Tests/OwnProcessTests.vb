@@ -24,8 +24,9 @@ Public Class OwnProcessTests
     End Sub
 
     <Fact>
-    Public Sub PlusRigLoadsFromRepliesWithoutEcho()
-        ' BCD: 145.28 MHz is 00 00 28 45 01, volume 128 is 01 28.
-        Assert.Equal("145.28|128|100|True|True", RunChild("connect-plus"))
+    Public Sub PlusRigLoadsFromRepliesWithoutEchoAndAsksAgainAfterNg()
+        ' BCD: 145.28 MHz is 00 00 28 45 01, volume 128 is 01 28. The radio refuses the first
+        ' query (volume) with NG; while loading, the program asks again.
+        Assert.Equal("145.28|128|100|True|True|volume asked 2", RunChild("connect-plus"))
     End Sub
 End Class
