@@ -106,12 +106,7 @@ Public Class Radio
         Start(rd, wr)
     End Sub
 
-    ''' <summary>Starts answering frames read from the stream, on a background thread.</summary>
-    Public Sub Start(stream As Stream)
-        Start(stream, stream)
-    End Sub
-
-    ''' <summary>The same, reading from input and writing to output (e.g. two pipes).</summary>
+    ''' <summary>Starts answering frames read from input, on a background thread, writing to output.</summary>
     Public Sub Start(input As Stream, output As Stream)
         _in = input
         _out = output
@@ -209,7 +204,7 @@ Public Class Radio
     ''' Takes one frame (FE FE to from cmd ... FD), updates the state and returns the bytes to
     ''' write back (echo + reply with Echo on), or Nothing when there is no answer.
     ''' </summary>
-    Public Function Answer(frame As Byte()) As Byte()
+    Private Function Answer(frame As Byte()) As Byte()
         Dim reply As Byte()
         SyncLock _state
             If frame.Length < 5 OrElse frame(2) <> CivAddress Then
