@@ -114,8 +114,9 @@ Public Class DialogDvJarlMultiForwardList
         Next intI
         Me.Text = strSave
         ' The flag stops Load from navigating again and makes FormClosing hide the form, so the
-        ' filled grid is kept.
+        ' filled grid is kept. The timer lets the list load again after 30 minutes.
         FormMain.BlPastMin = True
+        TimerJarlMultiForwardList.Enabled = True
     End Sub
     Private Sub WebBrowserJarlMultiForwardList_DocumentCompleted(ByVal sender As System.Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles WebBrowserJarlMultiForwardList.DocumentCompleted
         Call PvMakeJarlMultiForwardList()

@@ -33,6 +33,8 @@ Public Class DialogDvRptRefMonitor
         Dim colWebRows As HtmlElementCollection
         Dim colWebCells As HtmlElementCollection
         Dim strValues() As String
+        ' Clearing the rows drops the grid's sort, so the sort that OK chose is noted first.
+        Dim blSortedByOk As Boolean = (Me.DataGridViewDvRptRefMonitor.SortedColumn Is Me.DataGridViewDvRptRefMonitor.Columns(2))
 
         If (Me.WebBrowserDvRptRefMonitor.Document Is Nothing) Then
             Return
@@ -52,6 +54,9 @@ Public Class DialogDvRptRefMonitor
                 Me.DataGridViewDvRptRefMonitor.Rows.Add(strValues)
             End If
         Next intI
+        If (blSortedByOk) Then
+            Me.DataGridViewDvRptRefMonitor.Sort(Me.DataGridViewDvRptRefMonitor.Columns(2), System.ComponentModel.ListSortDirection.Descending)
+        End If
         Return
     End Sub
     Private Sub DialogDvRptRefMonitor_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed

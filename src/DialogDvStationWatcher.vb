@@ -81,7 +81,7 @@ Public Class DialogDvStationWatcher
 
     ''' <summary>
     ''' Per-slot text handed to the main window by Select or by double-clicking My Call. It is
-    ''' shifted and cleared along with the other slot arrays on delete.
+    ''' shifted and cleared along with the other slot arrays on delete and Clear All.
     ''' </summary>
     Dim strSearchResultMyCall(OPTION_DVWATCHERCALL5_2 - 1) As String
 
@@ -514,6 +514,12 @@ Public Class DialogDvStationWatcher
         If TimerDvStationMonitor.Enabled = False Then
             TimerDvStationMonitor.Enabled = True
         End If
+        ' A load let through closes the gate; TimerDvStationMonitorInterval opens it again for the
+        ' next load. After Off the gate is already closed and stays so.
+        If FormMain.BlDvStationMonitorGo = True Then
+            FormMain.BlDvStationMonitorGo = False
+            TimerDvStationMonitorInterval.Enabled = True
+        End If
     End Sub
 
     Private Sub WebBrowserDvStationMonitor_Navigating(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserNavigatingEventArgs) Handles WebBrowserDvStationMonitor.Navigating
@@ -576,6 +582,10 @@ Public Class DialogDvStationWatcher
             End If
         Next
 
+        ' Loads the page again once TimerDvStationMonitorInterval has opened the gate.
+        If FormMain.BlDvStationMonitorGo = True Then
+            WebBrowserDvStationMonitor.Navigate("http://log.d-star.info/usr/monitor.html")
+        End If
     End Sub
 
     Private Sub TimerDvStationMonitorInterval_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerDvStationMonitorInterval.Tick
@@ -902,6 +912,7 @@ Public Class DialogDvStationWatcher
             strWatchRpt2Call(intIndex) = Nothing
             strWatchDateTimeHit(intIndex) = Nothing
             dtWatchDateTimeStart(intIndex) = Nothing
+            strSearchResultMyCall(intIndex) = Nothing
 
             ' Removes the top row on each pass. Example: intEndRow 8 removes and re-adds nine
             ' rows, leaving ten.

@@ -672,12 +672,12 @@ Partial Public Class FormMain
         Dim BytFreqHzHex(2) As Byte '実際に書き込む周波数、16進数
 
 
-        ' The value's text must read ddd.dd: character 1 is the hundreds digit, characters 2–3 the
-        ' next two digits, character 4 the decimal point, and 5–6 the two decimals. For 145.50 the
-        ' pieces are 1, 45 and 50.
-        IntFreqHzHex(0) = CInt(Mid$(CStr(NumericUpDownFreq.Value), 1, 1))
-        IntFreqHzHex(1) = CInt(Mid$(CStr(NumericUpDownFreq.Value), 2, 2))
-        IntFreqHzHex(2) = CInt(Mid$(CStr(NumericUpDownFreq.Value), 5, 2))
+        ' The value is written as ddd.ddd: character 1 is the hundreds digit, characters 2–3 the
+        ' next two digits, character 4 the decimal point, and 5–6 the first two decimals. For
+        ' 145.5 the pieces are 1, 45 and 50.
+        IntFreqHzHex(0) = CInt(Mid$(Format(NumericUpDownFreq.Value, "000.000"), 1, 1))
+        IntFreqHzHex(1) = CInt(Mid$(Format(NumericUpDownFreq.Value, "000.000"), 2, 2))
+        IntFreqHzHex(2) = CInt(Mid$(Format(NumericUpDownFreq.Value, "000.000"), 5, 2))
         For i = 0 To 2
             ' Each piece's decimal digits are reread as hex, which packs them as BCD: 45 becomes
             ' &H45 and 1 becomes &H01.

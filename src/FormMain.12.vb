@@ -125,12 +125,11 @@ Partial Public Class FormMain
             Dim intFreqArray(2) As Integer
             Dim byteFreqArray(2) As Byte
 
-            ' Mid turns the Decimal into text and cuts three digit groups from it. This assumes
-            ' three whole digits, a point and two decimals. For example 145.34 gives "1", "45" and
-            ' "34".
-            intFreqArray(0) = Mid(NumericUpDownFreq.Value, 1, 1)
-            intFreqArray(1) = Mid(NumericUpDownFreq.Value, 2, 2)
-            intFreqArray(2) = Mid(NumericUpDownFreq.Value, 5, 2)
+            ' Mid cuts three digit groups from the value written as ddd.ddd. For example 145.34
+            ' gives "1", "45" and "34", and 145.3 gives "1", "45" and "30".
+            intFreqArray(0) = Mid(Format(NumericUpDownFreq.Value, "000.000"), 1, 1)
+            intFreqArray(1) = Mid(Format(NumericUpDownFreq.Value, "000.000"), 2, 2)
+            intFreqArray(2) = Mid(Format(NumericUpDownFreq.Value, "000.000"), 5, 2)
 
             ' Each group's decimal digits are read back as hex, so the byte carries the digits as
             ' shown. For example 45 becomes &H45 and 1 becomes &H01.

@@ -1083,7 +1083,7 @@ Partial Class FormMain
         Me.ComboBoxDvCallAtoF.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBoxDvCallAtoF.Enabled = False
         Me.ComboBoxDvCallAtoF.FormattingEnabled = True
-        Me.ComboBoxDvCallAtoF.Items.AddRange(New Object() {"", " A", " B", " C", " D", " E", " F", " H", " J", " K", " L", " M", " N", " O", " P", " Q", " R", " T ", " U", " V", " W", " X", " Y", " Z"})
+        Me.ComboBoxDvCallAtoF.Items.AddRange(New Object() {"", " A", " B", " C", " D", " E", " F", " H", " J", " K", " L", " M", " N", " O", " P", " Q", " R", " T", " U", " V", " W", " X", " Y", " Z"})
         Me.ComboBoxDvCallAtoF.Location = New System.Drawing.Point(131, 32)
         Me.ComboBoxDvCallAtoF.Margin = New System.Windows.Forms.Padding(4, 3, 4, 3)
         Me.ComboBoxDvCallAtoF.MaxDropDownItems = 25

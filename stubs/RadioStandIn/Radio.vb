@@ -145,7 +145,9 @@ Public Class Radio
                     If frame Is Nothing Then Exit Do
                     Note("<- " & Hex(frame))
                     Dim answer As Byte() = Me.Answer(frame)
-                    If answer IsNot Nothing Then Send(answer)
+                    ' An S-meter reading goes out at once: the program polls it without pause,
+                    ' and readings that meet in one read count as one there.
+                    If answer IsNot Nothing Then Send(answer, paced:=frame(4) <> &H15)
                 Loop
             Loop
         Catch ex As Exception
@@ -399,12 +401,13 @@ Public Class Radio
         End SyncLock
     End Function
 
-    ' A radio takes its time: writes are at least 250 ms apart, so the program reads each
-    ' answer on its own (it decodes only the first frame of a read).
-    Private Sub Send(bytes As Byte())
+    ' A paced write (an answer that the program waits for, or a DV frame) goes out at least
+    ' 250 ms after the last write, so the program reads it on its own (it decodes only the
+    ' first frame of a read).
+    Private Sub Send(bytes As Byte(), Optional paced As Boolean = True)
         SyncLock _writeLock
             Dim wait As Double = 250 - (DateTime.UtcNow - _lastWrite).TotalMilliseconds
-            If wait > 0 Then Thread.Sleep(CInt(wait))
+            If paced AndAlso wait > 0 Then Thread.Sleep(CInt(wait))
             _out.Write(bytes, 0, bytes.Length)
             _lastWrite = DateTime.UtcNow
             _out.Flush()

@@ -144,6 +144,7 @@ Public Class DvTests
             P.WaitFor(Function() P.Radio.TxMessageText.StartsWith("HI THERE"), "the picked message")
             P.Radio.TxMessage = New Byte() {}
             P.UI(Sub()
+                     P.Form.ComboBoxDvCallAtoF.SelectedItem = " T"
                      P.Form.TextBoxDvCallMemo.Text = "TEST"
                      P.Form.TextBoxDvUrCall.Text = "JA1XYZ"
                      P.Form.TextBoxDvGatewayR2.Text = "JP1YAA G"
@@ -152,11 +153,12 @@ Public Class DvTests
             Assert.NotEqual("JA1XYZ  ", P.Radio.UrCall)
             P.UI(Sub() P.Form.ButtonDoDvSetting.PerformClick())
             P.WaitFor(Function() P.Radio.TxMessageText.StartsWith("HI THERE"), "the TX message on the radio")
-            Assert.Equal("JA1ABC  TEST|JA1XYZ  |JP1YAA A|JP1YAA G",
+            Assert.Equal("JA1ABC TTEST|JA1XYZ  |JP1YAA A|JP1YAA G",
                          String.Join("|", P.Radio.MyCallText, P.Radio.UrCall, P.Radio.Rpt1Call, P.Radio.Rpt2Call))
         Finally
             P.UI(Sub()
                      P.Form.ComboBoxDvTxMessage.Items.Clear()
+                     P.Form.ComboBoxDvCallAtoF.SelectedIndex = 0
                      P.Form.TextBoxDvCallMemo.Text = ""
                  End Sub)
             LeaveDr()

@@ -118,6 +118,12 @@ Public Class ProgramRun
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' Disconnect first, as a user would: a poll written to the port after socat has gone
+        ' fails, and the program's message box then blocks its thread as the tests end.
+        If UI(Function() Form.SerialPort1.IsOpen) Then
+            WaitFor(Function() Form.ButtonConnect.Enabled, "Disconnect")
+            UI(Sub() Form.ButtonConnect.PerformClick())
+        End If
         Radio.Stop()
         If Not Socat.HasExited Then Socat.Kill()
         Socat.WaitForExit(5000)

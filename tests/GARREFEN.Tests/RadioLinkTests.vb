@@ -21,11 +21,12 @@ Public Class RadioLinkTests
 
     <Fact>
     Public Sub SetButtonTunesTheRadio()
+        ' Typed with one decimal: 145.5 is 145.50 MHz.
         P.UI(Sub()
-                 P.Form.NumericUpDownFreq.Value = Decimal.Parse("145.20")
+                 P.Form.NumericUpDownFreq.Value = Decimal.Parse("145.5")
                  P.Form.ButtonTuning.PerformClick()
              End Sub)
-        P.WaitFor(Function() P.Radio.FrequencyHz = 145200000, "145.20 MHz")
+        P.WaitFor(Function() P.Radio.FrequencyHz = 145500000, "145.50 MHz")
     End Sub
 
     <Fact>
