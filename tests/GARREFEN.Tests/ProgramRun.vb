@@ -118,10 +118,11 @@ Public Class ProgramRun
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        ' Disconnect first, as a user would: a poll written to the port after socat has gone
-        ' fails, and the program's message box then blocks its thread as the tests end.
+        ' Disconnect first, as a user would, once the writes that follow loading are done: a
+        ' write to a closed port or after socat has gone fails, and the program's message box
+        ' then blocks its thread as the tests end.
         If UI(Function() Form.SerialPort1.IsOpen) Then
-            WaitFor(Function() Form.ButtonConnect.Enabled, "Disconnect")
+            WaitFor(Function() Form.ButtonConnect.Enabled AndAlso Not Form.TimerSetRxCall.Enabled, "Disconnect")
             UI(Sub() Form.ButtonConnect.PerformClick())
         End If
         Radio.Stop()
