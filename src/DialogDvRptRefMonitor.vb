@@ -33,7 +33,8 @@ Public Class DialogDvRptRefMonitor
         Dim colWebRows As HtmlElementCollection
         Dim colWebCells As HtmlElementCollection
         Dim strValues() As String
-        ' Clearing the rows drops the grid's sort, so the sort that OK chose is noted first.
+        ' The refill puts the rows in page order, so the sort that OK chose is noted before the
+        ' rows are cleared and applied again after the refill.
         Dim blSortedByOk As Boolean = (Me.DataGridViewDvRptRefMonitor.SortedColumn Is Me.DataGridViewDvRptRefMonitor.Columns(2))
 
         If (Me.WebBrowserDvRptRefMonitor.Document Is Nothing) Then
