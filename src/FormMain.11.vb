@@ -117,20 +117,19 @@ Partial Public Class FormMain
             End Try
 
 
-            ' The string is converted implicitly to an integer. A missing or non-numeric selection
-            ' throws here, outside any Try in this method.
-            StrBaudrate = ComboBoxBaudrate.SelectedItem
-            SerialPort1.BaudRate = StrBaudrate
-
-
             Try
+                ' The string is converted implicitly to an integer. A missing or non-numeric
+                ' selection throws into the Catch below.
+                StrBaudrate = ComboBoxBaudrate.SelectedItem
+                SerialPort1.BaudRate = StrBaudrate
+
+                ' The address box is read as hex, so "A4" gives 164. Non-hex text, or a value
+                ' above FF, throws into the Catch below before the port is opened.
+                BytCivAd = Convert.ToInt32(TextBoxCivadress.Text, 16)
+
                 SerialPort1.Open()
                 PvStartSerialPoll()
                 ButtonConnect.Enabled = False
-
-                ' The address box is read as hex, so "A4" gives 164. Non-hex text, or a value
-                ' above FF, throws into the Catch below after the port is already open.
-                BytCivAd = Convert.ToInt32(TextBoxCivadress.Text, 16)
 
                 'マジックナンバー
                 ArBytHeader = New Integer() {254, 254, BytCivAd, 224}
@@ -312,9 +311,8 @@ Partial Public Class FormMain
 
             Catch ex As Exception
 
-                ' This matches only the Japanese message for a closed port. Under another UI
-                ' language the same error goes to a message box and EndTask is not called.
-                If ex.Message = "ポートは閉じられています。" Then
+                ' A closed port, in any UI language, ends the program through EndTask.
+                If Not SerialPort1.IsOpen Then
                     TimerGetSignal.Enabled = False
                     Call EndTask()
 
@@ -391,9 +389,10 @@ Partial Public Class FormMain
                         Try
                             RcvDataToRadio = New Delegate_RcvDataToRadio(AddressOf RcvDataToRadio1)
 
-                            ' Invoke blocks this serial port thread until the handler has finished
-                            ' on the UI thread.
-                            Me.Invoke(RcvDataToRadio, BytRxBufRig1)
+                            ' BeginInvoke queues the handler on the UI thread without blocking this
+                            ' serial port thread, so closing the port on the UI thread cannot wait
+                            ' on it.
+                            Me.BeginInvoke(RcvDataToRadio, BytRxBufRig1)
 
                         Catch ex As Exception
                             MsgBox(ex.Message)
@@ -413,7 +412,7 @@ Partial Public Class FormMain
                         Try
                             RcvDataToRadio = New Delegate_RcvDataToRadio(AddressOf RcvDataToRadio2)
 
-                            Me.Invoke(RcvDataToRadio, BytRxBufRig2)
+                            Me.BeginInvoke(RcvDataToRadio, BytRxBufRig2)
 
                         Catch ex As Exception
                             MsgBox(ex.Message)
@@ -435,7 +434,7 @@ Partial Public Class FormMain
                         Try
                             RcvDataToRadio = New Delegate_RcvDataToRadio(AddressOf RcvDataToRadio3)
 
-                            Me.Invoke(RcvDataToRadio, BytRxBufRig3)
+                            Me.BeginInvoke(RcvDataToRadio, BytRxBufRig3)
 
                         Catch ex As Exception
                             MsgBox(ex.Message)
@@ -774,7 +773,7 @@ Partial Public Class FormMain
 
             Catch ex As Exception
 
-                If ex.Message = "ポートは閉じられています。" Then
+                If Not SerialPort1.IsOpen Then
                     TimerGetSignal.Enabled = False
                     Call EndTask()
 
@@ -821,7 +820,7 @@ Partial Public Class FormMain
 
             Catch ex As Exception
 
-                If ex.Message = "ポートは閉じられています。" Then
+                If Not SerialPort1.IsOpen Then
                     TimerGetSignal.Enabled = False
                     Call EndTask()
 

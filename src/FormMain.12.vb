@@ -16,7 +16,7 @@ Partial Public Class FormMain
         'リレー反応しない周波数対策
         '10MHzオフセットができない為、
         'トランシーブでオフセットしないもの
-        If (NumericUpDownFreq.Value <> 0 Or NumericUpDownFreq.Value <> 108) And intFreq = intPrevFreq Then
+        If (NumericUpDownFreq.Value <> 0 And NumericUpDownFreq.Value <> 108) And intFreq = intPrevFreq Then
             If RadioButtonModeDr.Checked = True And NumericUpDownFreq.Value <> intFreq And intFreq <> 0 Then
                 TimerSetFreq.Enabled = True
             End If
@@ -26,27 +26,26 @@ Partial Public Class FormMain
             ProgressBarSignal.Value = 0
             ' A value of 108 skips memo matching, so the memo buttons keep their last state.
             If NumericUpDownFreq.Value <> 108 Then
-                If TextBoxChMemo1.Text <> "" Then
-                    ' An empty memo box is skipped. Any other text must parse as a Decimal. This
-                    ' branch has no Try, so a parse failure leaves the handler with an exception.
+                If IsNumeric(TextBoxChMemo1.Text) Then
+                    ' A memo box whose text is not a number, an empty one too, is skipped.
                     If NumericUpDownFreq.Value = Decimal.Parse(TextBoxChMemo1.Text) Then
                         RadioButtonChMemo1.Checked = True
                         blFreqMemo = True
                     End If
                 End If
-                If TextBoxChMemo2.Text <> "" Then
+                If IsNumeric(TextBoxChMemo2.Text) Then
                     If NumericUpDownFreq.Value = Decimal.Parse(TextBoxChMemo2.Text) Then
                         RadioButtonChMemo2.Checked = True
                         blFreqMemo = True
                     End If
                 End If
-                If TextBoxChMemo3.Text <> "" Then
+                If IsNumeric(TextBoxChMemo3.Text) Then
                     If NumericUpDownFreq.Value = Decimal.Parse(TextBoxChMemo3.Text) Then
                         RadioButtonChMemo3.Checked = True
                         blFreqMemo = True
                     End If
                 End If
-                If TextBoxChMemo4.Text <> "" Then
+                If IsNumeric(TextBoxChMemo4.Text) Then
                     If NumericUpDownFreq.Value = Decimal.Parse(TextBoxChMemo4.Text) Then
                         RadioButtonChMemo4.Checked = True
                         blFreqMemo = True
@@ -64,30 +63,30 @@ Partial Public Class FormMain
         Else
             ' This branch only does work when intFreq differs from intPrevFreq.
             If intFreq <> intPrevFreq Then
-                ' If a memo text fails to parse, the Catch skips everything after it, so polling
-                ' is not stopped and the tuning timer is not started.
+                ' Memo boxes whose text is not a number are skipped, so they do not keep the
+                ' polling from stopping or the tuning timer from starting.
                 Try
                     'FreqMemoに合致したらOn
                     If NumericUpDownFreq.Value <> 108 Then
-                        If TextBoxChMemo1.Text <> "" Then
+                        If IsNumeric(TextBoxChMemo1.Text) Then
                             If NumericUpDownFreq.Value = Decimal.Parse(TextBoxChMemo1.Text) Then
                                 RadioButtonChMemo1.Checked = True
                                 blFreqMemo = True
                             End If
                         End If
-                        If TextBoxChMemo2.Text <> "" Then
+                        If IsNumeric(TextBoxChMemo2.Text) Then
                             If NumericUpDownFreq.Value = Decimal.Parse(TextBoxChMemo2.Text) Then
                                 RadioButtonChMemo2.Checked = True
                                 blFreqMemo = True
                             End If
                         End If
-                        If TextBoxChMemo3.Text <> "" Then
+                        If IsNumeric(TextBoxChMemo3.Text) Then
                             If NumericUpDownFreq.Value = Decimal.Parse(TextBoxChMemo3.Text) Then
                                 RadioButtonChMemo3.Checked = True
                                 blFreqMemo = True
                             End If
                         End If
-                        If TextBoxChMemo4.Text <> "" Then
+                        If IsNumeric(TextBoxChMemo4.Text) Then
                             If NumericUpDownFreq.Value = Decimal.Parse(TextBoxChMemo4.Text) Then
                                 RadioButtonChMemo4.Checked = True
                                 blFreqMemo = True
@@ -144,10 +143,8 @@ Partial Public Class FormMain
                 listData.AddRange(footer)
                 SerialPort1.Write(listData.ToArray, 0, listData.Count)
             Catch ex As Exception
-                ' This is the framework's Japanese message for a closed port. It is matched as
-                ' text, so any other message, or the same one in another language, goes to the
-                ' message box instead.
-                If ex.Message = "ポートは閉じられています。" Then
+                ' A closed port ends the program; any other error goes to the message box.
+                If Not SerialPort1.IsOpen Then
                     TimerGetSignal.Enabled = False
                     EndTask()
                 Else
@@ -186,7 +183,7 @@ Partial Public Class FormMain
                     ' This records the length of the frame just written.
                     IntArraySentCiv = listData.Count
                 Catch ex As Exception
-                    If ex.Message = "ポートは閉じられています。" Then
+                    If Not SerialPort1.IsOpen Then
                         TimerGetSignal.Enabled = False
                         EndTask()
                     Else
@@ -259,7 +256,7 @@ Partial Public Class FormMain
                 TimerSpace.Enabled = False
                 IntArraySentCiv = listData.Count
             Catch ex As Exception
-                If ex.Message = "ポートは閉じられています。" Then
+                If Not SerialPort1.IsOpen Then
                     TimerGetSignal.Enabled = False
                     EndTask()
                 Else
@@ -487,7 +484,7 @@ Partial Public Class FormMain
                 ' gone out yet is dropped.
                 TimerSetFreq.Enabled = False
             Catch ex As Exception
-                If ex.Message = "ポートは閉じられています。" Then
+                If Not SerialPort1.IsOpen Then
                     TimerGetSignal.Enabled = False
                     EndTask()
                 Else
@@ -558,7 +555,7 @@ Partial Public Class FormMain
                 ' the next tick.
                 TimerGetSquelch.Enabled = False
             Catch ex As Exception
-                If ex.Message = "ポートは閉じられています。" Then
+                If Not SerialPort1.IsOpen Then
                     TimerGetSignal.Enabled = False
                     EndTask()
                 Else

@@ -109,9 +109,9 @@ Partial Public Class FormMain
                             ListSndData.AddRange(footer)
                             SerialPort1.Write(ListSndData.ToArray, 0, ListSndData.Count)
                         Catch ex As Exception
-                            ' Only this exact message text ends the program; every other error
-                            ' text is shown in a message box.
-                            If ex.Message = "ポートは閉じられています。" Then
+                            ' Only a closed port ends the program; every other error text is
+                            ' shown in a message box.
+                            If Not SerialPort1.IsOpen Then
                                 TimerGetSignal.Enabled = False
                                 Call EndTask()
                             Else
@@ -138,7 +138,7 @@ Partial Public Class FormMain
                             ListSndData.AddRange(footer)
                             SerialPort1.Write(ListSndData.ToArray, 0, ListSndData.Count)
                         Catch ex As Exception
-                            If ex.Message = "ポートは閉じられています。" Then
+                            If Not SerialPort1.IsOpen Then
                                 TimerGetSignal.Enabled = False
                                 Call EndTask()
                             Else
@@ -161,7 +161,7 @@ Partial Public Class FormMain
                         ListSndData.AddRange(footer)
                         SerialPort1.Write(ListSndData.ToArray, 0, ListSndData.Count)
                     Catch ex As Exception
-                        If ex.Message = "ポートは閉じられています。" Then
+                        If Not SerialPort1.IsOpen Then
                             TimerGetSignal.Enabled = False
                             Call EndTask()
                         Else
@@ -467,22 +467,21 @@ Partial Public Class FormMain
             Dim BytAryCmd() As Byte
             Dim ListSndData As New List(Of Byte)
             Dim BytAryTxtCh(2) As Byte
-            ' Parsing runs before the Try, so text that is not numeric at those positions throws
-            ' out of this handler.
+            ' Text that is not numeric at those positions goes to the Catch below.
             Dim IntAryFreq(2) As Integer
-            ' Digits are cut by position. For "439.880", Mid gives "4", "39" and "88"; the fifth
-            ' character is skipped and the seventh is never sent.
-            IntAryFreq(0) = CInt(Mid(TextBoxChMemo1.Text, 1, 1))
-            IntAryFreq(1) = CInt(Mid(TextBoxChMemo1.Text, 2, 2))
-            IntAryFreq(2) = CInt(Mid(TextBoxChMemo1.Text, 5, 2))
-            ' Each decimal pair is parsed again as hex so its digits become nibbles: 4 becomes
-            ' &H04, 39 becomes &H39 and 88 becomes &H88.
-            For i As Integer = 0 To 2
-                BytAryTxtCh(i) = CByte(Convert.ToInt32(CStr(IntAryFreq(i)), 16))
-            Next
-            ' Pairs go out lowest first, so "439.880" sends 5, 0, 0, &H88, &H39, &H04.
-            BytAryCmd = {5, 0, 0, BytAryTxtCh(2), BytAryTxtCh(1), BytAryTxtCh(0)}
             Try
+                ' Digits are cut by position. For "439.880", Mid gives "4", "39" and "88"; the
+                ' fifth character is skipped and the seventh is never sent.
+                IntAryFreq(0) = CInt(Mid(TextBoxChMemo1.Text, 1, 1))
+                IntAryFreq(1) = CInt(Mid(TextBoxChMemo1.Text, 2, 2))
+                IntAryFreq(2) = CInt(Mid(TextBoxChMemo1.Text, 5, 2))
+                ' Each decimal pair is parsed again as hex so its digits become nibbles: 4
+                ' becomes &H04, 39 becomes &H39 and 88 becomes &H88.
+                For i As Integer = 0 To 2
+                    BytAryTxtCh(i) = CByte(Convert.ToInt32(CStr(IntAryFreq(i)), 16))
+                Next
+                ' Pairs go out lowest first, so "439.880" sends 5, 0, 0, &H88, &H39, &H04.
+                BytAryCmd = {5, 0, 0, BytAryTxtCh(2), BytAryTxtCh(1), BytAryTxtCh(0)}
                 ListSndData.InsertRange(0, header)
                 ListSndData.AddRange(BytAryCmd)
                 ListSndData.AddRange(footer)

@@ -36,24 +36,23 @@ Partial Public Class FormMain
             Dim BtFreq(2) As Byte
             Dim i As Integer
 
-            ' The text must be one digit, two digits, a separator at position 4, then two more
-            ' digits. These conversions run before the Try, so text that does not convert is not
-            ' caught by it.
-            IntFreq(0) = CInt(Mid(TextBoxChMemo2.Text, 1, 1))
-            IntFreq(1) = CInt(Mid(TextBoxChMemo2.Text, 2, 2))
-            IntFreq(2) = CInt(Mid(TextBoxChMemo2.Text, 5, 2))
-
-            For i = 0 To 2
-                ' The decimal digits are reread as hexadecimal to form BCD. "433.500" gives 4, 33
-                ' and 50, which become &H04, &H33 and &H50.
-                BtFreq(i) = CByte(Convert.ToInt32(CStr(IntFreq(i)), 16))
-            Next
-
-            ' Frequency bytes go least significant first, so "433.500" yields 05 00 00 50 33 04
-            ' between header and footer.
-            StrChFreq = New Byte() {&H5, &H0, &H0, BtFreq(2), BtFreq(1), BtFreq(0)}
-
             Try
+                ' The text must be one digit, two digits, a separator at position 4, then two
+                ' more digits. Text that does not convert goes to the Catch below.
+                IntFreq(0) = CInt(Mid(TextBoxChMemo2.Text, 1, 1))
+                IntFreq(1) = CInt(Mid(TextBoxChMemo2.Text, 2, 2))
+                IntFreq(2) = CInt(Mid(TextBoxChMemo2.Text, 5, 2))
+
+                For i = 0 To 2
+                    ' The decimal digits are reread as hexadecimal to form BCD. "433.500" gives 4,
+                    ' 33 and 50, which become &H04, &H33 and &H50.
+                    BtFreq(i) = CByte(Convert.ToInt32(CStr(IntFreq(i)), 16))
+                Next
+
+                ' Frequency bytes go least significant first, so "433.500" yields 05 00 00 50 33
+                ' 04 between header and footer.
+                StrChFreq = New Byte() {&H5, &H0, &H0, BtFreq(2), BtFreq(1), BtFreq(0)}
+
                 ' Every frame is header, command bytes, then footer; both arrays must be set
                 ' before any send.
                 sendList.InsertRange(0, header)
@@ -84,17 +83,17 @@ Partial Public Class FormMain
             Dim BtFreq(2) As Byte
             Dim i As Integer
 
-            IntFreq(0) = CInt(Mid(TextBoxChMemo3.Text, 1, 1))
-            IntFreq(1) = CInt(Mid(TextBoxChMemo3.Text, 2, 2))
-            IntFreq(2) = CInt(Mid(TextBoxChMemo3.Text, 5, 2))
-
-            For i = 0 To 2
-                BtFreq(i) = CByte(Convert.ToInt32(CStr(IntFreq(i)), 16))
-            Next
-
-            StrChFreq = New Byte() {&H5, &H0, &H0, BtFreq(2), BtFreq(1), BtFreq(0)}
-
             Try
+                IntFreq(0) = CInt(Mid(TextBoxChMemo3.Text, 1, 1))
+                IntFreq(1) = CInt(Mid(TextBoxChMemo3.Text, 2, 2))
+                IntFreq(2) = CInt(Mid(TextBoxChMemo3.Text, 5, 2))
+
+                For i = 0 To 2
+                    BtFreq(i) = CByte(Convert.ToInt32(CStr(IntFreq(i)), 16))
+                Next
+
+                StrChFreq = New Byte() {&H5, &H0, &H0, BtFreq(2), BtFreq(1), BtFreq(0)}
+
                 sendList.InsertRange(0, header)
                 sendList.AddRange(StrChFreq)
                 sendList.AddRange(footer)
@@ -121,17 +120,17 @@ Partial Public Class FormMain
             Dim BtFreq(2) As Byte
             Dim i As Integer
 
-            IntFreq(0) = CInt(Mid(TextBoxChMemo4.Text, 1, 1))
-            IntFreq(1) = CInt(Mid(TextBoxChMemo4.Text, 2, 2))
-            IntFreq(2) = CInt(Mid(TextBoxChMemo4.Text, 5, 2))
-
-            For i = 0 To 2
-                BtFreq(i) = CByte(Convert.ToInt32(CStr(IntFreq(i)), 16))
-            Next
-
-            StrChFreq = New Byte() {&H5, &H0, &H0, BtFreq(2), BtFreq(1), BtFreq(0)}
-
             Try
+                IntFreq(0) = CInt(Mid(TextBoxChMemo4.Text, 1, 1))
+                IntFreq(1) = CInt(Mid(TextBoxChMemo4.Text, 2, 2))
+                IntFreq(2) = CInt(Mid(TextBoxChMemo4.Text, 5, 2))
+
+                For i = 0 To 2
+                    BtFreq(i) = CByte(Convert.ToInt32(CStr(IntFreq(i)), 16))
+                Next
+
+                StrChFreq = New Byte() {&H5, &H0, &H0, BtFreq(2), BtFreq(1), BtFreq(0)}
+
                 sendList.InsertRange(0, header)
                 sendList.AddRange(StrChFreq)
                 sendList.AddRange(footer)
@@ -220,9 +219,8 @@ Partial Public Class FormMain
                 SerialPort1.Write(listDe.ToArray, 0, listDe.Count)
 
             Catch ex As Exception
-                ' Only the Japanese-localized closed-port message matches; under another UI
-                ' culture this falls through to MsgBox.
-                If ex.Message = "ポートは閉じられています。" Then
+                ' A closed port ends the program; any other error falls through to MsgBox.
+                If Not SerialPort1.IsOpen Then
                     TimerGetSignal.Enabled = False
                     EndTask()
                 Else

@@ -303,8 +303,8 @@ Partial Public Class FormMain
             End Try
 
             ' In DR mode only, the frequency box follows the repeater frequency shown in the
-            ' label.
-            If RadioButtonModeDr.Checked = True And NumericUpDownFreq.Value <> Decimal.Parse(LabelDvRepeaterFreq.Text) Then
+            ' label; in other modes the label, which may be empty, is not read.
+            If RadioButtonModeDr.Checked = True AndAlso NumericUpDownFreq.Value <> Decimal.Parse(LabelDvRepeaterFreq.Text) Then
                 NumericUpDownFreq.Value = Decimal.Parse(LabelDvRepeaterFreq.Text)
             End If
 
@@ -405,10 +405,8 @@ Partial Public Class FormMain
                 IntArraySentCiv = list_send.Count
 
             Catch ex As Exception
-                ' Tests for a closed port by comparing the exception text with the Japanese
-                ' closed-port message. It matches only when the framework reports errors in that
-                ' language.
-                If ex.Message = "ポートは閉じられています。" Then
+                ' A closed port ends the program; any other error goes to the message box.
+                If Not SerialPort1.IsOpen Then
                     TimerGetSignal.Enabled = False
                     EndTask()
                 Else
@@ -484,9 +482,8 @@ Partial Public Class FormMain
         If ComboBoxDvTxMessage.Text <> "" Then
 
             For i As Integer = 0 To count - 1 Step 1
-                ' Duplicates are checked against the text as typed. The item stored is its
-                ' half-width katakana form.
-                If ComboBoxDvTxMessage.Text = ComboBoxDvTxMessage.Items.Item(i) Then existFlag = True
+                ' Duplicates are checked in the half-width katakana form that is stored.
+                If StrConv(StrConv(ComboBoxDvTxMessage.Text, VbStrConv.Katakana), VbStrConv.Narrow) = ComboBoxDvTxMessage.Items.Item(i) Then existFlag = True
             Next i
 
             If existFlag = False Then

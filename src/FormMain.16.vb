@@ -115,9 +115,8 @@ Partial Public Class FormMain
             Catch ex As Exception
                 Dim strEx As String = ex.Message
 
-                ' This compares against the localized exception text. Under any other UI language
-                ' a closed port falls through to MsgBox instead of shutting down.
-                If strEx = "ポートは閉じられています。" Then
+                ' A closed port shuts the program down; any other error goes to MsgBox.
+                If Not SerialPort1.IsOpen Then
                     TimerGetSignal.Enabled = False
                     EndTask()
                 Else
@@ -238,7 +237,7 @@ Partial Public Class FormMain
             Catch ex As Exception
                 Dim strEx As String = ex.Message
 
-                If strEx = "ポートは閉じられています。" Then
+                If Not SerialPort1.IsOpen Then
 
                     TimerGetSignal.Enabled = False
                     EndTask()
@@ -266,7 +265,7 @@ Partial Public Class FormMain
             Catch ex As Exception
                 Dim strEx As String = ex.Message
 
-                If strEx = "ポートは閉じられています。" Then
+                If Not SerialPort1.IsOpen Then
 
                     TimerGetSignal.Enabled = False
                     EndTask()
@@ -298,7 +297,7 @@ Partial Public Class FormMain
             Catch ex As Exception
                 Dim strEx As String = ex.Message
 
-                If strEx = "ポートは閉じられています。" Then
+                If Not SerialPort1.IsOpen Then
 
                     TimerGetSignal.Enabled = False
                     EndTask()
@@ -427,7 +426,7 @@ Partial Public Class FormMain
             Catch ex As Exception
                 Dim strEx As String = ex.Message
 
-                If strEx = "ポートは閉じられています。" Then
+                If Not SerialPort1.IsOpen Then
 
                     TimerGetSignal.Enabled = False
                     EndTask()
@@ -456,7 +455,7 @@ Partial Public Class FormMain
             Catch ex As Exception
                 Dim strEx As String = ex.Message
 
-                If strEx = "ポートは閉じられています。" Then
+                If Not SerialPort1.IsOpen Then
 
                     TimerGetSignal.Enabled = False
                     EndTask()
@@ -488,7 +487,7 @@ Partial Public Class FormMain
             Catch ex As Exception
                 Dim strEx As String = ex.Message
 
-                If strEx = "ポートは閉じられています。" Then
+                If Not SerialPort1.IsOpen Then
 
                     TimerGetSignal.Enabled = False
                     EndTask()

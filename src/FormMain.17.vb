@@ -351,9 +351,10 @@ Public Class TreeNodeEx
 End Class
 Module Module_Delay
     ''' <summary>
-    ''' The tick count is in milliseconds, and Waiting_Time uses the same unit.
+    ''' The tick count is in milliseconds, and Waiting_Time uses the same unit. The native
+    ''' function returns a 32-bit DWORD.
     ''' </summary>
-    Declare Function GetTickCount Lib "kernel32" () As Long
+    Declare Function GetTickCount Lib "kernel32" () As UInteger
     Public Sub Delay(ByVal Waiting_Time As Long)
         Dim Start_Time As Long
         Dim Current_Time As Long

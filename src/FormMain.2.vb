@@ -47,7 +47,9 @@ Partial Public Class FormMain
     Friend WithEvents StationWatcherSToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 
 #Region "vars,const"
-
+    ' Fields keep the threading timers of Run alive; locals could be collected.
+    Private timer1 As Timer
+    Private timer3 As Timer
 #End Region
 
     ''' <summary>
@@ -84,18 +86,22 @@ Partial Public Class FormMain
 
     Sub Run()
         ' Threading timers with due time 0 fire at once and then every 1000 ms on thread-pool
-        ' threads, not the UI thread.
-        Dim timer1 As Timer = New Timer(New TimerCallback(AddressOf MyTimerTask), Nothing, 0, 1000)
-        Dim timer3 As Timer = New Timer(New TimerCallback(AddressOf MyTimerGetVolume), Nothing, 0, 1000)
+        ' threads, not the UI thread; MyTimerTask passes itself on to the UI thread.
+        timer1 = New Timer(New TimerCallback(AddressOf MyTimerTask), Nothing, 0, 1000)
+        timer3 = New Timer(New TimerCallback(AddressOf MyTimerGetVolume), Nothing, 0, 1000)
     End Sub
 
     Sub MyTimerTask(ByVal o As Object)
+        If InvokeRequired Then
+            BeginInvoke(New TimerCallback(AddressOf MyTimerTask), o)
+            Exit Sub
+        End If
 
         If SerialPort1.IsOpen = False Then
             Dim strPortNames As String()
             strPortNames = SerialPort.GetPortNames
-            ComboBoxCom.Items.Clear()
             SerialPort1.PortName = ComboBoxCom.SelectedItem.ToString
+            ComboBoxCom.Items.Clear()
             Dim strBaudrate As String = ComboBoxBaudrate.SelectedItem
             ' The string converts implicitly to an integer, so non-numeric text throws here.
             SerialPort1.BaudRate = strBaudrate
@@ -121,8 +127,7 @@ Partial Public Class FormMain
             Next i
 
             If blFirstTimeOpenPort And IntTaskPass = 0 Then
-                Dim F As New FormMain
-                F.Run()
+                Run()
             ElseIf BlTaskPassed And IntTaskPass > 0 Then
                 ' IntTaskPass picks the next query: 1 squelch, 2 mode, 3 RF power. Clearing
                 ' BlTaskPassed starts each query only once until the flag is set again.
@@ -147,12 +152,12 @@ Partial Public Class FormMain
         If Not blGetControlTask Then
             blGetControlTask = True
         Else
-            If blGetControlTask And IntTaskPass = 0 Then
+            ' Only an open port, whose header MyTimerTask or Connect has built, is written to.
+            If blGetControlTask And IntTaskPass = 0 And SerialPort1.IsOpen Then
                 Dim body As New List(Of Byte)
                 Dim b As Byte() = {OPTION_DVREPEATERDUP, &H1}
                 Try
-                    ' The frame is header, then command bytes, then footer, and relies on the
-                    ' header being filled in MyTimerTask.
+                    ' The frame is header, then command bytes, then footer.
                     body.InsertRange(0, header)
                     body.AddRange(b)
                     body.AddRange(footer)

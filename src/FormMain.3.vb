@@ -454,36 +454,36 @@ Partial Public Class FormMain
             Select Case intFirstPage
                 Case 1
                     StrOptionDvText1 = strBufSecond(intFirstPage)
-                    ' Each entry is inserted at the top, so the list shows the file in reverse
-                    ' order: DVTEXT1, 2 and 3 give the items 3, 2, 1.
-                    ComboBoxDvTxMessage.Items.Insert(0, StrOptionDvText1)
+                    ' Each entry is added at the end, so the list keeps the order it was saved in:
+                    ' DVTEXT1, 2 and 3 give the items 1, 2, 3.
+                    ComboBoxDvTxMessage.Items.Add(StrOptionDvText1)
                 Case 2
                     StrOptionDvText2 = strBufSecond(intFirstPage)
-                    ComboBoxDvTxMessage.Items.Insert(0, StrOptionDvText2)
+                    ComboBoxDvTxMessage.Items.Add(StrOptionDvText2)
                 Case 3
                     StrOptionDvText3 = strBufSecond(intFirstPage)
-                    ComboBoxDvTxMessage.Items.Insert(0, StrOptionDvText3)
+                    ComboBoxDvTxMessage.Items.Add(StrOptionDvText3)
                 Case 4
                     StrOptionDvText4 = strBufSecond(intFirstPage)
-                    ComboBoxDvTxMessage.Items.Insert(0, StrOptionDvText4)
+                    ComboBoxDvTxMessage.Items.Add(StrOptionDvText4)
                 Case 5
                     StrOptionDvText5 = strBufSecond(intFirstPage)
-                    ComboBoxDvTxMessage.Items.Insert(0, StrOptionDvText5)
+                    ComboBoxDvTxMessage.Items.Add(StrOptionDvText5)
                 Case 6
                     StrOptionDvText6 = strBufSecond(intFirstPage)
-                    ComboBoxDvTxMessage.Items.Insert(0, StrOptionDvText6)
+                    ComboBoxDvTxMessage.Items.Add(StrOptionDvText6)
                 Case 7
                     StrOptionDvText7 = strBufSecond(intFirstPage)
-                    ComboBoxDvTxMessage.Items.Insert(0, StrOptionDvText7)
+                    ComboBoxDvTxMessage.Items.Add(StrOptionDvText7)
                 Case 8
                     StrOptionDvText8 = strBufSecond(intFirstPage)
-                    ComboBoxDvTxMessage.Items.Insert(0, StrOptionDvText8)
+                    ComboBoxDvTxMessage.Items.Add(StrOptionDvText8)
                 Case 9
                     StrOptionDvText9 = strBufSecond(intFirstPage)
-                    ComboBoxDvTxMessage.Items.Insert(0, StrOptionDvText9)
+                    ComboBoxDvTxMessage.Items.Add(StrOptionDvText9)
                 Case 10
                     StrOptionDvText10 = strBufSecond(intFirstPage)
-                    ComboBoxDvTxMessage.Items.Insert(0, StrOptionDvText10)
+                    ComboBoxDvTxMessage.Items.Add(StrOptionDvText10)
             End Select
             intFirstPage += 1
             If intFirstPage = OPTION_DVMYCALLMEMO Then Exit For

@@ -45,6 +45,41 @@ Public Module Child
                         run.Form.RadioButtonModeDv.Checked, run.Form.RadioButtonRfLow2.Checked)) &
                         "|volume asked " & Split(run.RadioLog.ToString(), "<- FE FE 86 E0 14 01 FD").Length - 1)
                 End Using
+            Case "connect-errors"
+                ' A missing baud rate, then a bad address: each is told and leaves the port closed
+                ' and Connect ready. Then a connect with R1 set and a memo that is not a number.
+                Using run As New ProgramRun(echo:=False, mainOptions:=Function(port) ProgramRun.MainOptions(port, "0"))
+                    Dim tryConnect = Function(setUp As Action) As String
+                                         run.UI(setUp)
+                                         run.UIBegin(Sub() run.Form.ButtonConnect.PerformClick())
+                                         run.CloseMessageBox()
+                                         Return run.UI(Function() run.Form.SerialPort1.IsOpen & "/" & run.Form.ButtonConnect.Enabled)
+                                     End Function
+                    Console.WriteLine(tryConnect(Sub() run.Form.ComboBoxBaudrate.SelectedIndex = -1) & "|" &
+                        tryConnect(Sub()
+                                       run.Form.ComboBoxBaudrate.SelectedItem = "19200"
+                                       run.Form.TextBoxCivadress.Text = "XYZ"
+                                   End Sub))
+                    run.UI(Sub()
+                               run.Form.TextBoxCivadress.Text = "86"
+                               run.Form.TextBoxDvAccessR1.Text = "JP1YAA A"
+                               run.Form.TextBoxChMemo1.Text = "abc"
+                           End Sub)
+                    run.Connect()
+                End Using
+            Case "port-closed"
+                ' The port goes away under a running poll: the program saves its options and ends.
+                Dim run As New ProgramRun(echo:=False, mainOptions:=Function(port) ProgramRun.MainOptions(port, "0"))
+                run.Connect()
+                File.WriteAllText(Application.StartupPath & ProgramRun.OptionFiles(0), "")
+                Console.WriteLine("closed")
+                run.UI(Sub()
+                           run.Form.SerialPort1.Close()
+                           run.Form.TimerGetDvMyCall.Enabled = True
+                       End Sub)
+                Thread.Sleep(10000)
+                Console.WriteLine("still running")
+                Environment.Exit(0)
         End Select
         Return 0
     End Function

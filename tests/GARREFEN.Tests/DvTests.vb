@@ -166,6 +166,25 @@ Public Class DvTests
     End Sub
 
     <Fact>
+    Public Sub DvSettingsInDvModeReachTheOffsetWithNoRepeaterFrequency()
+        P.UI(Sub()
+                 P.Form.RadioButtonModeDv.Checked = True
+                 P.Form.TextBoxDvAccessR1.Text = "JP1YAA A"
+                 P.Form.ComboBoxDvTxMessage.Text = "HI DV"
+                 P.Form.ButtonDvTxMessageAdd.PerformClick()
+                 P.Form.ComboBoxDvTxMessage.SelectedIndex = 0
+             End Sub)
+        Try
+            P.Radio.OffsetHz = 0
+            P.UI(Sub() P.Form.ButtonDoDvSetting.PerformClick())
+            P.WaitFor(Function() P.Radio.TxMessageText.StartsWith("HI DV") AndAlso P.Radio.OffsetHz = 5000000, "the message and the offset")
+        Finally
+            P.UI(Sub() P.Form.ComboBoxDvTxMessage.Items.Clear())
+            LeaveDr()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TxMessagesAreAddedDeletedAndPickedAtRandom()
         EnterDr()
         Try

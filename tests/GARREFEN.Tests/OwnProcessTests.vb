@@ -29,4 +29,18 @@ Public Class OwnProcessTests
         ' query (volume) with NG; while loading, the program asks again.
         Assert.Equal("145.28|128|100|True|True|volume asked 2", RunChild("connect-plus"))
     End Sub
+
+    <Fact>
+    Public Sub ConnectTellsAMissingBaudRateOrABadAddressAndLoadsPastABadMemo()
+        ' The loading at the end, with R1 set and memo 1 "abc", would time out with no output line.
+        Assert.Equal("False/True|False/True", RunChild("connect-errors"))
+    End Sub
+
+    <Fact>
+    Public Sub ClosedPortEndsTheProgramWithItsOptionsSaved()
+        Dim options As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & ProgramRun.OptionFiles(0)
+        ' A program that goes on past its closed port prints "still running" 10 s later.
+        Assert.Equal("closed", RunChild("port-closed"))
+        Assert.Contains("COMPORT=/dev/ttyUSB", File.ReadAllText(options))
+    End Sub
 End Class

@@ -96,6 +96,13 @@ Public Class ProgramRun
         Return UI(Function() Application.OpenForms.OfType(Of T)().First(Function(f) f.Visible))
     End Function
 
+    ''' <summary>Waits for a message box (under Mono a form of its own) and closes it.</summary>
+    Public Sub CloseMessageBox()
+        Dim isBox As Func(Of Form, Boolean) = Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible
+        WaitFor(Function() Application.OpenForms.OfType(Of Form)().Any(isBox), "a message box")
+        UI(Sub() Application.OpenForms.OfType(Of Form)().First(isBox).Close())
+    End Sub
+
     ''' <summary>Waits until the condition holds (tested on the UI thread); fails after the time.</summary>
     Public Sub WaitFor(condition As Func(Of Boolean), what As String, Optional seconds As Integer = 20,
                        Optional onUi As Boolean = True)

@@ -25,6 +25,10 @@ Public Class WindowTests
                 P.WaitFor(Function() P.Radio.FrequencyHz = CLng(Decimal.Parse(memos(ch)) * 1000000), "memory " & (ch + 1))
                 Assert.Equal(Decimal.Parse(memos(ch)), P.UI(Function() P.Form.NumericUpDownFreq.Value))
             Next
+            ' A memo that is not a frequency is told in a message box.
+            P.UI(Sub() boxes(0).Text = "abc")
+            P.UIBegin(Sub() buttons(0).Checked = True)
+            P.CloseMessageBox()
         Finally
             P.UI(Sub()
                      P.Form.CheckBoxChMemo.Checked = False
