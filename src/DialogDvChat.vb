@@ -138,36 +138,36 @@ Public Class DialogDvChat
             Select Case num
                 Case 1
                     StrOptionDvChatText1 = StrName(num)
-                    ' Each entry is inserted at index 0, so the list shows the file lines in
-                    ' reverse order. For example, lines A, B, C appear as C, B, A.
-                    ComboBoxMsgSelector.Items.Insert(0, StrOptionDvChatText1)
+                    ' Each entry is added at the end, so the list shows the file lines in the
+                    ' order they were saved.
+                    ComboBoxMsgSelector.Items.Add(StrOptionDvChatText1)
                 Case 2
                     StrOptionDvChatText2 = StrName(num)
-                    ComboBoxMsgSelector.Items.Insert(0, StrOptionDvChatText2)
+                    ComboBoxMsgSelector.Items.Add(StrOptionDvChatText2)
                 Case 3
                     StrOptionDvChatText3 = StrName(num)
-                    ComboBoxMsgSelector.Items.Insert(0, StrOptionDvChatText3)
+                    ComboBoxMsgSelector.Items.Add(StrOptionDvChatText3)
                 Case 4
                     StrOptionDvChatText4 = StrName(num)
-                    ComboBoxMsgSelector.Items.Insert(0, StrOptionDvChatText4)
+                    ComboBoxMsgSelector.Items.Add(StrOptionDvChatText4)
                 Case 5
                     StrOptionDvChatText5 = StrName(num)
-                    ComboBoxMsgSelector.Items.Insert(0, StrOptionDvChatText5)
+                    ComboBoxMsgSelector.Items.Add(StrOptionDvChatText5)
                 Case 6
                     StrOptionDvChatText6 = StrName(num)
-                    ComboBoxMsgSelector.Items.Insert(0, StrOptionDvChatText6)
+                    ComboBoxMsgSelector.Items.Add(StrOptionDvChatText6)
                 Case 7
                     StrOptionDvChatText7 = StrName(num)
-                    ComboBoxMsgSelector.Items.Insert(0, StrOptionDvChatText7)
+                    ComboBoxMsgSelector.Items.Add(StrOptionDvChatText7)
                 Case 8
                     StrOptionDvChatText8 = StrName(num)
-                    ComboBoxMsgSelector.Items.Insert(0, StrOptionDvChatText8)
+                    ComboBoxMsgSelector.Items.Add(StrOptionDvChatText8)
                 Case 9
                     StrOptionDvChatText9 = StrName(num)
-                    ComboBoxMsgSelector.Items.Insert(0, StrOptionDvChatText9)
+                    ComboBoxMsgSelector.Items.Add(StrOptionDvChatText9)
                 Case 10
                     StrOptionDvChatText10 = StrName(num)
-                    ComboBoxMsgSelector.Items.Insert(0, StrOptionDvChatText10)
+                    ComboBoxMsgSelector.Items.Add(StrOptionDvChatText10)
             End Select
             num = num + 1
             If num = 11 Then
@@ -232,18 +232,17 @@ Public Class DialogDvChat
         ' least one byte.
         str_space = str_space + " "
         Dim str_text_byte_code As String = TextBoxSendChat.Text + str_space
-        ' Encoding.Default uses the system ANSI code page, so the bytes depend on the machine's
-        ' locale.
-        Dim byte_text_check() As Byte = System.Text.Encoding.Default.GetBytes(str_text_byte_code)
+        ' Code page 932, as for lengthbuf, whatever the machine's locale: half-width katakana are
+        ' one byte each, e.g. BD for ｽ and BE for ｾ.
+        Dim byte_text_check() As Byte = Encoding.GetEncoding(932).GetBytes(str_text_byte_code)
 
         'Carrage Return and minus value check
         For i = 0 To byte_text_check.Count - 1
-            ' Bytes EF, BD and BE are dropped. space_num counts them so the kept bytes stay
-            ' packed. For example, 41 BD 42 20 becomes 41 42 20.
-            If (byte_text_check(0) = &HEF Or byte_text_check(i) = &HBD Or byte_text_check(i) = &HBE) And i = 0 Then
+            ' Byte EF is dropped. space_num counts it so the kept bytes stay packed.
+            If byte_text_check(0) = &HEF And i = 0 Then
                 space_num = space_num + 1
                 Continue For
-            ElseIf byte_text_check(i) = &HEF Or byte_text_check(i) = &HBD Or byte_text_check(i) = &HBE Then
+            ElseIf byte_text_check(i) = &HEF Then
                 space_num = space_num + 1
                 Continue For
             End If
