@@ -15,10 +15,10 @@ Public Class DialogDvStationWatcher
     Dim strWatchMyCall(OPTION_DVWATCHERCALL5_2 - 1) As String
     Dim BlWatchMyCall(OPTION_DVWATCHERCALL5_2 - 1) As Boolean
     ''' <summary>
-    ''' Holds -1 when no hit is pending; any other value is used by TimerBlink_Tick as the grid row
-    ''' whose HIT! cell flashes.
+    ''' Holds -1 when no hit is pending, as every slot does at first; any other value is used by
+    ''' TimerBlink_Tick as the grid row whose HIT! cell flashes.
     ''' </summary>
-    Dim intWatchMyCallHit(OPTION_DVWATCHERCALL5_2 - 1) As Integer
+    Dim intWatchMyCallHit() As Integer = {-1, -1, -1, -1, -1, -1, -1, -1, -1, -1}
     Private Const STATION_WATCHER_ARRAY As Integer = 9
     Dim dtWatchDateTimeStart(OPTION_DVWATCHERCALL5_2 - 1) As DateTime
 
@@ -640,10 +640,11 @@ Public Class DialogDvStationWatcher
                 End If
             Next
 
-            ' Example: calls in slots 0 to 3 and row 1 deleted. Slots 2 to 9 move down into 1 to
-            ' 8, and slot 8 is cleared, matching the grid rows that move up below.
-            If e.RowIndex < intEndRow And intEndRow < STATION_WATCHER_ARRAY Then
-                For intIndex = e.RowIndex To intEndRow
+            ' Example: calls in slots 0 to 3 and row 1 deleted. Slots 2 to 8 move down into 1 to
+            ' 7, and slot 8 is cleared, matching the grid rows that move up below. With all ten
+            ' filled, intEndRow is 9: slots 2 to 9 move down and slot 9 is cleared.
+            If e.RowIndex < intEndRow Then
+                For intIndex = e.RowIndex To intEndRow - 1
                     BlWatchMyCall(intIndex) = BlWatchMyCall(intIndex + 1)
                     strWatchMyCall(intIndex) = strWatchMyCall(intIndex + 1)
                     strWatchUrCall(intIndex) = strWatchUrCall(intIndex + 1)

@@ -32,4 +32,32 @@ Public Class DialogTests
             P.WaitFor(Function() P.Radio.Mode.SequenceEqual({5, 1}), "FM on the radio")
         End Try
     End Sub
+
+    <Fact>
+    Public Sub DeletedWatcherCallLeavesTheOthersInOrder()
+        ' Shown as the handler of its menu item shows it (the View menu that holds the item starts disabled).
+        P.UI(Sub() GARREFEN.My.MyProject.Forms.DialogDvStationWatcher.Show())
+        Dim watcher As DialogDvStationWatcher = P.OpenWindow(Of DialogDvStationWatcher)()
+        Try
+            P.UI(Sub()
+                     watcher.ButtonClearAllStations.PerformClick()
+                     For i As Integer = 0 To 9
+                         watcher.TextBoxDvStationWatcher.Text = "JA1AA" & i
+                         watcher.ButtonAddDvStationMonitor.PerformClick()
+                     Next
+                     ' The Delete button of the first row.
+                     ProgramRun.Raise(watcher.DataGridViewDvStationWatcher, "OnCellClick", New DataGridViewCellEventArgs(0, 0))
+                     watcher.Close_Button.PerformClick()
+                 End Sub)
+            ' Close saves the slots in order, a call line and an on/off line each.
+            Dim calls = File.ReadAllLines(Application.StartupPath & "\dvwatchercall.ini").
+                Where(Function(l) Not l.StartsWith("DVWATCHERCALLON")).Select(Function(l) l.Substring(l.IndexOf("="c) + 1))
+            Assert.Equal("JA1AA1|JA1AA2|JA1AA3|JA1AA4|JA1AA5|JA1AA6|JA1AA7|JA1AA8|JA1AA9|", String.Join("|", calls))
+        Finally
+            P.UI(Sub()
+                     watcher.ButtonClearAllStations.PerformClick()
+                     watcher.Close_Button.PerformClick()
+                 End Sub)
+        End Try
+    End Sub
 End Class
