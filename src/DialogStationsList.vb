@@ -87,18 +87,20 @@ Public Class DialogStationsList
             For L_outer As Integer = 0 To dataintMax - 1
                 LineWork = New List(Of String)
                 For L_inner As Integer = 0 To DataGridViewStationsList.Columns.Count - 1
-                    ' Empty cells are dropped rather than written as blank fields, so later values
-                    ' shift left: a row with no station and memo "x" is saved as "x" and reloads
-                    ' with "x" as the station.
+                    ' Empty cells are written as blank fields, so a row with no station and memo
+                    ' "x" reloads with "x" as the memo. Values are quoted, inner quotes doubled, so
+                    ' the parser in Load keeps a comma inside a memo in its field.
                     If DataGridViewStationsList.Item(L_inner, L_outer).Value <> Nothing Then
-                        LineWork.Add(DataGridViewStationsList.Item(L_inner, L_outer).Value.ToString())
+                        LineWork.Add("""" & DataGridViewStationsList.Item(L_inner, L_outer).Value.ToString().Replace("""", """""") & """")
+                    Else
+                        LineWork.Add("")
                     End If
                 Next
 
                 line = LineWork.ToArray
-                ' Values are joined unquoted, so a comma inside a memo is read back as a field
-                ' separator on load.
-                sCSV = String.Join(",", line)
+                ' Trailing blank fields are left off, so an empty row is saved as an empty line,
+                ' which Load skips.
+                sCSV = String.Join(",", line).TrimEnd(","c)
                 sw.WriteLine(sCSV)
             Next
         End Using

@@ -213,4 +213,29 @@ Public Class DvTests
             LeaveDr()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub StationMemoWithACommaIsKeptWhole()
+        File.WriteAllText(Application.StartupPath & "\StationsList.csv", "JA2QRP,Friend" & vbCrLf)
+        EnterDr()
+        Try
+            P.UIBegin(Sub() P.Form.ButtonDvNodeList.PerformClick())
+            Dim list As DialogStationsList = P.OpenWindow(Of DialogStationsList)()
+            ' Closing the list saves it; opening it again reads it back.
+            P.UI(Sub()
+                     list.DataGridViewStationsList.Rows(0).Cells(1).Value = "Tokyo, Japan"
+                     list.Cancel_Button.PerformClick()
+                 End Sub)
+            P.WaitFor(Function() Not list.Modal, "the list to close")
+            P.UIBegin(Sub() P.Form.ButtonDvNodeList.PerformClick())
+            list = P.OpenWindow(Of DialogStationsList)()
+            P.UI(Sub()
+                     list.DataGridViewStationsList.CurrentCell = list.DataGridViewStationsList.Rows(0).Cells(0)
+                     list.OK_Button.PerformClick()
+                 End Sub)
+            Assert.Equal("JA2QRP|Tokyo, Japan", P.UI(Function() P.Form.TextBoxDvUrCall.Text & "|" & P.Form.LabelDvUrCallName.Text))
+        Finally
+            LeaveDr()
+        End Try
+    End Sub
 End Class
