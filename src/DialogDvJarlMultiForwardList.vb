@@ -68,11 +68,12 @@ Public Class DialogDvJarlMultiForwardList
                         strTransmit = Mid$(Trim(strTmp), 20, (intEnd - 20))
                         strTmp = Mid$(Trim(strTmp), (intEnd + 5))
                         intStart = InStr(Trim(strTmp), "<TD align=center>")
-                        ' Without a seventh cell, strConnect keeps the previous row's value, or
-                        ' Nothing before any row has one.
+                        ' Without a seventh cell, strConnect is empty for this row.
                         If (intStart > 0) Then
                             intEnd = InStr(Trim(strTmp), "</TD>")
                             strConnect = Mid$(Trim(strTmp), 20, (intEnd - 20))
+                        Else
+                            strConnect = vbNullString
                         End If
                         If (strRptNum <> vbNullString) Then
                             dgvcCell = New DataGridViewTextBoxCell
