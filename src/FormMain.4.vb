@@ -235,22 +235,21 @@ Partial Public Class FormMain
                             End If
                             Select Case ComboBoxSelectRig.Text
                                 Case RIG_ID51P1P2 'ID-51plus2
-                                    ' Built from the most significant byte down. Bytes 9, 8 and 7
-                                    ' equal to &H04, &H39 and &H50 give "4", then "439", then
-                                    ' "439.50".
+                                    ' Built from the most significant byte down, two digits a
+                                    ' byte. Bytes 9, 8 and 7 equal to &H04, &H05 and &H50 give
+                                    ' "04", then "0405", then "0405.50", which parses as 405.5.
                                     For i As Integer = 9 To 7 Step -1
                                         Select Case i
                                             Case 7
-                                                ' Only the two digits after the point are padded, so
-                                                ' 5 gives ".05". The whole-number bytes are added
-                                                ' without padding.
+                                                ' The two digits after the point are padded too, so
+                                                ' 5 gives ".05".
                                                 If intDummy(i) < 10 Then
                                                     strDummy &= ("." & ("0" & intDummy(i)))
                                                 Else
                                                     strDummy &= ("." & intDummy(i))
                                                 End If
                                             Case 9, 8
-                                                strDummy &= intDummy(i)
+                                                strDummy &= intDummy(i).ToString("00")
                                         End Select
                                     Next
                                 Case RIG_ID51 'ID-51
@@ -263,7 +262,7 @@ Partial Public Class FormMain
                                                     strDummy &= ("." & intDummy(i))
                                                 End If
                                             Case OPTION_DVURCALLNAME, OPTION_DVURCALL
-                                                strDummy &= (intDummy(i))
+                                                strDummy &= intDummy(i).ToString("00")
                                         End Select
                                     Next
                             End Select
@@ -743,7 +742,7 @@ lblJumpSearch253End:
                                                     strDummy &= ("." & intDummy(i))
                                                 End If
                                             Case 9, 8
-                                                strDummy &= intDummy(i)
+                                                strDummy &= intDummy(i).ToString("00")
                                         End Select
                                     Next
                                 Case RIG_ID51 'ID-51
@@ -756,7 +755,7 @@ lblJumpSearch253End:
                                                     strDummy &= ("." & intDummy(i))
                                                 End If
                                             Case OPTION_DVURCALLNAME, OPTION_DVURCALL
-                                                strDummy &= intDummy(i)
+                                                strDummy &= intDummy(i).ToString("00")
                                         End Select
                                     Next
                             End Select

@@ -282,9 +282,8 @@ Partial Public Class FormMain
                             Select Case ComboBoxSelectRig.Text
                                 Case RIG_ID51P1P2
                                     ' The frequency text is built from byte 9, then byte 8, then a
-                                    ' point and byte 7 padded to two digits. Example: bytes 7–9 =
-                                    ' 0x50, 0x25, 0x14 give "1425.50". Only the byte after the
-                                    ' point is padded.
+                                    ' point and byte 7, each padded to two digits. Example: bytes
+                                    ' 7–9 = 0x50, 0x05, 0x04 give "0405.50".
                                     For DatNum = 9 To 7 Step -1
                                         Select Case DatNum
                                             Case 7
@@ -294,7 +293,7 @@ Partial Public Class FormMain
                                                     strFreq = strFreq & "." & CStr(arrintCharValue(DatNum))
                                                 End If
                                             Case 8, 9
-                                                strFreq = strFreq & CStr(arrintCharValue(DatNum))
+                                                strFreq = strFreq & arrintCharValue(DatNum).ToString("00")
                                         End Select
                                     Next
                                 Case RIG_ID51
@@ -308,7 +307,7 @@ Partial Public Class FormMain
                                                     strFreq = strFreq & "." & CStr(arrintCharValue(DatNum))
                                                 End If
                                             Case OPTION_DVURCALL, OPTION_DVURCALLNAME
-                                                strFreq = strFreq & CStr(arrintCharValue(DatNum))
+                                                strFreq = strFreq & arrintCharValue(DatNum).ToString("00")
                                         End Select
                                     Next
 
@@ -911,7 +910,7 @@ Partial Public Class FormMain
                                                     strFreq = strFreq & "." & CStr(arrintCharValue(DatNum))
                                                 End If
                                             Case 8, 9
-                                                strFreq = strFreq & CStr(arrintCharValue(DatNum))
+                                                strFreq = strFreq & arrintCharValue(DatNum).ToString("00")
                                         End Select
                                     Next
                                 Case RIG_ID51
@@ -924,7 +923,7 @@ Partial Public Class FormMain
                                                     strFreq = strFreq & "." & CStr(arrintCharValue(DatNum))
                                                 End If
                                             Case OPTION_DVURCALL, OPTION_DVURCALLNAME
-                                                strFreq = strFreq & CStr(arrintCharValue(DatNum))
+                                                strFreq = strFreq & arrintCharValue(DatNum).ToString("00")
                                         End Select
                                     Next
                             End Select

@@ -240,9 +240,9 @@ Partial Public Class FormMain
                                 Case RIG_ID51P1P2
                                     ' The frequency is built from the highest byte down, with the
                                     ' point placed before byte 7. Example: bytes 7, 8, 9 = &H00,
-                                    ' &H50, &H45 give "45" & "50" & ".00" = "4550.00". A byte 7
-                                    ' value under 10 gets a leading zero after the point, so &H05
-                                    ' gives ".05". Bytes 8 and 9 are appended as they are.
+                                    ' &H05, &H04 give "4" & "05" & ".00" = "405.00". Byte 7 and
+                                    ' byte 8 values under 10 get a leading zero, so &H05 gives
+                                    ' ".05" after the point. Byte 9 is appended as it is.
                                     For P = 9 To 7 Step -1
                                         Select Case P
                                             Case 7
@@ -252,7 +252,7 @@ Partial Public Class FormMain
                                                     FREQString = FREQString + "." & Adr(P)
                                                 End If
                                             Case 8
-                                                FREQString = FREQString & Adr(P)
+                                                FREQString = FREQString & Adr(P).ToString("00")
                                             Case 9
                                                 FREQString = FREQString & Adr(P)
                                         End Select
@@ -267,7 +267,7 @@ Partial Public Class FormMain
                                                     FREQString = FREQString + "." & Adr(P)
                                                 End If
                                             Case OPTION_DVURCALL
-                                                FREQString = FREQString & Adr(P)
+                                                FREQString = FREQString & Adr(P).ToString("00")
                                             Case OPTION_DVURCALLNAME
                                                 FREQString = FREQString & Adr(P)
                                         End Select
@@ -753,7 +753,7 @@ Partial Public Class FormMain
                                                     FREQString = FREQString + "." & Adr(P)
                                                 End If
                                             Case 8
-                                                FREQString = FREQString & Adr(P)
+                                                FREQString = FREQString & Adr(P).ToString("00")
                                             Case 9
                                                 FREQString = FREQString & Adr(P)
                                         End Select
@@ -771,7 +771,7 @@ Partial Public Class FormMain
                                                     FREQString = FREQString + "." & Adr(P)
                                                 End If
                                             Case OPTION_DVURCALL
-                                                FREQString = FREQString & Adr(P)
+                                                FREQString = FREQString & Adr(P).ToString("00")
                                             Case OPTION_DVURCALLNAME
                                                 FREQString = FREQString & Adr(P)
                                         End Select

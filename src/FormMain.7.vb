@@ -197,8 +197,8 @@ Partial Public Class FormMain
 
         Select Case ComboBoxSelectRig.Text
             Case RIG_ID51P1P2
-                ' The loop counts down so the highest part comes first: data(9)=4, data(8)=39,
-                ' data(7)=5 give "439.05". Index 7 always gets two digits after the point.
+                ' The loop counts down so the highest part comes first: data(9)=4, data(8)=5,
+                ' data(7)=5 give "0405.05". Each index gets two digits.
                 For i = 9 To 7 Step -1
                     Select Case i
                         Case 7
@@ -208,7 +208,7 @@ Partial Public Class FormMain
                                 Freq &= "." & data(i)
                             End If
                         Case 9, 8
-                            Freq &= data(i)
+                            Freq &= data(i).ToString("00")
                     End Select
                 Next
 
@@ -224,7 +224,7 @@ Partial Public Class FormMain
                                 Freq &= "." & data(i)
                             End If
                         Case 15, 14
-                            Freq &= data(i)
+                            Freq &= data(i).ToString("00")
                     End Select
                 Next
 

@@ -33,7 +33,7 @@ Public Module Child
             Case "connect-plus"
                 ' Rig "ID-51 Plus1,2": the radio answers without echo.
                 Using run As New ProgramRun(echo:=False, mainOptions:=Function(port) ProgramRun.MainOptions(port, "0"))
-                    run.Radio.FrequencyHz = 145280000
+                    run.Radio.FrequencyHz = 405280000
                     run.Radio.Volume = 128
                     run.Radio.Squelch = 100
                     run.Radio.Mode = {&H17, 1}

@@ -25,8 +25,8 @@ Public Class OwnProcessTests
 
     <Fact>
     Public Sub PlusRigLoadsFromRepliesWithoutEchoAndAsksAgainAfterNg()
-        ' BCD: 145.28 MHz is 00 00 28 45 01, volume 128 is 01 28. The radio refuses the first
-        ' query (volume) with NG; while loading, the program asks again.
-        Assert.Equal("145.28|128|100|True|True|volume asked 2", RunChild("connect-plus"))
+        ' BCD: 405.28 MHz is 00 00 28 05 04 (the MHz byte below ten), volume 128 is 01 28. The
+        ' radio refuses the first query (volume) with NG; while loading, the program asks again.
+        Assert.Equal("405.28|128|100|True|True|volume asked 2", RunChild("connect-plus"))
     End Sub
 End Class
