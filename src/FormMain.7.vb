@@ -283,7 +283,7 @@ Partial Public Class FormMain
                     End If
 
                     If (Data > 0) And (IntPrevSignal <> Data) Then
-                        ProgressBarSignal.Value = Integer.Parse(Data1)
+                        ProgressBarSignal.Value = Data
                         IntPrevSignal = Data
                     ElseIf (Data = 0) And (IntPrevSignal <> 0) Then
                         IntPrevSignal = Data
@@ -327,7 +327,7 @@ Partial Public Class FormMain
                     End If
 
                     If (Data > 0) And (IntPrevSignal <> Data) Then
-                        ProgressBarSignal.Value = Integer.Parse(Data1)
+                        ProgressBarSignal.Value = Data
                         IntPrevSignal = Data
                     ElseIf (Data = 0) And (IntPrevSignal <> 0) Then
                         IntPrevSignal = Data
