@@ -361,9 +361,7 @@ Partial Public Class FormMain
                 Data = Convert.ToString(RxBufRig(6), 16)
                 LabelSignal.Text = "POWER"
                 ProgressBarSignal.ForeColor = Color.Red
-                If RxBufRig(7) = 0 Then
-                    ProgressBarSignal.Value = RxBufRig(7)
-                End If
+                ProgressBarSignal.Value = RxBufRig(7)
             Case RIG_ID51
                 ' The ID-51 power bytes are read at an offset held in IntSearch253_1 rather than
                 ' at fixed positions.
@@ -371,9 +369,7 @@ Partial Public Class FormMain
 
                 LabelSignal.Text = "POWER"
                 ProgressBarSignal.ForeColor = Color.Red
-                If RxBufRig(IntSearch253_1 + 7) = 0 Then
-                    ProgressBarSignal.Value = RxBufRig(IntSearch253_1 + 7)
-                End If
+                ProgressBarSignal.Value = RxBufRig(IntSearch253_1 + 7)
         End Select
 
         ' This lets the label, colour and bar changes paint before Delay holds the UI thread.
