@@ -182,9 +182,9 @@ LabelRcvDvRxData:
                 ' The option constants serve as byte offsets here: bytes 17 to 20 are the
                 ' four-byte caller memo.
                 For IntDvRxList = OPTION_DVACCESSCALLNAME To OPTION_DVREPEATERDUP
-                    ' The memo counts as blank when bytes 26 to 29 read 32, 0, 0, 0; otherwise
-                    ' bytes 17 to 20 are decoded.
-                    If BytRxBufRig1(26) = 32 And BytRxBufRig1(27) = 0 And BytRxBufRig1(28) = 0 And BytRxBufRig1(29) = 0 Then
+                    ' The memo counts as blank when bytes 17 to 20 read 32, 0, 0, 0; otherwise
+                    ' they are decoded.
+                    If BytRxBufRig1(17) = 32 And BytRxBufRig1(18) = 0 And BytRxBufRig1(19) = 0 And BytRxBufRig1(20) = 0 Then
                         strDtConverted = ""
                         Exit For
                     End If
@@ -517,7 +517,10 @@ LabelRcvDvRxData:
                         byteDataConvertedA03(IntCount) = Convert.ToInt16(CStr(BytRxBufRig1(intRepNum)), 10)
                         IntCount += 1
                     Next
-                    strDataConvertedA03 = System.Text.Encoding.ASCII.GetString(byteDataConvertedA03)
+                    ' IntCount stays 0 when the blank marker was found above.
+                    If IntCount > 0 Then
+                        strDataConvertedA03 = System.Text.Encoding.ASCII.GetString(byteDataConvertedA03)
+                    End If
                     StrDvRxCallerMemo = strDataConvertedA03
                     StrL2 = strDataConvertedA03
 
@@ -593,7 +596,9 @@ LabelRcvDvRxData:
                         byteDtConverted(IntCount) = Convert.ToInt16(CStr(BytRxBufRig1(intR)), 10)
                         IntCount += 1
                     Next
-                    strDtConverted = System.Text.Encoding.ASCII.GetString(byteDtConverted)
+                    If IntCount > 0 Then
+                        strDtConverted = System.Text.Encoding.ASCII.GetString(byteDtConverted)
+                    End If
                     StrDvRxCallerMemo = strDtConverted
 
 

@@ -115,6 +115,12 @@ Public Class RadioLinkTests
         P.WaitFor(Function() P.Form.ToolStripStatusLabel1.Text Like "*CALLER: JA1ABC*", "the caller in the status bar")
         P.WaitFor(Function() GARREFEN.My.MyProject.Forms.DialogDvRxList.DataGridViewDvRxList.Rows.Count > rows, "a row in the Rx list")
         sender.Join()
+        ' A blank memo, which the radio marks with a space and three zero bytes, stays empty in the
+        ' rows of the call data and of the message.
+        Dim grid As DataGridView = P.UI(Function() GARREFEN.My.MyProject.Forms.DialogDvRxList.DataGridViewDvRxList)
+        P.Radio.SendDvCall("JA1ABC", " " & New String(ChrW(0), 3), "CQCQCQ", "JP1YAA A", "JP1YAA G", "No memo", 1)
+        P.WaitFor(Function() CStr(grid.Rows(grid.Rows.Count - 1).Cells(4).Value) Like "No memo*", "the message row")
+        Assert.Equal("|", P.UI(Function() grid.Rows(grid.Rows.Count - 2).Cells(2).Value & "|" & grid.Rows(grid.Rows.Count - 1).Cells(2).Value))
     End Sub
 
     <Fact>
