@@ -281,7 +281,7 @@ LabelRcvDvRxData:
 
                 ' The map opens only with the APRS box checked. A caller that trims to empty is
                 ' kept out by the test below.
-                If ((StrDvCaller <> TextBoxDvAccessR1.Text) Or (StrDvCaller <> TextBoxDvGatewayR2.Text)) _
+                If ((StrDvCaller <> TextBoxDvAccessR1.Text) And (StrDvCaller <> TextBoxDvGatewayR2.Text)) _
                     And ((StrDvRxCaller2 <> " " Or StrDvRxCaller2 <> "") _
                     And CheckBoxAprsOnOff.CheckState = CheckState.Checked) Then
 
