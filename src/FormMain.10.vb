@@ -428,7 +428,7 @@ Partial Public Class FormMain
                 ' Integer.Parse throws on a non-decimal digit pair and overflows above 2147483647.
                 ' Either way the reply is dropped.
                 intFreq = Integer.Parse(strFreq)
-                NumericUpDownFreq.Value = intFreq.ToString("#,0") & "Hz"
+                NumericUpDownFreq.Value = intFreq / 1000000
             End If
 
         Catch ex As Exception
