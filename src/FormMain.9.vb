@@ -214,7 +214,7 @@ Partial Public Class FormMain
                 Next
                 ReDim tmpByte(tempByteAry.Length)
                 For j = 0 To tempByteAry.Length - 1
-                    tmpByte(j) = Convert.ToByte(CStr(tempByteAry(j)), 16)
+                    tmpByte(j) = Convert.ToByte(CStr(tempByteAry(j)), 10)
                 Next j
                 ' The raw copied bytes are decoded as UTF-8, not tmpByte.
                 GetStringArray = System.Text.Encoding.UTF8.GetString(tempByteAry)
@@ -229,7 +229,7 @@ Partial Public Class FormMain
                 Next m
                 ReDim tmpByte(tempByteAry.Length)
                 For k = 0 To tempByteAry.Length - 1
-                    tmpByte(k) = Convert.ToByte(CStr(tempByteAry(k)), 16)
+                    tmpByte(k) = Convert.ToByte(CStr(tempByteAry(k)), 10)
                 Next k
                 GetStringArray2 = System.Text.Encoding.UTF8.GetString(tempByteAry)
         End Select
