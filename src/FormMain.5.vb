@@ -622,7 +622,7 @@ Partial Public Class FormMain
 
                         End If
 
-                    ElseIf BytRxBufRig2(IntSearch253_1 + 0) = &HFE And BytRxBufRig2(IntSearch253_1 + 1) = &HFE And BytRxBufRig2(IntSearch253_1 + 2) = &HE0 And BytRxBufRig2(IntSearch253_1 + 3) = bytaddminus And BytRxBufRig2(IntSearch253_1 + 4) = &HFA And BytRxBufRig2(IntSearch253_1 + 5) = &HFD Then
+                    ElseIf BytRxBufRig2(IntSearch253_2 + 0) = &HFE And BytRxBufRig2(IntSearch253_2 + 1) = &HFE And BytRxBufRig2(IntSearch253_2 + 2) = &HE0 And BytRxBufRig2(IntSearch253_2 + 3) = bytaddminus And BytRxBufRig2(IntSearch253_2 + 4) = &HFA And BytRxBufRig2(IntSearch253_2 + 5) = &HFD Then
 
                         '何もしない
                     ElseIf BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H2 And BytRxBufRig2(6) = &H0 And BytRxBufRig2(7) = &H0 And BytRxBufRig2(9) = &HFE And BytRxBufRig2(10) = &HFE And BytRxBufRig2(OPTION_DVMYCALLMEMO) = &HE0 And BytRxBufRig2(OPTION_DVMYTEXT) = bytaddminus And BytRxBufRig2(OPTION_DVMYTEXTRANDOM) = &HFB And BytRxBufRig2(OPTION_DVURCALL) = &HFD Then
@@ -1141,7 +1141,7 @@ Partial Public Class FormMain
 
                         End If
 
-                    ElseIf BytRxBufRig2(IntSearch253_1 + 0) = &HFE And BytRxBufRig2(IntSearch253_1 + 1) = &HFE And BytRxBufRig2(IntSearch253_1 + 2) = &HE0 And BytRxBufRig2(IntSearch253_1 + 3) = bytaddminus And BytRxBufRig2(IntSearch253_1 + 4) = &HFA And BytRxBufRig2(IntSearch253_1 + 5) = &HFD Then
+                    ElseIf BytRxBufRig2(IntSearch253_2 + 0) = &HFE And BytRxBufRig2(IntSearch253_2 + 1) = &HFE And BytRxBufRig2(IntSearch253_2 + 2) = &HE0 And BytRxBufRig2(IntSearch253_2 + 3) = bytaddminus And BytRxBufRig2(IntSearch253_2 + 4) = &HFA And BytRxBufRig2(IntSearch253_2 + 5) = &HFD Then
 
                         '何もしない
                     ElseIf BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H2 And BytRxBufRig2(6) = &H0 And BytRxBufRig2(7) = &H0 And BytRxBufRig2(9) = &HFE And BytRxBufRig2(10) = &HFE And BytRxBufRig2(OPTION_DVMYCALLMEMO) = &HE0 And BytRxBufRig2(OPTION_DVMYTEXT) = bytaddminus And BytRxBufRig2(OPTION_DVMYTEXTRANDOM) = &HFB And BytRxBufRig2(OPTION_DVURCALL) = &HFD Then
@@ -1150,7 +1150,7 @@ Partial Public Class FormMain
                             TimerResetRxCall.Enabled = False
                             SerialPort1.Close()
 
-                            System.Array.Clear(BytRxBufRig2, 0, BytRxBufRig2.Length)
+                            System.Array.Clear(BytRxBufRig1, 0, BytRxBufRig1.Length)
                             System.Array.Clear(BytRxBufRig2, 0, BytRxBufRig2.Length)
 
                             IntSelectBuffer = 1

@@ -512,8 +512,8 @@ Partial Public Class FormMain
                         BytRxBufRig1(7) = &H0 Then                                                                                       '出力解除ACK受信3
                             MsgBox("OK出力解除3")
                         End If
-                    ElseIf BytRxBufRig3(IntSearch253_1 + 0) = &HFE And BytRxBufRig3(IntSearch253_1 + 1) = &HFE And BytRxBufRig3(IntSearch253_1 + 2) = &HE0 And BytRxBufRig3(IntSearch253_1 + 3) =
-                        intCivadress And BytRxBufRig3(IntSearch253_1 + 4) = &HFA And BytRxBufRig3(IntSearch253_1 + 5) = &HFD Then       'NG　エラーACK受信
+                    ElseIf BytRxBufRig3(IntSearch253_3 + 0) = &HFE And BytRxBufRig3(IntSearch253_3 + 1) = &HFE And BytRxBufRig3(IntSearch253_3 + 2) = &HE0 And BytRxBufRig3(IntSearch253_3 + 3) =
+                        intCivadress And BytRxBufRig3(IntSearch253_3 + 4) = &HFA And BytRxBufRig3(IntSearch253_3 + 5) = &HFD Then       'NG　エラーACK受信
                     ElseIf BytRxBufRig3(4) = &H20 And BytRxBufRig3(5) = &H2 And BytRxBufRig3(6) = &H0 And
                         BytRxBufRig3(7) = &H0 And BytRxBufRig3(9) = &HFE And BytRxBufRig3(10) = &HFE And
                         BytRxBufRig3(11) = &HE0 And BytRxBufRig3(12) = intCivadress And
@@ -530,7 +530,7 @@ Partial Public Class FormMain
                             ' match again on a later pass, and IntSelectBuffer is reset to 1 with
                             ' them. Any exception in this block is dropped without a message.
                             Array.Clear(BytRxBufRig1, 0, BytRxBufRig1.Length)
-                            Array.Clear(BytRxBufRig2, 0, BytRxBufRig2.Length)
+                            Array.Clear(BytRxBufRig3, 0, BytRxBufRig3.Length)
                             IntSelectBuffer = 1
                         Catch ex As Exception
                         End Try
@@ -954,7 +954,7 @@ Partial Public Class FormMain
                             Me.TimerResetRxCall.Enabled = False
                             Me.SerialPort1.Close()
 
-                            Array.Clear(BytRxBufRig3, 0, BytRxBufRig3.Length)
+                            Array.Clear(BytRxBufRig1, 0, BytRxBufRig1.Length)
                             Array.Clear(BytRxBufRig3, 0, BytRxBufRig3.Length)
                             IntSelectBuffer = 1
                         Catch ex As Exception
