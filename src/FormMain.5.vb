@@ -282,9 +282,8 @@ Partial Public Class FormMain
                             Select Case ComboBoxSelectRig.Text
                                 Case RIG_ID51P1P2
                                     ' The frequency text is built from byte 9, then byte 8, then a
-                                    ' point and byte 7 padded to two digits. Example: bytes 7–9 =
-                                    ' 0x50, 0x25, 0x14 give "1425.50". Only the byte after the
-                                    ' point is padded.
+                                    ' point and byte 7, each padded to two digits. Example: bytes
+                                    ' 7–9 = 0x50, 0x05, 0x04 give "0405.50".
                                     For DatNum = 9 To 7 Step -1
                                         Select Case DatNum
                                             Case 7
@@ -294,7 +293,7 @@ Partial Public Class FormMain
                                                     strFreq = strFreq & "." & CStr(arrintCharValue(DatNum))
                                                 End If
                                             Case 8, 9
-                                                strFreq = strFreq & CStr(arrintCharValue(DatNum))
+                                                strFreq = strFreq & arrintCharValue(DatNum).ToString("00")
                                         End Select
                                     Next
                                 Case RIG_ID51
@@ -308,7 +307,7 @@ Partial Public Class FormMain
                                                     strFreq = strFreq & "." & CStr(arrintCharValue(DatNum))
                                                 End If
                                             Case OPTION_DVURCALL, OPTION_DVURCALLNAME
-                                                strFreq = strFreq & CStr(arrintCharValue(DatNum))
+                                                strFreq = strFreq & arrintCharValue(DatNum).ToString("00")
                                         End Select
                                     Next
 
@@ -623,7 +622,7 @@ Partial Public Class FormMain
 
                         End If
 
-                    ElseIf BytRxBufRig2(IntSearch253_1 + 0) = &HFE And BytRxBufRig2(IntSearch253_1 + 1) = &HFE And BytRxBufRig2(IntSearch253_1 + 2) = &HE0 And BytRxBufRig2(IntSearch253_1 + 3) = bytaddminus And BytRxBufRig2(IntSearch253_1 + 4) = &HFA And BytRxBufRig2(IntSearch253_1 + 5) = &HFD Then
+                    ElseIf BytRxBufRig2(IntSearch253_2 + 0) = &HFE And BytRxBufRig2(IntSearch253_2 + 1) = &HFE And BytRxBufRig2(IntSearch253_2 + 2) = &HE0 And BytRxBufRig2(IntSearch253_2 + 3) = bytaddminus And BytRxBufRig2(IntSearch253_2 + 4) = &HFA And BytRxBufRig2(IntSearch253_2 + 5) = &HFD Then
 
                         '何もしない
                     ElseIf BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H2 And BytRxBufRig2(6) = &H0 And BytRxBufRig2(7) = &H0 And BytRxBufRig2(9) = &HFE And BytRxBufRig2(10) = &HFE And BytRxBufRig2(OPTION_DVMYCALLMEMO) = &HE0 And BytRxBufRig2(OPTION_DVMYTEXT) = bytaddminus And BytRxBufRig2(OPTION_DVMYTEXTRANDOM) = &HFB And BytRxBufRig2(OPTION_DVURCALL) = &HFD Then
@@ -911,7 +910,7 @@ Partial Public Class FormMain
                                                     strFreq = strFreq & "." & CStr(arrintCharValue(DatNum))
                                                 End If
                                             Case 8, 9
-                                                strFreq = strFreq & CStr(arrintCharValue(DatNum))
+                                                strFreq = strFreq & arrintCharValue(DatNum).ToString("00")
                                         End Select
                                     Next
                                 Case RIG_ID51
@@ -924,7 +923,7 @@ Partial Public Class FormMain
                                                     strFreq = strFreq & "." & CStr(arrintCharValue(DatNum))
                                                 End If
                                             Case OPTION_DVURCALL, OPTION_DVURCALLNAME
-                                                strFreq = strFreq & CStr(arrintCharValue(DatNum))
+                                                strFreq = strFreq & arrintCharValue(DatNum).ToString("00")
                                         End Select
                                     Next
                             End Select
@@ -1142,7 +1141,7 @@ Partial Public Class FormMain
 
                         End If
 
-                    ElseIf BytRxBufRig2(IntSearch253_1 + 0) = &HFE And BytRxBufRig2(IntSearch253_1 + 1) = &HFE And BytRxBufRig2(IntSearch253_1 + 2) = &HE0 And BytRxBufRig2(IntSearch253_1 + 3) = bytaddminus And BytRxBufRig2(IntSearch253_1 + 4) = &HFA And BytRxBufRig2(IntSearch253_1 + 5) = &HFD Then
+                    ElseIf BytRxBufRig2(IntSearch253_2 + 0) = &HFE And BytRxBufRig2(IntSearch253_2 + 1) = &HFE And BytRxBufRig2(IntSearch253_2 + 2) = &HE0 And BytRxBufRig2(IntSearch253_2 + 3) = bytaddminus And BytRxBufRig2(IntSearch253_2 + 4) = &HFA And BytRxBufRig2(IntSearch253_2 + 5) = &HFD Then
 
                         '何もしない
                     ElseIf BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H2 And BytRxBufRig2(6) = &H0 And BytRxBufRig2(7) = &H0 And BytRxBufRig2(9) = &HFE And BytRxBufRig2(10) = &HFE And BytRxBufRig2(OPTION_DVMYCALLMEMO) = &HE0 And BytRxBufRig2(OPTION_DVMYTEXT) = bytaddminus And BytRxBufRig2(OPTION_DVMYTEXTRANDOM) = &HFB And BytRxBufRig2(OPTION_DVURCALL) = &HFD Then
@@ -1151,7 +1150,7 @@ Partial Public Class FormMain
                             TimerResetRxCall.Enabled = False
                             SerialPort1.Close()
 
-                            System.Array.Clear(BytRxBufRig2, 0, BytRxBufRig2.Length)
+                            System.Array.Clear(BytRxBufRig1, 0, BytRxBufRig1.Length)
                             System.Array.Clear(BytRxBufRig2, 0, BytRxBufRig2.Length)
 
                             IntSelectBuffer = 1

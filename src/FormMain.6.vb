@@ -240,9 +240,9 @@ Partial Public Class FormMain
                                 Case RIG_ID51P1P2
                                     ' The frequency is built from the highest byte down, with the
                                     ' point placed before byte 7. Example: bytes 7, 8, 9 = &H00,
-                                    ' &H50, &H45 give "45" & "50" & ".00" = "4550.00". A byte 7
-                                    ' value under 10 gets a leading zero after the point, so &H05
-                                    ' gives ".05". Bytes 8 and 9 are appended as they are.
+                                    ' &H05, &H04 give "4" & "05" & ".00" = "405.00". Byte 7 and
+                                    ' byte 8 values under 10 get a leading zero, so &H05 gives
+                                    ' ".05" after the point. Byte 9 is appended as it is.
                                     For P = 9 To 7 Step -1
                                         Select Case P
                                             Case 7
@@ -252,7 +252,7 @@ Partial Public Class FormMain
                                                     FREQString = FREQString + "." & Adr(P)
                                                 End If
                                             Case 8
-                                                FREQString = FREQString & Adr(P)
+                                                FREQString = FREQString & Adr(P).ToString("00")
                                             Case 9
                                                 FREQString = FREQString & Adr(P)
                                         End Select
@@ -267,7 +267,7 @@ Partial Public Class FormMain
                                                     FREQString = FREQString + "." & Adr(P)
                                                 End If
                                             Case OPTION_DVURCALL
-                                                FREQString = FREQString & Adr(P)
+                                                FREQString = FREQString & Adr(P).ToString("00")
                                             Case OPTION_DVURCALLNAME
                                                 FREQString = FREQString & Adr(P)
                                         End Select
@@ -512,8 +512,8 @@ Partial Public Class FormMain
                         BytRxBufRig1(7) = &H0 Then                                                                                       '出力解除ACK受信3
                             MsgBox("OK出力解除3")
                         End If
-                    ElseIf BytRxBufRig3(IntSearch253_1 + 0) = &HFE And BytRxBufRig3(IntSearch253_1 + 1) = &HFE And BytRxBufRig3(IntSearch253_1 + 2) = &HE0 And BytRxBufRig3(IntSearch253_1 + 3) =
-                        intCivadress And BytRxBufRig3(IntSearch253_1 + 4) = &HFA And BytRxBufRig3(IntSearch253_1 + 5) = &HFD Then       'NG　エラーACK受信
+                    ElseIf BytRxBufRig3(IntSearch253_3 + 0) = &HFE And BytRxBufRig3(IntSearch253_3 + 1) = &HFE And BytRxBufRig3(IntSearch253_3 + 2) = &HE0 And BytRxBufRig3(IntSearch253_3 + 3) =
+                        intCivadress And BytRxBufRig3(IntSearch253_3 + 4) = &HFA And BytRxBufRig3(IntSearch253_3 + 5) = &HFD Then       'NG　エラーACK受信
                     ElseIf BytRxBufRig3(4) = &H20 And BytRxBufRig3(5) = &H2 And BytRxBufRig3(6) = &H0 And
                         BytRxBufRig3(7) = &H0 And BytRxBufRig3(9) = &HFE And BytRxBufRig3(10) = &HFE And
                         BytRxBufRig3(11) = &HE0 And BytRxBufRig3(12) = intCivadress And
@@ -530,7 +530,7 @@ Partial Public Class FormMain
                             ' match again on a later pass, and IntSelectBuffer is reset to 1 with
                             ' them. Any exception in this block is dropped without a message.
                             Array.Clear(BytRxBufRig1, 0, BytRxBufRig1.Length)
-                            Array.Clear(BytRxBufRig2, 0, BytRxBufRig2.Length)
+                            Array.Clear(BytRxBufRig3, 0, BytRxBufRig3.Length)
                             IntSelectBuffer = 1
                         Catch ex As Exception
                         End Try
@@ -753,7 +753,7 @@ Partial Public Class FormMain
                                                     FREQString = FREQString + "." & Adr(P)
                                                 End If
                                             Case 8
-                                                FREQString = FREQString & Adr(P)
+                                                FREQString = FREQString & Adr(P).ToString("00")
                                             Case 9
                                                 FREQString = FREQString & Adr(P)
                                         End Select
@@ -771,7 +771,7 @@ Partial Public Class FormMain
                                                     FREQString = FREQString + "." & Adr(P)
                                                 End If
                                             Case OPTION_DVURCALL
-                                                FREQString = FREQString & Adr(P)
+                                                FREQString = FREQString & Adr(P).ToString("00")
                                             Case OPTION_DVURCALLNAME
                                                 FREQString = FREQString & Adr(P)
                                         End Select
@@ -954,7 +954,7 @@ Partial Public Class FormMain
                             Me.TimerResetRxCall.Enabled = False
                             Me.SerialPort1.Close()
 
-                            Array.Clear(BytRxBufRig3, 0, BytRxBufRig3.Length)
+                            Array.Clear(BytRxBufRig1, 0, BytRxBufRig1.Length)
                             Array.Clear(BytRxBufRig3, 0, BytRxBufRig3.Length)
                             IntSelectBuffer = 1
                         Catch ex As Exception

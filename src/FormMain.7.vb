@@ -197,8 +197,8 @@ Partial Public Class FormMain
 
         Select Case ComboBoxSelectRig.Text
             Case RIG_ID51P1P2
-                ' The loop counts down so the highest part comes first: data(9)=4, data(8)=39,
-                ' data(7)=5 give "439.05". Index 7 always gets two digits after the point.
+                ' The loop counts down so the highest part comes first: data(9)=4, data(8)=5,
+                ' data(7)=5 give "0405.05". Each index gets two digits.
                 For i = 9 To 7 Step -1
                     Select Case i
                         Case 7
@@ -208,7 +208,7 @@ Partial Public Class FormMain
                                 Freq &= "." & data(i)
                             End If
                         Case 9, 8
-                            Freq &= data(i)
+                            Freq &= data(i).ToString("00")
                     End Select
                 Next
 
@@ -224,7 +224,7 @@ Partial Public Class FormMain
                                 Freq &= "." & data(i)
                             End If
                         Case 15, 14
-                            Freq &= data(i)
+                            Freq &= data(i).ToString("00")
                     End Select
                 Next
 
@@ -283,7 +283,7 @@ Partial Public Class FormMain
                     End If
 
                     If (Data > 0) And (IntPrevSignal <> Data) Then
-                        ProgressBarSignal.Value = Integer.Parse(Data1)
+                        ProgressBarSignal.Value = Data
                         IntPrevSignal = Data
                     ElseIf (Data = 0) And (IntPrevSignal <> 0) Then
                         IntPrevSignal = Data
@@ -327,7 +327,7 @@ Partial Public Class FormMain
                     End If
 
                     If (Data > 0) And (IntPrevSignal <> Data) Then
-                        ProgressBarSignal.Value = Integer.Parse(Data1)
+                        ProgressBarSignal.Value = Data
                         IntPrevSignal = Data
                     ElseIf (Data = 0) And (IntPrevSignal <> 0) Then
                         IntPrevSignal = Data
@@ -361,9 +361,7 @@ Partial Public Class FormMain
                 Data = Convert.ToString(RxBufRig(6), 16)
                 LabelSignal.Text = "POWER"
                 ProgressBarSignal.ForeColor = Color.Red
-                If RxBufRig(7) = 0 Then
-                    ProgressBarSignal.Value = RxBufRig(7)
-                End If
+                ProgressBarSignal.Value = RxBufRig(7)
             Case RIG_ID51
                 ' The ID-51 power bytes are read at an offset held in IntSearch253_1 rather than
                 ' at fixed positions.
@@ -371,9 +369,7 @@ Partial Public Class FormMain
 
                 LabelSignal.Text = "POWER"
                 ProgressBarSignal.ForeColor = Color.Red
-                If RxBufRig(IntSearch253_1 + 7) = 0 Then
-                    ProgressBarSignal.Value = RxBufRig(IntSearch253_1 + 7)
-                End If
+                ProgressBarSignal.Value = RxBufRig(IntSearch253_1 + 7)
         End Select
 
         ' This lets the label, colour and bar changes paint before Delay holds the UI thread.
