@@ -389,10 +389,9 @@ Partial Public Class FormMain
                         Try
                             RcvDataToRadio = New Delegate_RcvDataToRadio(AddressOf RcvDataToRadio1)
 
-                            ' BeginInvoke queues the handler on the UI thread without blocking this
-                            ' serial port thread, so closing the port on the UI thread cannot wait
-                            ' on it.
-                            Me.BeginInvoke(RcvDataToRadio, BytRxBufRig1)
+                            ' Invoke blocks this serial port thread until the handler has finished
+                            ' on the UI thread.
+                            Me.Invoke(RcvDataToRadio, BytRxBufRig1)
 
                         Catch ex As Exception
                             MsgBox(ex.Message)
@@ -412,7 +411,7 @@ Partial Public Class FormMain
                         Try
                             RcvDataToRadio = New Delegate_RcvDataToRadio(AddressOf RcvDataToRadio2)
 
-                            Me.BeginInvoke(RcvDataToRadio, BytRxBufRig2)
+                            Me.Invoke(RcvDataToRadio, BytRxBufRig2)
 
                         Catch ex As Exception
                             MsgBox(ex.Message)
@@ -434,7 +433,7 @@ Partial Public Class FormMain
                         Try
                             RcvDataToRadio = New Delegate_RcvDataToRadio(AddressOf RcvDataToRadio3)
 
-                            Me.BeginInvoke(RcvDataToRadio, BytRxBufRig3)
+                            Me.Invoke(RcvDataToRadio, BytRxBufRig3)
 
                         Catch ex As Exception
                             MsgBox(ex.Message)

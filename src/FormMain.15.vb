@@ -244,9 +244,9 @@ Partial Public Class FormMain
             Dim message_to_send As String = ComboBoxDvTxMessage.SelectedItem & dv_message_memo
             Dim aaa2 As Byte()
 
-            ' BlTrial picks the byte encoding: the system ANSI code page, or UTF-8.
+            ' BlTrial picks the byte encoding: code page 932 (Shift_JIS), or UTF-8.
             If BlTrial = False Then
-                aaa2 = Encoding.Default.GetBytes(message_to_send)
+                aaa2 = Encoding.GetEncoding(932).GetBytes(message_to_send)
             ElseIf BlTrial = True Then
                 aaa2 = Encoding.UTF8.GetBytes(message_to_send)
             End If
@@ -254,13 +254,14 @@ Partial Public Class FormMain
 
             Dim trimed_byte_data_to_send() As Byte
 
-            ' Drops every 0xEF, 0xBD and 0xBE byte and shifts later bytes left by the number
-            ' dropped so far. Example: {41, EF, BD, 42} becomes {41, 42}. The trailing space
-            ' encodes as 0x20, which is never dropped, so the array is never left as Nothing.
+            ' Drops every 0xEF byte and shifts later bytes left by the number dropped so far;
+            ' 0xBD and 0xBE (half-width katakana in code page 932) are kept. Example: {41, EF,
+            ' 42} becomes {41, 42}. The trailing space encodes as 0x20, which is never dropped,
+            ' so the array is never left as Nothing.
             For i = 0 To aaa2.Count - 1
-                If (aaa2(0) = &HEF Or aaa2(i) = &HBD Or aaa2(i) = &HBE) And i = 0 Then
+                If aaa2(0) = &HEF And i = 0 Then
                     dv_message_space = dv_message_space + 1
-                ElseIf aaa2(i) = &HEF Or aaa2(i) = &HBD Or aaa2(i) = &HBE Then
+                ElseIf aaa2(i) = &HEF Then
                     dv_message_space = dv_message_space + 1
                 Else
                     ReDim Preserve trimed_byte_data_to_send(i - dv_message_space)

@@ -32,9 +32,8 @@ Partial Public Class FormMain
             Dim ByteMessageOriginal() As Byte
             Dim ByteMessageTrimmed() As Byte
             If BlTrial = False Then  '通常モード
-                ' Encoding.Default is the machine's ANSI code page, so these bytes are Shift_JIS
-                ' only when that page is 932.
-                ByteMessageOriginal = System.Text.Encoding.Default.GetBytes(strjoinMessage)
+                ' Code page 932, so these bytes are Shift_JIS whatever the machine's code page.
+                ByteMessageOriginal = System.Text.Encoding.GetEncoding(932).GetBytes(strjoinMessage)
 
             ElseIf BlTrial = True Then  '実験モード
                 ByteMessageOriginal = System.Text.Encoding.UTF8.GetBytes(strjoinMessage)
@@ -42,10 +41,10 @@ Partial Public Class FormMain
 
             For i As Integer = 0 To ByteMessageOriginal.Count - 1
 
-                ' 0バイト目が EF BD BE だと文字列として成立しないのでバイトから身を引く
-                If ((ByteMessageOriginal(0) = &HEF) Or ((ByteMessageOriginal(i)) = &HBD) Or ((ByteMessageOriginal(i)) = &HBE)) And (i = 0) Then
+                ' Byte EF is dropped; BD and BE, half-width katakana in code page 932, are kept.
+                If (ByteMessageOriginal(0) = &HEF) And (i = 0) Then
                     cnt += 1
-                ElseIf ((ByteMessageOriginal(i) = &HEF) Or ((ByteMessageOriginal(i)) = &HBD) Or ((ByteMessageOriginal(i)) = &HBE)) Then
+                ElseIf ByteMessageOriginal(i) = &HEF Then
                     cnt += 1
                 Else
                     ' EF BD BE が無かった場合の byte array を創る

@@ -111,16 +111,16 @@ Partial Public Class FormMain
             Dim SJis_test2() As Byte
             'Unicode-->Sjis
             '---------------
-            Dim data As Byte() = If((BlTrial = False), (Encoding.Default.GetBytes(strcomboboxdvtxmessage)), (Encoding.UTF8.GetBytes(strcomboboxdvtxmessage)))
+            Dim data As Byte() = If((BlTrial = False), (Encoding.GetEncoding(932).GetBytes(strcomboboxdvtxmessage)), (Encoding.UTF8.GetBytes(strcomboboxdvtxmessage)))
             For i As Integer = 0 To data.Count - 1
 
-                ' Every byte equal to 239, 189 or 190 is dropped wherever it sits and the rest are
-                ' packed down, e.g. bytes 65 239 66 become 65 66, with count 1 giving index i -
-                ' count.
-                If (data(0) = 239 Or data(i) = 189 Or data(i) = 190) And i = 0 Then
+                ' Every byte equal to 239 is dropped wherever it sits and the rest are packed
+                ' down, e.g. bytes 65 239 66 become 65 66, with count 1 giving index i - count.
+                ' 189 and 190 are half-width katakana in code page 932 and are kept.
+                If data(0) = 239 And i = 0 Then
                     count += 1
 
-                ElseIf data(i) = 239 Or data(i) = 189 Or data(i) = 190 Then
+                ElseIf data(i) = 239 Then
                     count += 1
                 Else
 

@@ -489,9 +489,9 @@ LabelRcvDvRxData:
 
                 If BlTrial = False Then
 
-                    ' Encoding.Default uses the system ANSI code page, so non-ASCII message text
+                    ' Code page 932 (Shift_JIS), as the radio sends it, so non-ASCII message text
                     ' survives. The trial path uses ASCII, which turns bytes above 127 into "?".
-                    strDataConvertedA01 = System.Text.Encoding.Default.GetString(byteDataConvertedA01)
+                    strDataConvertedA01 = System.Text.Encoding.GetEncoding(932).GetString(byteDataConvertedA01)
                     StrDvRxCallerMessage = strDataConvertedA01
                     StrL3 = strDataConvertedA01
 

@@ -166,18 +166,20 @@ Public Class DvTests
     End Sub
 
     <Fact>
-    Public Sub DvSettingsInDvModeReachTheOffsetWithNoRepeaterFrequency()
+    Public Sub DvSettingsInDvModeSendTheMessageInShiftJisAndTheOffset()
         P.UI(Sub()
                  P.Form.RadioButtonModeDv.Checked = True
                  P.Form.TextBoxDvAccessR1.Text = "JP1YAA A"
-                 P.Form.ComboBoxDvTxMessage.Text = "HI DV"
+                 P.Form.ComboBoxDvTxMessage.Text = "HI ｽ"
                  P.Form.ButtonDvTxMessageAdd.PerformClick()
                  P.Form.ComboBoxDvTxMessage.SelectedIndex = 0
              End Sub)
         Try
             P.Radio.OffsetHz = 0
             P.UI(Sub() P.Form.ButtonDoDvSetting.PerformClick())
-            P.WaitFor(Function() P.Radio.TxMessageText.StartsWith("HI DV") AndAlso P.Radio.OffsetHz = 5000000, "the message and the offset")
+            ' With no repeater frequency in the label. ｽ is BD in code page 932; a space follows.
+            P.WaitFor(Function() P.Radio.TxMessage.SequenceEqual({&H48, &H49, &H20, &HBD, &H20}) AndAlso P.Radio.OffsetHz = 5000000,
+                      "the message and the offset")
         Finally
             P.UI(Sub() P.Form.ComboBoxDvTxMessage.Items.Clear())
             LeaveDr()
