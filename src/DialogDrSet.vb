@@ -103,6 +103,7 @@ Public Class DialogDrSet
                     r_csvRegionFolder.SubFoldersAdded = True
                     root_CSVFile.Nodes.Add(r_csvRegionFolder)
                     rc1 = csvRecords(j + i1)
+                    rc2 = "Nothing"
                     ' Pass n reads (19 + 16n) + (n + 1) = 20 + 17n, which is field 3 of each row.
                     ' Field 1 of the same row sits two places back.
                     For k As Integer = 19 To csvRecords.Count - 1 Step 16
@@ -114,14 +115,14 @@ Public Class DialogDrSet
                             Exit For
                         End If
                         ' A row belongs here only if its field 1 equals the current region. Equal
-                        ' consecutive field-3 values give one node.
+                        ' consecutive field-3 values in the region give one node.
                         If csvRecords(k + i2) <> rc2 And csvRecords(k + i2 - 2) = rc1 Then
                             Dim r_csvServiceFolder As New TreeNodeEx(csvRecords(k + i2))
                             r_csvServiceFolder.SubFoldersAdded = True
                             r_csvRegionFolder.Nodes.Add(r_csvServiceFolder)
                             rc2 = csvRecords(k + i2)
                             ' Pass n reads (18 + 16n) + (n + 1) = 19 + 17n, which is field 2 of
-                            ' each row. Its field 3 is one place ahead.
+                            ' each row. Its field 1 is one place back, its field 3 one place ahead.
                             For l As Integer = 18 To csvRecords.Count - 1 Step 16
                                 i3 = i3 + 1
                                 If l + i3 >= csvRecords.Count Then
@@ -130,9 +131,9 @@ Public Class DialogDrSet
                                     i3 = 0
                                     Exit For
                                 End If
-                                ' A field-2 node is added only under the service named in the
-                                ' field after it. Equal consecutive values give one node.
-                                If csvRecords(l + i3) <> rc3 And csvRecords(l + i3 + 1) = rc2 Then
+                                ' A field-2 node is added only under the region and service named
+                                ' in the fields around it. Equal consecutive values give one node.
+                                If csvRecords(l + i3) <> rc3 And csvRecords(l + i3 + 1) = rc2 And csvRecords(l + i3 - 1) = rc1 Then
                                     Dim r_csvFrequencyFolder As New TreeNodeEx(csvRecords(l + i3))
                                     r_csvFrequencyFolder.SubFoldersAdded = True
                                     r_csvServiceFolder.Nodes.Add(r_csvFrequencyFolder)
@@ -164,16 +165,16 @@ Public Class DialogDrSet
 
                 Dim idxRepeater As Integer
                 For Each strRepeater As String In csvRecords
-                    ' Any field equal to the node text counts as a match, not only field 2.
+                    ' Only a field 2 (a repeater's name) equal to the node text counts as a match.
                     ' Offsets are taken from the matching position: +2 access call, +3 gateway
                     ' call, +4 frequency, +5 duplex, +6 offset.
-                    If TreeViewDrList.SelectedNode.Text = csvRecords(idxRepeater) And FormMain.IntSelectDrMode = 2 Then
+                    If TreeViewDrList.SelectedNode.Text = csvRecords(idxRepeater) And idxRepeater Mod 17 = 2 And FormMain.IntSelectDrMode = 2 Then
                         ' Close does not leave this handler, so the assignments below and the rest
                         ' of the loop still run.
                         Me.Close()
                         FormMain.TextBoxDvUrCall.Text = "CQCQCQ"
                         FormMain.LabelDvUrCallName.Text = "Yamakake CQ"
-                    ElseIf TreeViewDrList.SelectedNode.Text = csvRecords(idxRepeater) And FormMain.IntSelectDrMode = 3 Then
+                    ElseIf TreeViewDrList.SelectedNode.Text = csvRecords(idxRepeater) And idxRepeater Mod 17 = 2 And FormMain.IntSelectDrMode = 3 Then
                         Me.Close()
                         FormMain.TextBoxDvUrCall.Text = csvRecords(idxRepeater + 2)
                         FormMain.LabelDvUrCallName.Text = csvRecords(idxRepeater)
@@ -208,7 +209,7 @@ Public Class DialogDrSet
                         FormMain.StrDvGatewayRepeaterCall = "/" & FormMain.StrDvGatewayRepeaterCall
                         FormMain.TextBoxDvUrCall.Text = FormMain.StrDvGatewayRepeaterCall
 
-                    ElseIf TreeViewDrList.SelectedNode.Text = csvRecords(idxRepeater) And FormMain.IntSelectDrMode = 4 Then
+                    ElseIf TreeViewDrList.SelectedNode.Text = csvRecords(idxRepeater) And idxRepeater Mod 17 = 2 And FormMain.IntSelectDrMode = 4 Then
                         Me.Close()
                         FormMain.LabelDvAccessRepeaterName.Text = TreeViewDrList.SelectedNode.Text
                         ' When UR is CQCQCQ, R2 is cleared; any other UR takes the gateway field.
@@ -234,7 +235,7 @@ Public Class DialogDrSet
                             FormMain.StrOptionDvRepeaterDup = csvRecords(idxRepeater + 5)
                             FormMain.SetDup()
                         End If
-                    ElseIf TreeViewDrList.SelectedNode.Text = csvRecords(idxRepeater) And FormMain.IntSelectDrMode = 5 Then
+                    ElseIf TreeViewDrList.SelectedNode.Text = csvRecords(idxRepeater) And idxRepeater Mod 17 = 2 And FormMain.IntSelectDrMode = 5 Then
                         Me.Close()
                         ' The name label is set before the call-pattern test, so even a pick that
                         ' fills nothing else still changes it.
@@ -423,6 +424,7 @@ Public Class DialogDrSet
                     r_csvRegionFolder.SubFoldersAdded = True
                     root_CSVFile.Nodes.Add(r_csvRegionFolder)
                     rc1 = csvRecords(j + i1)
+                    rc2 = "Nothing"
                     ' Index 20 + 17n, field 3 of each row; the region check looks two places back
                     ' at field 1.
                     For k As Integer = 19 To csvRecords.Count - 1 Step 16
@@ -436,15 +438,15 @@ Public Class DialogDrSet
                             r_csvServiceFolder.SubFoldersAdded = True
                             r_csvRegionFolder.Nodes.Add(r_csvServiceFolder)
                             rc2 = csvRecords(k + i2)
-                            ' Index 19 + 17n, field 2 of each row; the service check looks one
-                            ' place ahead at field 3.
+                            ' Index 19 + 17n, field 2 of each row; the region and service checks
+                            ' look one place back at field 1 and one place ahead at field 3.
                             For l As Integer = 18 To csvRecords.Count - 1 Step 16
                                 i3 = i3 + 1
                                 If l + i3 >= csvRecords.Count Then
                                     i3 = 0
                                     Exit For
                                 End If
-                                If csvRecords(l + i3) <> rc3 And csvRecords(l + i3 + 1) = rc2 Then
+                                If csvRecords(l + i3) <> rc3 And csvRecords(l + i3 + 1) = rc2 And csvRecords(l + i3 - 1) = rc1 Then
                                     Dim r_csvFrequencyFolder As New TreeNodeEx(csvRecords(l + i3))
                                     r_csvFrequencyFolder.SubFoldersAdded = True
                                     r_csvServiceFolder.Nodes.Add(r_csvFrequencyFolder)
@@ -479,15 +481,15 @@ Public Class DialogDrSet
 
                 Dim idxRepeater As Integer
                 For Each strRepeater As String In csvRecords
-                    ' Same matching as OK_Button_Click: any equal field matches, and +2 to +6 are
-                    ' read from that position.
-                    If TreeViewDrList.SelectedNode.Text = csvRecords(idxRepeater) And FormMain.IntSelectDrMode = 2 Then
+                    ' Same matching as OK_Button_Click: only an equal field 2 matches, and +2 to
+                    ' +6 are read from that position.
+                    If TreeViewDrList.SelectedNode.Text = csvRecords(idxRepeater) And idxRepeater Mod 17 = 2 And FormMain.IntSelectDrMode = 2 Then
                         Me.Close()
                         FormMain.TextBoxDvUrCall.Text = "CQCQCQ"
                         FormMain.LabelDvUrCallName.Text = "Yamakake CQ"
 
 
-                    ElseIf TreeViewDrList.SelectedNode.Text = csvRecords(idxRepeater) And FormMain.IntSelectDrMode = 3 Then
+                    ElseIf TreeViewDrList.SelectedNode.Text = csvRecords(idxRepeater) And idxRepeater Mod 17 = 2 And FormMain.IntSelectDrMode = 3 Then
                         Me.Close()
                         FormMain.TextBoxDvUrCall.Text = csvRecords(idxRepeater + 2)
                         FormMain.LabelDvUrCallName.Text = csvRecords(idxRepeater)
@@ -519,7 +521,7 @@ Public Class DialogDrSet
                         FormMain.StrDvGatewayRepeaterCall = "/" & FormMain.StrDvGatewayRepeaterCall
                         FormMain.TextBoxDvUrCall.Text = FormMain.StrDvGatewayRepeaterCall
 
-                    ElseIf TreeViewDrList.SelectedNode.Text = csvRecords(idxRepeater) And FormMain.IntSelectDrMode = 4 Then
+                    ElseIf TreeViewDrList.SelectedNode.Text = csvRecords(idxRepeater) And idxRepeater Mod 17 = 2 And FormMain.IntSelectDrMode = 4 Then
                         Me.Close()
                         FormMain.LabelDvAccessRepeaterName.Text = TreeViewDrList.SelectedNode.Text
                         If FormMain.TextBoxDvUrCall.Text = "CQCQCQ" Then
@@ -544,7 +546,7 @@ Public Class DialogDrSet
                             FormMain.StrOptionDvRepeaterOffset = csvRecords(idxRepeater + 6)
                             FormMain.SetDup()
                         End If
-                    ElseIf TreeViewDrList.SelectedNode.Text = csvRecords(idxRepeater) And FormMain.IntSelectDrMode = 5 Then
+                    ElseIf TreeViewDrList.SelectedNode.Text = csvRecords(idxRepeater) And idxRepeater Mod 17 = 2 And FormMain.IntSelectDrMode = 5 Then
                         Me.Close()
                         ' The label changes even when the pattern tests below fill nothing.
                         FormMain.LabelDvAccessRepeaterName.Text = TreeViewDrList.SelectedNode.Text

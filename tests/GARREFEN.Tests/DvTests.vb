@@ -25,12 +25,18 @@ Public Class DvTests
         P.WaitFor(Function() P.Radio.Mode.SequenceEqual({5, 1}), "FM on the radio")
     End Sub
 
-    ''' <summary>Picks a repeater in the open repeater list and clicks OK.</summary>
-    Private Sub PickRepeater(name As String)
+    ''' <summary>Waits for the repeater list and loads it.</summary>
+    Private Function OpenRepeaterList() As DialogDrSet
         Dim list As DialogDrSet = P.OpenWindow(Of DialogDrSet)()
         ' The list loads when its window is activated, as by the user's click.
         P.UI(Sub() list.Activate())
         P.WaitFor(Function() list.TreeViewDrList.Nodes.Count > 0, "the repeater list")
+        Return list
+    End Function
+
+    ''' <summary>Picks a node in the open repeater list and clicks OK.</summary>
+    Private Sub PickRepeater(name As String, Optional list As DialogDrSet = Nothing)
+        list = If(list, OpenRepeaterList())
         P.UI(Sub()
                  list.TreeViewDrList.SelectedNode = FindNode(list.TreeViewDrList.Nodes, name)
                  list.OK_Button.PerformClick()
@@ -75,6 +81,28 @@ Public Class DvTests
                 P.Form.TextBoxDvGatewayR2.Text, P.Form.NumericUpDownFreq.Value, P.Form.LabelDvAccessRepeaterName.Text)))
             ' DUP- in DR mode: duplex minus.
             P.WaitFor(Function() P.Radio.Duplex = &H11, "DUP- on the radio")
+        Finally
+            LeaveDr()
+        End Try
+    End Sub
+
+    ''' <summary>A node and the nodes under it, as "text(child,child)".</summary>
+    Private Shared Function Shape(node As TreeNode) As String
+        Return node.Text & If(node.Nodes.Count = 0, "", "(" & String.Join(",", node.Nodes.Cast(Of TreeNode)().Select(AddressOf Shape)) & ")")
+    End Function
+
+    <Fact>
+    Public Sub RepeaterListShowsEachRegionsOwnServicesAndAServiceNodeSetsNothing()
+        EnterDr()
+        Try
+            P.UIBegin(Sub() ProgramRun.Raise(P.Form.TextBoxDvAccessR1, "OnDoubleClick", EventArgs.Empty))
+            Dim list As DialogDrSet = OpenRepeaterList()
+            ' Both regions have services 430 and 1200; Kansai's first is Kanto's last.
+            Assert.Equal("(Kanto(430(Alpha 430,Beta 430),1200(Alpha 1200)),Kansai(1200(Gamma 1200),430(Gamma 430)))",
+                         P.UI(Function() Shape(list.TreeViewDrList.Nodes(0))))
+            ' The service node "430" is no repeater: R1 and the repeater's name stay empty.
+            PickRepeater("430", list)
+            Assert.Equal("|", P.UI(Function() P.Form.TextBoxDvAccessR1.Text & "|" & P.Form.LabelDvAccessRepeaterName.Text))
         Finally
             LeaveDr()
         End Try
