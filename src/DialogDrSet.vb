@@ -639,12 +639,17 @@ Public Class DialogDrSet
     End Sub
 
     Private Sub DialogDrSet_Activated(sender As Object, e As System.EventArgs) Handles Me.Activated
-        ' Activated fires on every activation. Loading only while the tree is empty means a failed
-        ' load is tried again at the next activation.
-        If TreeViewDrList.Nodes.Count = 0 Then
+        ' Activated fires on every activation, also as the file prompt closes, even once the dialog
+        ' is hidden. Loading only while the tree is empty means a failed load is tried again at
+        ' the next activation, but not while the prompt is up or the dialog is hidden.
+        Static BlListOpening As Boolean
+        If TreeViewDrList.Nodes.Count = 0 And Not BlListOpening And Visible Then
+            BlListOpening = True
             PvRepeaterListOpen()
-            ' Modes other than 3, 4 and 5 close the dialog straight after the list is loaded.
-            If FormMain.IntSelectDrMode <> 3 And FormMain.IntSelectDrMode <> 4 And FormMain.IntSelectDrMode <> 5 Then
+            BlListOpening = False
+            ' Modes other than 3, 4 and 5 close the dialog straight after the list is loaded, and
+            ' so does a file prompt cancelled with no path stored.
+            If FormMain.IntSelectDrMode <> 3 And FormMain.IntSelectDrMode <> 4 And FormMain.IntSelectDrMode <> 5 Or TextBoxFilePathRepeaterList.Text = "" Then
                 Me.Close()
             End If
         End If

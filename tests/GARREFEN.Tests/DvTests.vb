@@ -109,6 +109,31 @@ Public Class DvTests
     End Sub
 
     <Fact>
+    Public Sub CancelledFilePromptWithNoListStoredClosesTheRepeaterList()
+        ' No list stored, as at a first start.
+        P.UI(Sub()
+                 P.Form.StrOptionDvRepeaterFilePath = ""
+                 GARREFEN.My.MyProject.Forms.DialogDrSet = Nothing
+             End Sub)
+        Try
+            P.UIBegin(Sub() ProgramRun.Raise(P.Form.TextBoxDvAccessR1, "OnDoubleClick", EventArgs.Empty))
+            ' Shown, the list is activated and asks; the user cancels.
+            Dim list As DialogDrSet = P.OpenWindow(Of DialogDrSet)()
+            Dim prompt As Func(Of Form) = Function() Application.OpenForms.OfType(Of Form)().FirstOrDefault(
+                Function(f) f.Visible AndAlso f.Text = "Please Open Repeaters List...")
+            P.WaitFor(Function() prompt() IsNot Nothing, "the file prompt")
+            P.UI(Sub() prompt().Close())
+            ' Not modal: its ShowDialog has returned.
+            P.WaitFor(Function() Not list.Modal, "the repeater list to close")
+        Finally
+            P.UI(Sub()
+                     P.Form.StrOptionDvRepeaterFilePath = ProgramFixture.RepeaterList
+                     GARREFEN.My.MyProject.Forms.DialogDrSet = Nothing
+                 End Sub)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UrDoubleClickRoutesARepeaterThroughTheGateway()
         EnterDr()
         Try
