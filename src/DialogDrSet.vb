@@ -326,12 +326,13 @@ Public Class DialogDrSet
                     (FormMain.IntSelectDrMode = 4 Or _
                     FormMain.IntSelectDrMode = 5) Then
                 MsgBox("Select 430MHzRepeater.", MsgBoxStyle.Critical, "Can't select the Repeater...")
+                ' The dialog stays open so that another repeater can be picked.
+                Exit Sub
             End If
         Catch
         End Try
 
-        ' Runs on every path, including after the message box or a swallowed exception, so the
-        ' caller always gets OK.
+        ' Runs on every other path, including after a swallowed exception, so the caller gets OK.
         DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
