@@ -47,105 +47,106 @@ Public Class DialogDrSet
         ' added stay in the tree.
         Try
             'ファイルをオープン 
-            Dim parser As New FileIO.TextFieldParser(RepeaterListfilePath, System.Text.Encoding.GetEncoding(932))
+            Using parser As New FileIO.TextFieldParser(RepeaterListfilePath, System.Text.Encoding.GetEncoding(932))
 
-            '読み込み方法をデリミタつきに設定
-            parser.TextFieldType = FileIO.FieldType.Delimited
+                '読み込み方法をデリミタつきに設定
+                parser.TextFieldType = FileIO.FieldType.Delimited
 
-            'デリミタに,を設定
-            parser.Delimiters = New String() {","}
-            'フィールドが「"」で囲まれていない場合は、
-            'フィールドの前後にあるスペースは取り除かれる
-            parser.HasFieldsEnclosedInQuotes = True
-            ' Trimming touches only the ends of a field, so inner spaces in calls such as "ABCDE
-            ' G" survive for the pattern tests.
-            parser.TrimWhiteSpace = True
-            'すべて読み込む
-            TreeViewDrList.Nodes.Clear()
-            csvRecords.Clear()
-            ' Every field of every row goes into one flat list, so row boundaries are lost. The
-            ' tree walk below relies on every row, header included, having 17 fields.
-            While Not parser.EndOfData
-                Dim RepeaterListCsvFields As String() = parser.ReadFields()
-                For Each field As String In RepeaterListCsvFields
-                    csvRecords.Add(field)
-                Next
-            End While
+                'デリミタに,を設定
+                parser.Delimiters = New String() {","}
+                'フィールドが「"」で囲まれていない場合は、
+                'フィールドの前後にあるスペースは取り除かれる
+                parser.HasFieldsEnclosedInQuotes = True
+                ' Trimming touches only the ends of a field, so inner spaces in calls such as "ABCDE
+                ' G" survive for the pattern tests.
+                parser.TrimWhiteSpace = True
+                'すべて読み込む
+                TreeViewDrList.Nodes.Clear()
+                csvRecords.Clear()
+                ' Every field of every row goes into one flat list, so row boundaries are lost. The
+                ' tree walk below relies on every row, header included, having 17 fields.
+                While Not parser.EndOfData
+                    Dim RepeaterListCsvFields As String() = parser.ReadFields()
+                    For Each field As String In RepeaterListCsvFields
+                        csvRecords.Add(field)
+                    Next
+                End While
 
-            'TreeNodeの作成
-            Dim root_CSVFile As New TreeNodeEx(RepeaterListfileName)
-            Dim rc1 As String
-            Dim rc2 As String
-            Dim rc3 As String
-            rc1 = "Nothing"
-            rc2 = "Nothing"
-            rc3 = "Nothing"
-            Dim i1 As Integer = 0
-            Dim i2 As Integer = 0
-            Dim i3 As Integer = 0
+                'TreeNodeの作成
+                Dim root_CSVFile As New TreeNodeEx(RepeaterListfileName)
+                Dim rc1 As String
+                Dim rc2 As String
+                Dim rc3 As String
+                rc1 = "Nothing"
+                rc2 = "Nothing"
+                rc3 = "Nothing"
+                Dim i1 As Integer = 0
+                Dim i2 As Integer = 0
+                Dim i3 As Integer = 0
 
-            root_CSVFile.SubFoldersAdded = True
-            TreeViewDrList.Nodes.Add(root_CSVFile)
+                root_CSVFile.SubFoldersAdded = True
+                TreeViewDrList.Nodes.Add(root_CSVFile)
 
-            ' Rows are read as 17 fields, after a 17-field header. Pass n reads index (17 + 16n) +
-            ' (n + 1) = 18 + 17n, so 18, 35, 52 and on. That is field 1 of each data row, the
-            ' region.
-            For j As Integer = 17 To csvRecords.Count - 1 Step 16
-                i1 = i1 + 1
-                If j + i1 >= csvRecords.Count Then
-                    i1 = 0
-                    Exit For
-                End If
-                ' Only the previous region is compared, so rows must be grouped by region for each
-                ' region to get a single node.
-                If csvRecords(j + i1) <> rc1 Then
-                    Dim r_csvRegionFolder As New TreeNodeEx(csvRecords(j + i1))
-                    r_csvRegionFolder.SubFoldersAdded = True
-                    root_CSVFile.Nodes.Add(r_csvRegionFolder)
-                    rc1 = csvRecords(j + i1)
-                    rc2 = "Nothing"
-                    ' Pass n reads (19 + 16n) + (n + 1) = 20 + 17n, which is field 3 of each row.
-                    ' Field 1 of the same row sits two places back.
-                    For k As Integer = 19 To csvRecords.Count - 1 Step 16
-                        i2 = i2 + 1
-                        If k + i2 >= csvRecords.Count Then
-                            ' Reset when the index runs past the end, so the next region's scan
-                            ' starts again at the first data row.
-                            i2 = 0
-                            Exit For
-                        End If
-                        ' A row belongs here only if its field 1 equals the current region. Equal
-                        ' consecutive field-3 values in the region give one node.
-                        If csvRecords(k + i2) <> rc2 And csvRecords(k + i2 - 2) = rc1 Then
-                            Dim r_csvServiceFolder As New TreeNodeEx(csvRecords(k + i2))
-                            r_csvServiceFolder.SubFoldersAdded = True
-                            r_csvRegionFolder.Nodes.Add(r_csvServiceFolder)
-                            rc2 = csvRecords(k + i2)
-                            ' Pass n reads (18 + 16n) + (n + 1) = 19 + 17n, which is field 2 of
-                            ' each row. Its field 1 is one place back, its field 3 one place ahead.
-                            For l As Integer = 18 To csvRecords.Count - 1 Step 16
-                                i3 = i3 + 1
-                                If l + i3 >= csvRecords.Count Then
-                                    ' Reset when the index runs past the end, so the next
-                                    ' service's scan starts again at the first data row.
-                                    i3 = 0
-                                    Exit For
-                                End If
-                                ' A field-2 node is added only under the region and service named
-                                ' in the fields around it. Equal consecutive values give one node.
-                                If csvRecords(l + i3) <> rc3 And csvRecords(l + i3 + 1) = rc2 And csvRecords(l + i3 - 1) = rc1 Then
-                                    Dim r_csvFrequencyFolder As New TreeNodeEx(csvRecords(l + i3))
-                                    r_csvFrequencyFolder.SubFoldersAdded = True
-                                    r_csvServiceFolder.Nodes.Add(r_csvFrequencyFolder)
-                                    rc3 = csvRecords(l + i3)
-                                End If
-                            Next l
-                        End If
-                    Next k
-                End If
-            Next j
-            TreeViewDrList.TopNode.Expand()
-            parser.Close()
+                ' Rows are read as 17 fields, after a 17-field header. Pass n reads index (17 + 16n) +
+                ' (n + 1) = 18 + 17n, so 18, 35, 52 and on. That is field 1 of each data row, the
+                ' region.
+                For j As Integer = 17 To csvRecords.Count - 1 Step 16
+                    i1 = i1 + 1
+                    If j + i1 >= csvRecords.Count Then
+                        i1 = 0
+                        Exit For
+                    End If
+                    ' Only the previous region is compared, so rows must be grouped by region for each
+                    ' region to get a single node.
+                    If csvRecords(j + i1) <> rc1 Then
+                        Dim r_csvRegionFolder As New TreeNodeEx(csvRecords(j + i1))
+                        r_csvRegionFolder.SubFoldersAdded = True
+                        root_CSVFile.Nodes.Add(r_csvRegionFolder)
+                        rc1 = csvRecords(j + i1)
+                        rc2 = "Nothing"
+                        ' Pass n reads (19 + 16n) + (n + 1) = 20 + 17n, which is field 3 of each row.
+                        ' Field 1 of the same row sits two places back.
+                        For k As Integer = 19 To csvRecords.Count - 1 Step 16
+                            i2 = i2 + 1
+                            If k + i2 >= csvRecords.Count Then
+                                ' Reset when the index runs past the end, so the next region's scan
+                                ' starts again at the first data row.
+                                i2 = 0
+                                Exit For
+                            End If
+                            ' A row belongs here only if its field 1 equals the current region. Equal
+                            ' consecutive field-3 values in the region give one node.
+                            If csvRecords(k + i2) <> rc2 And csvRecords(k + i2 - 2) = rc1 Then
+                                Dim r_csvServiceFolder As New TreeNodeEx(csvRecords(k + i2))
+                                r_csvServiceFolder.SubFoldersAdded = True
+                                r_csvRegionFolder.Nodes.Add(r_csvServiceFolder)
+                                rc2 = csvRecords(k + i2)
+                                ' Pass n reads (18 + 16n) + (n + 1) = 19 + 17n, which is field 2 of
+                                ' each row. Its field 1 is one place back, its field 3 one place ahead.
+                                For l As Integer = 18 To csvRecords.Count - 1 Step 16
+                                    i3 = i3 + 1
+                                    If l + i3 >= csvRecords.Count Then
+                                        ' Reset when the index runs past the end, so the next
+                                        ' service's scan starts again at the first data row.
+                                        i3 = 0
+                                        Exit For
+                                    End If
+                                    ' A field-2 node is added only under the region and service named
+                                    ' in the fields around it. Equal consecutive values give one node.
+                                    If csvRecords(l + i3) <> rc3 And csvRecords(l + i3 + 1) = rc2 And csvRecords(l + i3 - 1) = rc1 Then
+                                        Dim r_csvFrequencyFolder As New TreeNodeEx(csvRecords(l + i3))
+                                        r_csvFrequencyFolder.SubFoldersAdded = True
+                                        r_csvServiceFolder.Nodes.Add(r_csvFrequencyFolder)
+                                        rc3 = csvRecords(l + i3)
+                                    End If
+                                Next l
+                            End If
+                        Next k
+                    End If
+                Next j
+                TreeViewDrList.TopNode.Expand()
+                parser.Close()
+            End Using
         Catch
         End Try
     End Sub
@@ -375,91 +376,92 @@ Public Class DialogDrSet
         ' Any exception ends the load with no message; nodes already added stay.
         Try
             'ファイルをオープン 
-            Dim parser As New FileIO.TextFieldParser(RepeaterListfilePath, System.Text.Encoding.GetEncoding(932))
+            Using parser As New FileIO.TextFieldParser(RepeaterListfilePath, System.Text.Encoding.GetEncoding(932))
 
-            '読み込み方法をデリミタつきに設定
-            parser.TextFieldType = FileIO.FieldType.Delimited
+                '読み込み方法をデリミタつきに設定
+                parser.TextFieldType = FileIO.FieldType.Delimited
 
-            'デリミタに,を設定
-            parser.Delimiters = New String() {","}
-            'フィールドが「"」で囲まれていない場合は、
-            'フィールドの前後にあるスペースは取り除かれる
-            parser.HasFieldsEnclosedInQuotes = True
-            parser.TrimWhiteSpace = True
-            'すべて読み込む
-            TreeViewDrList.Nodes.Clear()
-            csvRecords.Clear()
-            ' Same flattening as PvRepeaterListOpen; the tree walk relies on 17 fields per row.
-            While Not parser.EndOfData
-                Dim RepeaterListCsvFields As String() = parser.ReadFields()
-                For Each field As String In RepeaterListCsvFields
-                    csvRecords.Add(field)
-                Next
-            End While
+                'デリミタに,を設定
+                parser.Delimiters = New String() {","}
+                'フィールドが「"」で囲まれていない場合は、
+                'フィールドの前後にあるスペースは取り除かれる
+                parser.HasFieldsEnclosedInQuotes = True
+                parser.TrimWhiteSpace = True
+                'すべて読み込む
+                TreeViewDrList.Nodes.Clear()
+                csvRecords.Clear()
+                ' Same flattening as PvRepeaterListOpen; the tree walk relies on 17 fields per row.
+                While Not parser.EndOfData
+                    Dim RepeaterListCsvFields As String() = parser.ReadFields()
+                    For Each field As String In RepeaterListCsvFields
+                        csvRecords.Add(field)
+                    Next
+                End While
 
-            'TreeNodeの作成
-            Dim root_CSVFile As New TreeNodeEx(RepeaterListfileName)
-            Dim rc1 As String
-            Dim rc2 As String
-            Dim rc3 As String
-            rc1 = "Nothing"
-            rc2 = "Nothing"
-            rc3 = "Nothing"
-            Dim i1 As Integer = 0
-            Dim i2 As Integer = 0
-            Dim i3 As Integer = 0
+                'TreeNodeの作成
+                Dim root_CSVFile As New TreeNodeEx(RepeaterListfileName)
+                Dim rc1 As String
+                Dim rc2 As String
+                Dim rc3 As String
+                rc1 = "Nothing"
+                rc2 = "Nothing"
+                rc3 = "Nothing"
+                Dim i1 As Integer = 0
+                Dim i2 As Integer = 0
+                Dim i3 As Integer = 0
 
-            root_CSVFile.SubFoldersAdded = True
-            TreeViewDrList.Nodes.Add(root_CSVFile)
+                root_CSVFile.SubFoldersAdded = True
+                TreeViewDrList.Nodes.Add(root_CSVFile)
 
-            ' Same walk as PvRepeaterListOpen: index 18 + 17n (18, 35, 52 and on), field 1 of each
-            ' 17-field row.
-            For j As Integer = 17 To csvRecords.Count - 1 Step 16
-                i1 = i1 + 1
-                If j + i1 >= csvRecords.Count Then
-                    i1 = 0
-                    Exit For
-                End If
-                If csvRecords(j + i1) <> rc1 Then
-                    Dim r_csvRegionFolder As New TreeNodeEx(csvRecords(j + i1))
-                    r_csvRegionFolder.SubFoldersAdded = True
-                    root_CSVFile.Nodes.Add(r_csvRegionFolder)
-                    rc1 = csvRecords(j + i1)
-                    rc2 = "Nothing"
-                    ' Index 20 + 17n, field 3 of each row; the region check looks two places back
-                    ' at field 1.
-                    For k As Integer = 19 To csvRecords.Count - 1 Step 16
-                        i2 = i2 + 1
-                        If k + i2 >= csvRecords.Count Then
-                            i2 = 0
-                            Exit For
-                        End If
-                        If csvRecords(k + i2) <> rc2 And csvRecords(k + i2 - 2) = rc1 Then
-                            Dim r_csvServiceFolder As New TreeNodeEx(csvRecords(k + i2))
-                            r_csvServiceFolder.SubFoldersAdded = True
-                            r_csvRegionFolder.Nodes.Add(r_csvServiceFolder)
-                            rc2 = csvRecords(k + i2)
-                            ' Index 19 + 17n, field 2 of each row; the region and service checks
-                            ' look one place back at field 1 and one place ahead at field 3.
-                            For l As Integer = 18 To csvRecords.Count - 1 Step 16
-                                i3 = i3 + 1
-                                If l + i3 >= csvRecords.Count Then
-                                    i3 = 0
-                                    Exit For
-                                End If
-                                If csvRecords(l + i3) <> rc3 And csvRecords(l + i3 + 1) = rc2 And csvRecords(l + i3 - 1) = rc1 Then
-                                    Dim r_csvFrequencyFolder As New TreeNodeEx(csvRecords(l + i3))
-                                    r_csvFrequencyFolder.SubFoldersAdded = True
-                                    r_csvServiceFolder.Nodes.Add(r_csvFrequencyFolder)
-                                    rc3 = csvRecords(l + i3)
-                                End If
-                            Next l
-                        End If
-                    Next k
-                End If
-            Next j
-            TreeViewDrList.TopNode.Expand()
-            parser.Close()
+                ' Same walk as PvRepeaterListOpen: index 18 + 17n (18, 35, 52 and on), field 1 of each
+                ' 17-field row.
+                For j As Integer = 17 To csvRecords.Count - 1 Step 16
+                    i1 = i1 + 1
+                    If j + i1 >= csvRecords.Count Then
+                        i1 = 0
+                        Exit For
+                    End If
+                    If csvRecords(j + i1) <> rc1 Then
+                        Dim r_csvRegionFolder As New TreeNodeEx(csvRecords(j + i1))
+                        r_csvRegionFolder.SubFoldersAdded = True
+                        root_CSVFile.Nodes.Add(r_csvRegionFolder)
+                        rc1 = csvRecords(j + i1)
+                        rc2 = "Nothing"
+                        ' Index 20 + 17n, field 3 of each row; the region check looks two places back
+                        ' at field 1.
+                        For k As Integer = 19 To csvRecords.Count - 1 Step 16
+                            i2 = i2 + 1
+                            If k + i2 >= csvRecords.Count Then
+                                i2 = 0
+                                Exit For
+                            End If
+                            If csvRecords(k + i2) <> rc2 And csvRecords(k + i2 - 2) = rc1 Then
+                                Dim r_csvServiceFolder As New TreeNodeEx(csvRecords(k + i2))
+                                r_csvServiceFolder.SubFoldersAdded = True
+                                r_csvRegionFolder.Nodes.Add(r_csvServiceFolder)
+                                rc2 = csvRecords(k + i2)
+                                ' Index 19 + 17n, field 2 of each row; the region and service checks
+                                ' look one place back at field 1 and one place ahead at field 3.
+                                For l As Integer = 18 To csvRecords.Count - 1 Step 16
+                                    i3 = i3 + 1
+                                    If l + i3 >= csvRecords.Count Then
+                                        i3 = 0
+                                        Exit For
+                                    End If
+                                    If csvRecords(l + i3) <> rc3 And csvRecords(l + i3 + 1) = rc2 And csvRecords(l + i3 - 1) = rc1 Then
+                                        Dim r_csvFrequencyFolder As New TreeNodeEx(csvRecords(l + i3))
+                                        r_csvFrequencyFolder.SubFoldersAdded = True
+                                        r_csvServiceFolder.Nodes.Add(r_csvFrequencyFolder)
+                                        rc3 = csvRecords(l + i3)
+                                    End If
+                                Next l
+                            End If
+                        Next k
+                    End If
+                Next j
+                TreeViewDrList.TopNode.Expand()
+                parser.Close()
+            End Using
         Catch
         End Try
 
