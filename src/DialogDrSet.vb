@@ -373,7 +373,7 @@ Public Class DialogDrSet
             RepeaterListfileName = RepeaterListfilePath.Substring(idx + 1)
         End If
 
-        ' Any exception ends the load with no message; nodes already added stay.
+        ' Any exception ends the load with its message; nodes already added stay.
         Try
             'ファイルをオープン 
             Using parser As New FileIO.TextFieldParser(RepeaterListfilePath, System.Text.Encoding.GetEncoding(932))
@@ -462,7 +462,8 @@ Public Class DialogDrSet
                 TreeViewDrList.TopNode.Expand()
                 parser.Close()
             End Using
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
