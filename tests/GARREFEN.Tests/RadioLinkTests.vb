@@ -117,9 +117,20 @@ Public Class RadioLinkTests
         sender.Join()
         ' A blank memo, which the radio marks with a space and three zero bytes, stays empty in the
         ' rows of the call data and of the message.
+        ' S-meter polls are held meanwhile: a reading read together with a DV frame hides it.
         Dim grid As DataGridView = P.UI(Function() GARREFEN.My.MyProject.Forms.DialogDvRxList.DataGridViewDvRxList)
+        Dim polls As Boolean() = P.UI(Function() {P.Form.TimerTaskClick.Enabled, P.Form.TimerGetSignal.Enabled})
+        P.UI(Sub()
+                 P.Form.TimerTaskClick.Enabled = False
+                 P.Form.TimerGetSignal.Enabled = False
+             End Sub)
+        Thread.Sleep(500)
         P.Radio.SendDvCall("JA1ABC", " " & New String(ChrW(0), 3), "CQCQCQ", "JP1YAA A", "JP1YAA G", "No memo", 1)
         P.WaitFor(Function() CStr(grid.Rows(grid.Rows.Count - 1).Cells(4).Value) Like "No memo*", "the message row")
+        P.UI(Sub()
+                 P.Form.TimerTaskClick.Enabled = polls(0)
+                 P.Form.TimerGetSignal.Enabled = polls(1)
+             End Sub)
         Assert.Equal("|", P.UI(Function() grid.Rows(grid.Rows.Count - 2).Cells(2).Value & "|" & grid.Rows(grid.Rows.Count - 1).Cells(2).Value))
     End Sub
 
