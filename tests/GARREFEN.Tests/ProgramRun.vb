@@ -70,12 +70,22 @@ Public Class ProgramRun
 
     ''' <summary>Runs f on the program's UI thread and returns its result.</summary>
     Public Function UI(Of T)(f As Func(Of T)) As T
-        Return CType(Form.Invoke(f), T)
+        Return CType(UiCall(f), T)
     End Function
 
     Public Sub UI(a As Action)
-        Form.Invoke(a)
+        UiCall(a)
     End Sub
+
+    ''' <summary>Invoke, but a UI thread held (e.g. by a window the test leaves open) fails the test.</summary>
+    Private Function UiCall(d As [Delegate]) As Object
+        Dim result As IAsyncResult = Form.BeginInvoke(d)
+        If Not result.AsyncWaitHandle.WaitOne(60000) Then
+            Throw New TimeoutException("The UI thread is held. Open windows: " & String.Join(", ",
+                Application.OpenForms.OfType(Of Form)().Select(Function(w) w.GetType().Name & " '" & w.Text & "'")))
+        End If
+        Return Form.EndInvoke(result)
+    End Function
 
     ''' <summary>Starts a, which opens a modal dialog, without waiting for it to return.</summary>
     Public Sub UIBegin(a As Action)
@@ -132,6 +142,10 @@ Public Class ProgramRun
             WaitFor(Function() Form.ButtonConnect.Enabled AndAlso Not Form.TimerSetRxCall.Enabled, "Disconnect")
             UI(Sub() Form.ButtonConnect.PerformClick())
         End If
+        ' Hidden, the window is not painted again when the windows over it go. As the test process
+        ' ends, Mono aborts the UI thread; an abort in a paint goes to Application.Exit, whose close
+        ' ends the program (EndTask) in a process that is already ending, and the run hangs.
+        UI(Sub() Form.Hide())
         Radio.Stop()
         If Not Socat.HasExited Then Socat.Kill()
         Socat.WaitForExit(5000)
