@@ -49,9 +49,9 @@ Partial Public Class FormMain
                 Dim strArraytoSend() As Byte = System.Text.Encoding.UTF8.GetBytes(strtoSend)
                 Dim ListBS2 As New List(Of Byte)
                 Dim Setdv(0) As Byte
-                Setdv(0) = GARREFEN.FormMain.OPTION_DVMYTEXTRANDOM
+                Setdv(0) = &HD
                 Setrandom = Setdv
-                ' Offset payload is OPTION_DVMYTEXTRANDOM (13) then 00 00 05, so the frame is
+                ' Offset payload is &HD then 00 00 05, so the frame is
                 ' header, 0D 00 00 05, footer.
                 Dim SetPass(2) As Byte
                 SetPass(0) = &H0
@@ -79,10 +79,9 @@ Partial Public Class FormMain
                 Delay(100)
             End If
 
-            ' Only the numeric values of these constants go on the wire: 15 and &H10 give payload
-            ' 0F 10.
+            ' Payload 0F 10.
             Dim Setdvset(1) As Byte
-            Setdvset(0) = GARREFEN.FormMain.OPTION_DVURCALLNAME
+            Setdvset(0) = &HF
             Setdvset(1) = &H10
             Setday = Setdvset
 
@@ -103,8 +102,8 @@ Partial Public Class FormMain
         ElseIf (RadioButtonModeFm.Checked Or RadioButtonModeFmN.Checked) And NumericUpDownFreq.Value.ToString Like "439.*" Then
             ' Payload 0F 11 (15, 17). FM and DV on 439.* send the same bytes.
             Dim SetdvSet(1) As Byte
-            SetdvSet(0) = GARREFEN.FormMain.OPTION_DVURCALLNAME
-            SetdvSet(1) = GARREFEN.FormMain.OPTION_DVACCESSCALLNAME
+            SetdvSet(0) = &HF
+            SetdvSet(1) = &H11
             Setday = SetdvSet
             Try
                 ListBSetG.InsertRange(0, header)
@@ -126,7 +125,7 @@ Partial Public Class FormMain
                 Dim strArraytoSend() As Byte = System.Text.Encoding.UTF8.GetBytes(strtoSend)
                 Dim ListBS2 As New List(Of Byte)
                 Dim Setdv(0) As Byte
-                Setdv(0) = GARREFEN.FormMain.OPTION_DVMYTEXTRANDOM
+                Setdv(0) = &HD
                 Setrandom = Setdv
                 Dim SetPass(2) As Byte
                 SetPass(0) = &H0
@@ -149,8 +148,8 @@ Partial Public Class FormMain
             End If
         ElseIf RadioButtonModeDv.Checked And NumericUpDownFreq.Value.ToString Like "439.*" Then
             Dim SetdvSet(1) As Byte
-            SetdvSet(0) = GARREFEN.FormMain.OPTION_DVURCALLNAME
-            SetdvSet(1) = GARREFEN.FormMain.OPTION_DVACCESSCALLNAME
+            SetdvSet(0) = &HF
+            SetdvSet(1) = &H11
             Setday = SetdvSet
             Try
                 ListBSetG.InsertRange(0, header)
@@ -170,7 +169,7 @@ Partial Public Class FormMain
                 Dim strArraytoSend() As Byte = System.Text.Encoding.UTF8.GetBytes(strtoSend)
                 Dim ListBS2 As New List(Of Byte)
                 Dim Setdv(0) As Byte
-                Setdv(0) = GARREFEN.FormMain.OPTION_DVMYTEXTRANDOM
+                Setdv(0) = &HD
                 Setrandom = Setdv
                 Dim SetPass(2) As Byte
                 SetPass(0) = &H0
@@ -195,8 +194,8 @@ Partial Public Class FormMain
         ElseIf RadioButtonModeDv.Checked And NumericUpDownFreq.Value.ToString Like "434.*" Then
             ' DV on 434.* uses 18 as the second byte, giving payload 0F 12.
             Dim SetdvSet(1) As Byte
-            SetdvSet(0) = GARREFEN.FormMain.OPTION_DVURCALLNAME
-            SetdvSet(1) = GARREFEN.FormMain.OPTION_DVACCESSCALLFREQ
+            SetdvSet(0) = &HF
+            SetdvSet(1) = &H12
             Setday = SetdvSet
             Try
                 ListBSetG.InsertRange(0, header)
@@ -216,7 +215,7 @@ Partial Public Class FormMain
                 Dim strArraytoSend() As Byte = System.Text.Encoding.UTF8.GetBytes(strtoSend)
                 Dim ListBS2 As New List(Of Byte)
                 Dim Setdv(0) As Byte
-                Setdv(0) = GARREFEN.FormMain.OPTION_DVMYTEXTRANDOM
+                Setdv(0) = &HD
                 Setrandom = Setdv
                 Dim SetPass(2) As Byte
                 SetPass(0) = &H0
@@ -241,8 +240,8 @@ Partial Public Class FormMain
             ' In DR mode with "AP" in the repeater name, DUP- sends 0F 11 and DUP+ sends 0F 12. A
             ' RadioButtonOffset5M selection is reset to zero with 0D 00 00 00.
             Dim SetdvSet(1) As Byte
-            SetdvSet(0) = GARREFEN.FormMain.OPTION_DVURCALLNAME
-            SetdvSet(1) = GARREFEN.FormMain.OPTION_DVACCESSCALLNAME
+            SetdvSet(0) = &HF
+            SetdvSet(1) = &H11
             Setday = SetdvSet
             Try
                 ListBSetG.InsertRange(0, header)
@@ -262,7 +261,7 @@ Partial Public Class FormMain
                 Dim strArraytoSend() As Byte = System.Text.Encoding.UTF8.GetBytes(strtoSend)
                 Dim ListBS2 As New List(Of Byte)
                 Dim Setdv(0) As Byte
-                Setdv(0) = GARREFEN.FormMain.OPTION_DVMYTEXTRANDOM
+                Setdv(0) = &HD
                 Setrandom = Setdv
                 Dim SetPass(2) As Byte
                 SetPass(0) = &H0
@@ -285,8 +284,8 @@ Partial Public Class FormMain
             End If
         ElseIf RadioButtonModeDr.Checked And StrOptionDvRepeaterDup = "DUP+" And LabelDvAccessRepeaterName.Text Like "*AP*" Then
             Dim SetdvSet(1) As Byte
-            SetdvSet(0) = GARREFEN.FormMain.OPTION_DVURCALLNAME
-            SetdvSet(1) = GARREFEN.FormMain.OPTION_DVACCESSCALLFREQ
+            SetdvSet(0) = &HF
+            SetdvSet(1) = &H12
             SetOffset = SetdvSet
 
             Try
@@ -307,7 +306,7 @@ Partial Public Class FormMain
                 Dim strArraytoSend() As Byte = System.Text.Encoding.UTF8.GetBytes(strtoSend)
                 Dim ListBS2 As New List(Of Byte)
                 Dim Setdv(0) As Byte
-                Setdv(0) = GARREFEN.FormMain.OPTION_DVMYTEXTRANDOM
+                Setdv(0) = &HD
                 Setrandom = Setdv
                 Dim SetPass(2) As Byte
                 SetPass(0) = &H0
@@ -332,8 +331,8 @@ Partial Public Class FormMain
             ' Repeaters without "AP" in the name get only the duplex frame, and the offset
             ' selection is left unchanged.
             Dim SetdvSet(1) As Byte
-            SetdvSet(0) = GARREFEN.FormMain.OPTION_DVURCALLNAME
-            SetdvSet(1) = GARREFEN.FormMain.OPTION_DVACCESSCALLNAME
+            SetdvSet(0) = &HF
+            SetdvSet(1) = &H11
             SetOffset = SetdvSet
             Try
                 ListBSetG.InsertRange(0, header)
@@ -348,8 +347,8 @@ Partial Public Class FormMain
             End Try
         ElseIf RadioButtonModeDr.Checked And StrOptionDvRepeaterDup = "DUP+" And Not LabelDvAccessRepeaterName.Text Like "*AP*" Then
             Dim SetdvSet(1) As Byte
-            SetdvSet(0) = GARREFEN.FormMain.OPTION_DVURCALLNAME
-            SetdvSet(1) = GARREFEN.FormMain.OPTION_DVACCESSCALLFREQ
+            SetdvSet(0) = &HF
+            SetdvSet(1) = &H12
             SetOffset = SetdvSet
             Try
                 ListBSetG.InsertRange(0, header)
@@ -373,8 +372,8 @@ Partial Public Class FormMain
         Dim Setdv(1) As Byte
         Dim ListBS2 As New List(Of Byte)
 
-        Setdv(0) = GARREFEN.FormMain.OPTION_DVREPEATEROFFSET
-        Setdv(1) = GARREFEN.FormMain.OPTION_DVACCESSCALLNAME
+        Setdv(0) = &H15
+        Setdv(1) = &H11
         Dim SetPass2() As Byte = Setdv
         Try
             ListBS2.InsertRange(0, header)

@@ -345,7 +345,7 @@ Partial Public Class FormMain
         Module_Delay.Delay(20)
 
         Dim Data As String = ""
-        Dim BytArrayOffset(OPTION_DVREPEATEROFFSET - 1) As Integer
+        Dim BytArrayOffset(20) As Integer
 
         Dim arguments(0) As Object
         Dim RxDataCiv As String
@@ -623,9 +623,9 @@ Partial Public Class FormMain
             Module_Delay.Delay(100)
 
             'マジックナンバー
-            ByteSendData = New Byte() {&H6, OPTION_FREQ_STEP, &H1}
+            ByteSendData = New Byte() {&H6, &H17, &H1}
 
-            ' Same mode command as FM, with OPTION_FREQ_STEP in place of &H5, and the same
+            ' Same mode command as FM, with &H17 in place of &H5, and the same
             ' Bl1stBoot gate on the write.
             Try
                 ListSendData.InsertRange(0, Header)

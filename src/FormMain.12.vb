@@ -174,7 +174,7 @@ Partial Public Class FormMain
             If BlTaskClick = False Then
                 '終わる時にシグナル取得の途中だったら終われないから
                 Dim listData As New List(Of Byte)
-                Dim options() As Byte = New Byte() {OPTION_DVREPEATEROFFSET, &H2} 'Memoriesモード
+                Dim options() As Byte = New Byte() {&H15, &H2} 'Memoriesモード
                 Try
                     listData.InsertRange(0, header)
                     listData.AddRange(options)
@@ -220,7 +220,7 @@ Partial Public Class FormMain
     ''' </summary>
     Private Sub PvGetVolume()
         Dim listData As New List(Of Byte)
-        Dim options() As Byte = New Byte() {OPTION_DVREPEATERDUP, &H1}
+        Dim options() As Byte = New Byte() {&H14, &H1}
         Try
             listData.InsertRange(0, header)
             listData.AddRange(options)
@@ -244,7 +244,7 @@ Partial Public Class FormMain
 
         If axCheck = True And IntTaskPass = 0 Then
             Dim listData As New List(Of Byte)
-            Dim options() As Byte = New Byte() {OPTION_DVREPEATERDUP, &H1}
+            Dim options() As Byte = New Byte() {&H14, &H1}
             Try
                 listData.InsertRange(0, header)
                 listData.AddRange(options)
@@ -352,8 +352,8 @@ Partial Public Class FormMain
             PvStopGetSignal()
             Dim listData As New List(Of Byte)
             ' The last two bytes are the level value for High. Each power button sends its own
-            ' pair after OPTION_DVREPEATERDUP, &HA.
-            Dim options() As Byte = New Byte() {OPTION_DVREPEATERDUP, &HA, &H2, &H37}
+            ' pair after &H14, &HA.
+            Dim options() As Byte = New Byte() {&H14, &HA, &H2, &H37}
             Try
                 listData.InsertRange(0, header)
                 listData.AddRange(options)
@@ -374,7 +374,7 @@ Partial Public Class FormMain
         If RadioButtonRfMid.Checked = True Then
             PvStopGetSignal()
             Dim listData As New List(Of Byte)
-            Dim options() As Byte = New Byte() {OPTION_DVREPEATERDUP, &HA, &H2, &H4}
+            Dim options() As Byte = New Byte() {&H14, &HA, &H2, &H4}
             Try
                 listData.InsertRange(0, header)
                 listData.AddRange(options)
@@ -392,7 +392,7 @@ Partial Public Class FormMain
         If RadioButtonRfLow2.Checked = True Then
             PvStopGetSignal()
             Dim listData As New List(Of Byte)
-            Dim options() As Byte = New Byte() {OPTION_DVREPEATERDUP, &HA, &H1, &H35}
+            Dim options() As Byte = New Byte() {&H14, &HA, &H1, &H35}
             Try
                 listData.InsertRange(0, header)
                 listData.AddRange(options)
@@ -410,7 +410,7 @@ Partial Public Class FormMain
         If RadioButtonRfLow1.Checked = True Then
             PvStopGetSignal()
             Dim listData As New List(Of Byte)
-            Dim options() As Byte = New Byte() {OPTION_DVREPEATERDUP, &HA, &H1, &H1}
+            Dim options() As Byte = New Byte() {&H14, &HA, &H1, &H1}
             Try
                 listData.InsertRange(0, header)
                 listData.AddRange(options)
@@ -428,7 +428,7 @@ Partial Public Class FormMain
         If RadioButtonRfSLow.Checked = True Then
             PvStopGetSignal()
             Dim listData As New List(Of Byte)
-            Dim options() As Byte = New Byte() {OPTION_DVREPEATERDUP, &HA, &H0, &H32}
+            Dim options() As Byte = New Byte() {&H14, &HA, &H0, &H32}
             Try
                 listData.InsertRange(0, header)
                 listData.AddRange(options)
@@ -448,7 +448,7 @@ Partial Public Class FormMain
     ''' </summary>
     Private Sub PvGetRfPower()
         Dim listData As New List(Of Byte)
-        Dim options() As Byte = New Byte() {OPTION_DVREPEATERDUP, &HA}
+        Dim options() As Byte = New Byte() {&H14, &HA}
         Try
             listData.InsertRange(0, header)
             listData.AddRange(options)
@@ -472,7 +472,7 @@ Partial Public Class FormMain
 
         If ayCheck = True Then
             Dim listData As New List(Of Byte)
-            Dim options() As Byte = New Byte() {OPTION_DVREPEATERDUP, &HA}
+            Dim options() As Byte = New Byte() {&H14, &HA}
             Try
                 listData.InsertRange(0, header)
                 listData.AddRange(options)
@@ -503,11 +503,11 @@ Partial Public Class FormMain
             PvStopGetSignal()
             intSquelch = NumericUpDownSquelch.Value
             SetSquelch()
-            ' Values up to OPTION_DVREPEATERFILEPATH select Open. Values from OPTION_FREQ_STEP to
+            ' Values up to 22 select Open. Values from 23 to
             ' 46 select Auto. Anything else clears both buttons.
-            If intSquelch <= OPTION_DVREPEATERFILEPATH Then
+            If intSquelch <= 22 Then
                 RadioButtonSqOpen.Checked = True
-            ElseIf intSquelch >= OPTION_FREQ_STEP And intSquelch <= 46 Then
+            ElseIf intSquelch >= 23 And intSquelch <= 46 Then
                 RadioButtonSqAuto.Checked = True
             Else
                 RadioButtonSqOpen.Checked = False
@@ -519,7 +519,7 @@ Partial Public Class FormMain
 
     Private Sub PvGetSquelch()
         Dim listData As New List(Of Byte)
-        Dim options() As Byte = New Byte() {OPTION_DVREPEATERDUP, &H3}
+        Dim options() As Byte = New Byte() {&H14, &H3}
         Try
             listData.InsertRange(0, header)
             listData.AddRange(options)
@@ -544,7 +544,7 @@ Partial Public Class FormMain
 
         If azCheck = True And IntTaskPass = 1 Then
             Dim listData As New List(Of Byte)
-            Dim options() As Byte = New Byte() {OPTION_DVREPEATERDUP, &H3}
+            Dim options() As Byte = New Byte() {&H14, &H3}
             Try
                 listData.InsertRange(0, header)
                 listData.AddRange(options)

@@ -11,7 +11,7 @@ Partial Public Class FormMain
     Private Sub RadioButtonSqOpen_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonSqOpen.CheckedChanged
         If RadioButtonSqOpen.Checked = True Then
             Call PvStopGetSignal()
-            Dim BytAryCmd() As Byte = {OPTION_DVREPEATERDUP, &H3, &H0, &H0}
+            Dim BytAryCmd() As Byte = {&H14, &H3, &H0, &H0}
             Dim ListSndData As New List(Of Byte)
             Try
                 ListSndData.InsertRange(0, header)
@@ -33,7 +33,7 @@ Partial Public Class FormMain
     Private Sub RadioButtonSqAuto_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonSqAuto.CheckedChanged
         If RadioButtonSqAuto.Checked = True Then
             Call PvStopGetSignal()
-            Dim BytAryCmd() As Byte = {OPTION_DVREPEATERDUP, &H3, &H0, &H46}
+            Dim BytAryCmd() As Byte = {&H14, &H3, &H0, &H46}
             Dim ListSndData As New List(Of Byte)
             Try
                 ListSndData.InsertRange(0, header)
@@ -127,8 +127,8 @@ Partial Public Class FormMain
                     SerialPort1.Write(New Byte() {&HFE}, 0, 1)
                     cntPowerOff += 1
                     ToolStripStatusLabel1.Text = "PowerOFF..." & cntPowerOff
-                    ' The power-off wake count ends at OPTION_DVMYTEXTRANDOM instead of 50.
-                    If cntPowerOff = OPTION_DVMYTEXTRANDOM Then
+                    ' The power-off wake count ends at 13 instead of 50.
+                    If cntPowerOff = 13 Then
                         TimerSpace.Enabled = False
                         Dim ListSndData As New List(Of Byte)
                         Dim BytAryCmd() As Byte = {24, 0}
@@ -210,14 +210,13 @@ Partial Public Class FormMain
                             BytAryByteData(I) = &HFE
                         Next
                     Case 9600
-                        ' Only slots 0 to OPTION_DVMYTEXTRANDOM become &HFE. The rest stay zero
-                        ' but are still sent after the FE run. OPTION_DVMYTEXTRANDOM must not
-                        ' exceed 80, or this loop throws outside the Try.
-                        For I As Integer = 0 To OPTION_DVMYTEXTRANDOM
+                        ' Only slots 0 to 13 become &HFE. The rest stay zero but are still sent
+                        ' after the FE run.
+                        For I As Integer = 0 To 13
                             BytAryByteData(I) = &HFE
                         Next
                     Case 4800
-                        For I As Integer = 0 To OPTION_DVMYTEXTRANDOM
+                        For I As Integer = 0 To 13
                             BytAryByteData(I) = &HFE
                         Next
                 End Select
@@ -249,11 +248,11 @@ Partial Public Class FormMain
                             BytAryByteData(I) = &HFE
                         Next
                     Case 9600
-                        For I As Integer = 0 To OPTION_DVMYTEXTRANDOM
+                        For I As Integer = 0 To 13
                             BytAryByteData(I) = &HFE
                         Next
                     Case 4800
-                        For I As Integer = 0 To OPTION_DVMYTEXTRANDOM
+                        For I As Integer = 0 To 13
                             BytAryByteData(I) = &HFE
                         Next
                 End Select

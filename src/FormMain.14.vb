@@ -299,9 +299,8 @@ Partial Public Class FormMain
                     TimerGetVolume.Enabled = True
                     BlTaskPassed = False
                 Case 1
-                    ' Progress runs 0, 20, 40, 60, 80, 100 across steps 0 to 5;
-                    ' OPTION_DVREPEATERDUP supplies the 20.
-                    ToolStripProgressBar1.Value = OPTION_DVREPEATERDUP
+                    ' Progress runs 0, 20, 40, 60, 80, 100 across steps 0 to 5.
+                    ToolStripProgressBar1.Value = 20
                     ToolStripStatusLabel1.Text = "Loading Squelch..."
                     TimerGetSquelch.Enabled = True
                     BlTaskPassed = False

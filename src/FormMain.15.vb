@@ -334,7 +334,7 @@ Partial Public Class FormMain
         Dim list_send5 As New List(Of Byte)
 
         ' Payload is three offset bytes: {0, 0, 5} for the 5M button, {0, 0, 0} for zero.
-        Dim data_to_send5_2() As Byte = {OPTION_DVMYTEXTRANDOM}
+        Dim data_to_send5_2() As Byte = {&HD}
         data_out5 = data_to_send5_2
 
         Dim offset() As Byte
@@ -625,7 +625,7 @@ Partial Public Class FormMain
 
                 Dim list_send As New List(Of Byte)
 
-                Dim data_to_send() As Byte = {&H6, OPTION_FREQ_STEP, &H1}
+                Dim data_to_send() As Byte = {&H6, &H17, &H1}
                 Dim data_out() As Byte = data_to_send
 
                 Try
@@ -664,7 +664,7 @@ Partial Public Class FormMain
     End Sub
 
     ''' <summary>
-    ''' The first tick sets the flag and switches the interval to OPTION_DVREPEATERDUP. Any later
+    ''' The first tick sets the flag and switches the interval to 20 ms. Any later
     ''' tick stops TimerGetSignal and clears the flag, whatever the mode.
     ''' </summary>
     Private Sub TimerDelay_Tick(sender As Object, e As EventArgs) Handles TimerDelay.Tick
@@ -674,7 +674,7 @@ Partial Public Class FormMain
 
         If BlNowReceivingDv1stCs = False Then
             BlNowReceivingDv1stCs = True
-            TimerDelay.Interval = OPTION_DVREPEATERDUP
+            TimerDelay.Interval = 20
         ElseIf BlNowReceivingDv1stCs = True And RadioButtonModeDv.Checked = False And RadioButtonModeDr.Checked = False Then
             TimerGetSignal.Enabled = False
             BlNowReceivingDv1stCs = False

@@ -22,7 +22,7 @@ Partial Public Class FormMain
     ''' <summary>
     ''' Bounds are upper indexes, so this array holds 11 elements and RxBuf holds 1025.
     ''' </summary>
-    Dim intTxBuf(OPTION_DVMYCALLMEMO - 1) As Integer
+    Dim intTxBuf(10) As Integer
     Dim RxBuf(1024) As Byte
 
     Dim RxBufRig(256) As Byte

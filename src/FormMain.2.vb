@@ -155,7 +155,7 @@ Partial Public Class FormMain
             ' Only an open port, whose header MyTimerTask or Connect has built, is written to.
             If blGetControlTask And IntTaskPass = 0 And SerialPort1.IsOpen Then
                 Dim body As New List(Of Byte)
-                Dim b As Byte() = {OPTION_DVREPEATERDUP, &H1}
+                Dim b As Byte() = {&H14, &H1}
                 Try
                     ' The frame is header, then command bytes, then footer.
                     body.InsertRange(0, header)

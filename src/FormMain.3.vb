@@ -64,31 +64,31 @@ Partial Public Class FormMain
                     StrBuf(page) = "DVMYCALL=" + StrOptionDvMyCall
                 Case 10
                     StrBuf(page) = "DVMYCALLTL=" + StrOptionDvMyCallTl
-                Case 11
+                Case OPTION_DVMYCALLMEMO
                     StrBuf(page) = "DVMYCALLMEMO=" + StrOptionDvMyCallMemo
-                Case 12
+                Case OPTION_DVMYTEXT
                     StrBuf(page) = "DVMYTEXT=" + StrOptionDvMyText
-                Case 13
+                Case OPTION_DVMYTEXTRANDOM
                     StrBuf(page) = "DVMYTEXTRANDOM=" + StroptionDvTextRandomOn
-                Case 14
+                Case OPTION_DVURCALL
                     StrBuf(page) = "DVURCALL=" + StrOptionDvUrCall
-                Case 15
+                Case OPTION_DVURCALLNAME
                     StrBuf(page) = "DVURCALLNAME=" + StrOptionDvUrCallName
                 Case 16
                     StrBuf(page) = "DVACCESSCALL=" + StrOptionDvAccessCall
-                Case 17
+                Case OPTION_DVACCESSCALLNAME
                     StrBuf(page) = "DVACCESSCALLNAME=" + StrOptionDvAccessCallName
-                Case 18
+                Case OPTION_DVACCESSCALLFREQ
                     StrBuf(page) = "DVACCESSCALLFREQ=" + StrOptionDvAccessCallFreq
-                Case 19
+                Case OPTION_DVGATEWAYCALL
                     StrBuf(page) = "DVGATEWAYCALL=" + StrOptionDvGatewayCall
-                Case 20
+                Case OPTION_DVREPEATERDUP
                     StrBuf(page) = "DVREPEATERDUP=" + StrOptionDvRepeaterDup
-                Case 21
+                Case OPTION_DVREPEATEROFFSET
                     StrBuf(page) = "DVREPEATEROFFSET=" + StrOptionDvRepeaterOffset
-                Case 22
+                Case OPTION_DVREPEATERFILEPATH
                     StrBuf(page) = "DVREPEATERFILEPATH=" + StrOptionDvRepeaterFilePath
-                Case 23
+                Case OPTION_FREQ_STEP
                     StrBuf(page) = "FREQ_STEP=" + StrOptionFreqStep
                 Case 24
                     StrBuf(page) = "BALOONDISP=" + CStr(IntOptionBaloonDisp)
@@ -167,15 +167,15 @@ Partial Public Class FormMain
                 Case 10
                     StrOptionDvMyCallTl = StrBufSecond(intFirstPage)
                     ComboBoxDvCallAtoF.SelectedItem = StrOptionDvMyCallTl
-                Case 11
+                Case OPTION_DVMYCALLMEMO
                     StrOptionDvMyCallMemo = StrBufSecond(intFirstPage)
                     TextBoxDvCallMemo.Text = StrOptionDvMyCallMemo
-                Case 12
+                Case OPTION_DVMYTEXT
                     StrOptionDvMyText = StrBufSecond(intFirstPage)
                     ' The saved message is selected only if that text is already in the list,
                     ' which also depends on PlLoadDvText having run first.
                     ComboBoxDvTxMessage.SelectedItem = StrOptionDvMyText
-                Case 13
+                Case OPTION_DVMYTEXTRANDOM
                     StroptionDvTextRandomOn = StrBufSecond(intFirstPage)
                     ' Random sending is turned on only when the message list already has entries,
                     ' so PlLoadDvText must run before this method for a saved "1" to take effect.
@@ -186,31 +186,31 @@ Partial Public Class FormMain
                     ElseIf StroptionDvTextRandomOn = "0" Then
                         CheckBoxDvTxMessageRandom.Enabled = True
                     End If
-                Case 14
+                Case OPTION_DVURCALL
                     StrOptionDvUrCall = StrBufSecond(intFirstPage)
                     ' An empty UR call keeps the text already in the box.
                     If StrOptionDvUrCall = "" Then
                     Else
                         TextBoxDvUrCall.Text = StrOptionDvUrCall
                     End If
-                Case 15
+                Case OPTION_DVURCALLNAME
                     StrOptionDvUrCallName = StrBufSecond(intFirstPage)
                     LabelDvUrCallName.Text = StrOptionDvUrCallName
                 Case 16
                     StrOptionDvAccessCall = StrBufSecond(intFirstPage)
                     TextBoxDvAccessR1.Text = StrOptionDvAccessCall
-                Case 17
+                Case OPTION_DVACCESSCALLNAME
                     StrOptionDvAccessCallName = StrBufSecond(intFirstPage)
                     LabelDvAccessRepeaterName.Text = StrOptionDvAccessCallName  'repeaterlist.csv　読込後に表示
-                Case 18
+                Case OPTION_DVACCESSCALLFREQ
                     StrOptionDvAccessCallFreq = StrBufSecond(intFirstPage)
                     LabelDvRepeaterFreq.Text = StrOptionDvAccessCallFreq
-                Case 19
+                Case OPTION_DVGATEWAYCALL
                     StrOptionDvGatewayCall = StrBufSecond(intFirstPage)
                     If StrOptionDvUrCall <> "CQ CQ CQ" Then TextBoxDvGatewayR2.Text = StrOptionDvGatewayCall
-                Case 20
+                Case OPTION_DVREPEATERDUP
                     StrOptionDvRepeaterDup = StrBufSecond(intFirstPage)
-                Case 21
+                Case OPTION_DVREPEATEROFFSET
                     StrOptionDvRepeaterOffset = StrBufSecond(intFirstPage)
                     Select Case StrOptionDvRepeaterOffset
                         Case "5"
@@ -218,12 +218,12 @@ Partial Public Class FormMain
                         Case "0"
                             RadioButtonOffsetZero.Checked = True
                     End Select
-                Case 22
+                Case OPTION_DVREPEATERFILEPATH
                     StrOptionDvRepeaterFilePath = StrBufSecond(intFirstPage)
                     ' The path is only shown in DialogDrSet. PlSaveOptions writes
                     ' StrOptionDvRepeaterFilePath, not that text box.
                     DialogDrSet.TextBoxFilePathRepeaterList.Text = StrOptionDvRepeaterFilePath
-                Case 23
+                Case OPTION_FREQ_STEP
                     StrOptionFreqStep = StrBufSecond(intFirstPage)
                     Select Case StrOptionFreqStep
                         Case "10k"
@@ -336,8 +336,7 @@ Partial Public Class FormMain
 #Region "Dr"
     '■ダイアログテキストの保存
     Public Sub PlSaveDvText()
-        ' Index 0 is unused and pages run to 10, so OPTION_DVMYCALLMEMO must be at least 11.
-        Dim strBufDvText(OPTION_DVMYCALLMEMO - 1) As String
+        Dim strBufDvText(10) As String
         ' The count is read once, and the loop runs from 0 to it, so case 0 runs even when the
         ' list is empty.
         Dim intComboListCount As Integer = ComboBoxDvTxMessage.Items.Count
@@ -434,9 +433,9 @@ Partial Public Class FormMain
             My.Computer.FileSystem.WriteAllText(Application.StartupPath + StrSaveDvTextOptionPath, "", False)
             Return
         End Try
-        ' Indexes up to OPTION_DVMYCALLMEMO - 1 are written. The exit at the bottom of the loop
+        ' Indexes up to 10 are written. The exit at the bottom of the loop
         ' keeps intFirstPage within that bound.
-        ReDim strBufSecond(OPTION_DVMYCALLMEMO - 1)
+        ReDim strBufSecond(10)
 
         intFirstPage = 1
         For Each buf As String In strBufFirst
@@ -486,7 +485,7 @@ Partial Public Class FormMain
                     ComboBoxDvTxMessage.Items.Add(StrOptionDvText10)
             End Select
             intFirstPage += 1
-            If intFirstPage = OPTION_DVMYCALLMEMO Then Exit For
+            If intFirstPage = 11 Then Exit For
         Next
     End Sub
 

@@ -9,9 +9,7 @@ Partial Public Class FormMain
     Private Sub RcvDataToRadio1()
         '出力データバッファの定義
         Dim intCivAdress As Byte 'CIV アドレス
-        ' Every index read into intDummy must lie under this bound, both 7 to 9 and the OPTION_
-        ' indexes used by the ID-51 loops.
-        Dim intDummy(OPTION_DVREPEATEROFFSET - 1) As Integer
+        Dim intDummy(20) As Integer
         Dim strDummy As String 'データバッファ
         ' The address box must hold a hex byte from 00 to FF. Empty or other text throws here,
         ' outside every Try, before any frame is looked at.
@@ -33,7 +31,7 @@ Partial Public Class FormMain
                 Case RIG_ID51P1P2 'ID-51plus2
                     ' A reply frame is &HFE &HFE, then &HE0 and the radio address, then the
                     ' command and sub-command, with data from index 6.
-                    If BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = &HE0 And BytRxBufRig1(3) = intCivAdress And BytRxBufRig1(4) = OPTION_DVREPEATERDUP And BytRxBufRig1(5) = 1 Then
+                    If BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = &HE0 And BytRxBufRig1(3) = intCivAdress And BytRxBufRig1(4) = &H14 And BytRxBufRig1(5) = 1 Then
                         Try
                             strDummy = ""
                             If Not BytRxBufRig2(0) = &H0 Then
@@ -54,10 +52,10 @@ Partial Public Class FormMain
                                         strDummy = Convert.ToString(BytRxBufRig1(7), 16) + (BytRxBufRig1(6) * 100)
                                     End If
                                 Case RIG_ID51 'ID-51
-                                    If BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H0 Then
-                                        strDummy = Convert.ToString(BytRxBufRig1(OPTION_DVURCALL), 16)
-                                    ElseIf BytRxBufRig1(OPTION_DVMYTEXTRANDOM) >= &H1 Then
-                                        strDummy = Convert.ToString(BytRxBufRig1(OPTION_DVURCALL), 16) + (BytRxBufRig1(OPTION_DVMYTEXTRANDOM) * 100)
+                                    If BytRxBufRig1(13) = &H0 Then
+                                        strDummy = Convert.ToString(BytRxBufRig1(14), 16)
+                                    ElseIf BytRxBufRig1(13) >= &H1 Then
+                                        strDummy = Convert.ToString(BytRxBufRig1(14), 16) + (BytRxBufRig1(13) * 100)
                                     End If
                             End Select
                             'Volume Enable
@@ -79,7 +77,7 @@ Partial Public Class FormMain
                         Catch ex As Exception
                             MsgBox(ex.Message)
                         End Try
-                    ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = &HE0 And BytRxBufRig1(3) = intCivAdress And BytRxBufRig1(4) = OPTION_DVREPEATERDUP And BytRxBufRig1(5) = 3 Then
+                    ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = &HE0 And BytRxBufRig1(3) = intCivAdress And BytRxBufRig1(4) = &H14 And BytRxBufRig1(5) = 3 Then
                         Try
                             strDummy = ""
                             NumericUpDownSquelch.Enabled = True
@@ -102,10 +100,10 @@ Partial Public Class FormMain
                                         strDummy = Convert.ToString(BytRxBufRig1(7), 16) + (BytRxBufRig1(6) * 100)
                                     End If
                                 Case RIG_ID51 'ID-51
-                                    If BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H0 Then
-                                        strDummy = Convert.ToString(BytRxBufRig1(OPTION_DVURCALL), 16)
-                                    ElseIf BytRxBufRig1(OPTION_DVMYTEXTRANDOM) >= &H1 Then
-                                        strDummy = Convert.ToString(BytRxBufRig1(OPTION_DVURCALL), 16) + (BytRxBufRig1(OPTION_DVMYTEXTRANDOM) * 100)
+                                    If BytRxBufRig1(13) = &H0 Then
+                                        strDummy = Convert.ToString(BytRxBufRig1(14), 16)
+                                    ElseIf BytRxBufRig1(13) >= &H1 Then
+                                        strDummy = Convert.ToString(BytRxBufRig1(14), 16) + (BytRxBufRig1(13) * 100)
                                     End If
                             End Select
                             NumericUpDownSquelch.Value = Decimal.Parse(strDummy)
@@ -137,17 +135,17 @@ Partial Public Class FormMain
                                     ' reply.
                                     If BytRxBufRig1(5) = &H5 And BytRxBufRig1(6) = &H1 Then
                                         RadioButtonModeFm.Checked = True
-                                    ElseIf BytRxBufRig1(5) = OPTION_FREQ_STEP And BytRxBufRig1(6) = &H1 Then
+                                    ElseIf BytRxBufRig1(5) = &H17 And BytRxBufRig1(6) = &H1 Then
                                         RadioButtonModeDv.Checked = True
                                     ElseIf BytRxBufRig1(5) = &H5 And BytRxBufRig1(6) = &H2 Then
                                         RadioButtonModeFmN.Checked = True
                                     End If
                                 Case RIG_ID51 'ID-51
-                                    If BytRxBufRig1(OPTION_DVMYCALLMEMO) = &H5 And BytRxBufRig1(OPTION_DVMYTEXT) = &H1 Then
+                                    If BytRxBufRig1(11) = &H5 And BytRxBufRig1(12) = &H1 Then
                                         RadioButtonModeFm.Checked = True
-                                    ElseIf BytRxBufRig1(OPTION_DVMYCALLMEMO) = OPTION_FREQ_STEP And BytRxBufRig1(OPTION_DVMYTEXT) = &H1 Then
+                                    ElseIf BytRxBufRig1(11) = &H17 And BytRxBufRig1(12) = &H1 Then
                                         RadioButtonModeDv.Checked = True
-                                    ElseIf BytRxBufRig1(OPTION_DVMYCALLMEMO) = &H5 And BytRxBufRig1(OPTION_DVMYTEXT) = &H2 Then
+                                    ElseIf BytRxBufRig1(11) = &H5 And BytRxBufRig1(12) = &H2 Then
                                         RadioButtonModeFmN.Checked = True
                                     End If
                             End Select
@@ -161,7 +159,7 @@ Partial Public Class FormMain
                         Catch ex As Exception
                             MsgBox(ex.Message)
                         End Try
-                    ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = &HE0 And BytRxBufRig1(3) = intCivAdress And BytRxBufRig1(4) = OPTION_DVREPEATERDUP And BytRxBufRig1(5) = 10 Then
+                    ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = &HE0 And BytRxBufRig1(3) = intCivAdress And BytRxBufRig1(4) = &H14 And BytRxBufRig1(5) = 10 Then
                         Try
                             RadioButtonRfHigh.Enabled = True
                             RadioButtonRfMid.Enabled = True
@@ -193,15 +191,15 @@ Partial Public Class FormMain
                                         RadioButtonRfSLow.Checked = True
                                     End If
                                 Case RIG_ID51 'ID-51
-                                    If BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H2 And (BytRxBufRig1(OPTION_DVURCALL) >= &H5 And BytRxBufRig1(OPTION_DVURCALL) <= &H55) Then
+                                    If BytRxBufRig1(13) = &H2 And (BytRxBufRig1(14) >= &H5 And BytRxBufRig1(14) <= &H55) Then
                                         RadioButtonRfHigh.Checked = True
-                                    ElseIf (BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H1 Xor BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H2) And (BytRxBufRig1(OPTION_DVURCALL) >= &H54 And BytRxBufRig1(OPTION_DVURCALL) <= &H99) Then
+                                    ElseIf (BytRxBufRig1(13) = &H1 Xor BytRxBufRig1(13) = &H2) And (BytRxBufRig1(14) >= &H54 And BytRxBufRig1(14) <= &H99) Then
                                         RadioButtonRfMid.Checked = True
-                                    ElseIf BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H1 And (BytRxBufRig1(OPTION_DVURCALL) >= &H2 And BytRxBufRig1(OPTION_DVURCALL) <= &H53) Then
+                                    ElseIf BytRxBufRig1(13) = &H1 And (BytRxBufRig1(14) >= &H2 And BytRxBufRig1(14) <= &H53) Then
                                         RadioButtonRfLow2.Checked = True
-                                    ElseIf BytRxBufRig1(OPTION_DVMYTEXTRANDOM) <= &H1 And (BytRxBufRig1(OPTION_DVURCALL) >= &H51 And BytRxBufRig1(OPTION_DVURCALL) <= &H99) Then
+                                    ElseIf BytRxBufRig1(13) <= &H1 And (BytRxBufRig1(14) >= &H51 And BytRxBufRig1(14) <= &H99) Then
                                         RadioButtonRfLow1.Checked = True
-                                    ElseIf BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H0 And BytRxBufRig1(OPTION_DVURCALL) <= &H32 Then
+                                    ElseIf BytRxBufRig1(13) = &H0 And BytRxBufRig1(14) <= &H32 Then
                                         RadioButtonRfSLow.Checked = True
                                     End If
                             End Select
@@ -253,15 +251,15 @@ Partial Public Class FormMain
                                         End Select
                                     Next
                                 Case RIG_ID51 'ID-51
-                                    For i As Integer = OPTION_DVURCALLNAME To OPTION_DVMYTEXTRANDOM Step -1
+                                    For i As Integer = 15 To 13 Step -1
                                         Select Case i
-                                            Case OPTION_DVMYTEXTRANDOM
+                                            Case 13
                                                 If intDummy(i) < 10 Then
                                                     strDummy &= ("." & ("0" & intDummy(i)))
                                                 Else
                                                     strDummy &= ("." & intDummy(i))
                                                 End If
-                                            Case OPTION_DVURCALLNAME, OPTION_DVURCALL
+                                            Case 15, 14
                                                 strDummy &= intDummy(i).ToString("00")
                                         End Select
                                     Next
@@ -289,7 +287,7 @@ Partial Public Class FormMain
                         Catch ex As Exception
                             MsgBox(ex.Message)
                         End Try
-                    ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = &HE0 And BytRxBufRig1(3) = intCivAdress And BytRxBufRig1(4) = OPTION_DVREPEATEROFFSET And BytRxBufRig1(5) = 2 Then
+                    ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = &HE0 And BytRxBufRig1(3) = intCivAdress And BytRxBufRig1(4) = &H15 And BytRxBufRig1(5) = 2 Then
                         Try
                             '受信成功時に動作
                             'BeginInvokeではイベントを飛ばすだけなので
@@ -412,7 +410,7 @@ Partial Public Class FormMain
                         '*********************************
                         'パケット崩れ受信処理2012.11.19
                         '*********************************
-                        If BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = intCivAdress And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = OPTION_DVREPEATERDUP And BytRxBufRig1(5) = &H1 Then
+                        If BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = intCivAdress And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H14 And BytRxBufRig1(5) = &H1 Then
                             'FE FE E0 AA 14 01 00 00 28 FD
                             'Title:ICOMデータの受信確認
                             If Not Bl1stBoot Then
@@ -423,7 +421,7 @@ Partial Public Class FormMain
                                 ToolStripStatusLabel1.Text = "Loading Volume..."
                                 PvGetSquelch()
                             End If
-                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = intCivAdress And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = OPTION_DVREPEATERDUP And BytRxBufRig1(5) = 3 Then
+                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = intCivAdress And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H14 And BytRxBufRig1(5) = 3 Then
                             'Title:ICOMデータの受信確認
                             If Not Bl1stBoot Then
                                 ToolStripProgressBar1.Value = 20
@@ -437,7 +435,7 @@ Partial Public Class FormMain
                                 ToolStripStatusLabel1.Text = "Loading Mode..."
                                 PvGetRfPower()
                             End If
-                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = intCivAdress And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = OPTION_DVREPEATERDUP And BytRxBufRig1(5) = 10 Then
+                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = intCivAdress And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H14 And BytRxBufRig1(5) = 10 Then
                             If Not Bl1stBoot Then
                                 'Title:ICOMデータの受信確認
                                 ToolStripProgressBar1.Value = 40
@@ -451,7 +449,7 @@ Partial Public Class FormMain
                                 ToolStripStatusLabel1.Text = "Loading Frequency..."
                                 PvSetRxCall1()
                             End If
-                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = intCivAdress And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = OPTION_DVREPEATEROFFSET And BytRxBufRig1(5) = 2 Then
+                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = intCivAdress And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H15 And BytRxBufRig1(5) = 2 Then
                             GoTo lblJumpSearch253
                         ElseIf BytRxBufRig1(4) = &H20 And BytRxBufRig1(5) = &H0 And BytRxBufRig1(6) = &H0 And BytRxBufRig1(7) = &H1 Then
                             If Not Bl1stBoot Then
@@ -496,7 +494,7 @@ Partial Public Class FormMain
 lblJumpSearch253:
                     ElseIf BytRxBufRig1(IntSearch253_1 + 0) = &HFE And BytRxBufRig1(IntSearch253_1 + 1) = &HFE And BytRxBufRig1(IntSearch253_1 + 2) = &HE0 And BytRxBufRig1(IntSearch253_1 + 3) = intCivAdress And BytRxBufRig1(IntSearch253_1 + 4) = &HFA And BytRxBufRig1(IntSearch253_1 + 5) = &HFD Then
                         GoTo lblJumpSearch253End
-                    ElseIf BytRxBufRig1(4) = &H20 And BytRxBufRig1(5) = &H2 And BytRxBufRig1(6) = &H0 And BytRxBufRig1(7) = &H0 And BytRxBufRig1(9) = &HFE And BytRxBufRig1(10) = &HFE And BytRxBufRig1(OPTION_DVMYCALLMEMO) = &HE0 And BytRxBufRig1(OPTION_DVMYTEXT) = intCivAdress And BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &HFB And BytRxBufRig1(OPTION_DVURCALL) = &HFD Then
+                    ElseIf BytRxBufRig1(4) = &H20 And BytRxBufRig1(5) = &H2 And BytRxBufRig1(6) = &H0 And BytRxBufRig1(7) = &H0 And BytRxBufRig1(9) = &HFE And BytRxBufRig1(10) = &HFE And BytRxBufRig1(11) = &HE0 And BytRxBufRig1(12) = intCivAdress And BytRxBufRig1(13) = &HFB And BytRxBufRig1(14) = &HFD Then
                         Try
                             TimerResetRxCall.Enabled = False
                             SerialPort1.Close()
@@ -543,7 +541,7 @@ lblJumpSearch253End:
                     ' wait above comes first so it has arrived, and the reply is then matched from
                     ' index 7. Mode and frequency requests have no sub-command byte, so their echo
                     ' is one byte shorter and the reply is matched from index 6.
-                    If BytRxBufRig1(7) = &HFE And BytRxBufRig1(8) = &HFE And BytRxBufRig1(9) = &HE0 And BytRxBufRig1(10) = intCivAdress And BytRxBufRig1(OPTION_DVMYCALLMEMO) = OPTION_DVREPEATERDUP And BytRxBufRig1(OPTION_DVMYTEXT) = &H1 Then
+                    If BytRxBufRig1(7) = &HFE And BytRxBufRig1(8) = &HFE And BytRxBufRig1(9) = &HE0 And BytRxBufRig1(10) = intCivAdress And BytRxBufRig1(11) = &H14 And BytRxBufRig1(12) = &H1 Then
                         Try
                             strDummy = ""
                             If Not BytRxBufRig2(0) = &H0 Then
@@ -559,10 +557,10 @@ lblJumpSearch253End:
                                         strDummy = Convert.ToString(RxBufRig(7), 16) + (RxBufRig(6) * 100)
                                     End If
                                 Case RIG_ID51 'ID-51
-                                    If BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H0 Then
-                                        strDummy = Convert.ToString(BytRxBufRig1(OPTION_DVURCALL), 16)
-                                    ElseIf BytRxBufRig1(OPTION_DVMYTEXTRANDOM) >= &H1 Then
-                                        strDummy = Convert.ToString(BytRxBufRig1(OPTION_DVURCALL), 16) + (BytRxBufRig1(OPTION_DVMYTEXTRANDOM) * 100)
+                                    If BytRxBufRig1(13) = &H0 Then
+                                        strDummy = Convert.ToString(BytRxBufRig1(14), 16)
+                                    ElseIf BytRxBufRig1(13) >= &H1 Then
+                                        strDummy = Convert.ToString(BytRxBufRig1(14), 16) + (BytRxBufRig1(13) * 100)
                                     End If
                             End Select
                             'Volume Enable
@@ -582,7 +580,7 @@ lblJumpSearch253End:
                         Catch ex As Exception
                             MsgBox(ex.Message)
                         End Try
-                    ElseIf BytRxBufRig1(7) = &HFE And BytRxBufRig1(8) = &HFE And BytRxBufRig1(9) = &HE0 And BytRxBufRig1(10) = intCivAdress And BytRxBufRig1(OPTION_DVMYCALLMEMO) = OPTION_DVREPEATERDUP And BytRxBufRig1(OPTION_DVMYTEXT) = &H3 Then
+                    ElseIf BytRxBufRig1(7) = &HFE And BytRxBufRig1(8) = &HFE And BytRxBufRig1(9) = &HE0 And BytRxBufRig1(10) = intCivAdress And BytRxBufRig1(11) = &H14 And BytRxBufRig1(12) = &H3 Then
                         Try
                             strDummy = ""
                             NumericUpDownSquelch.Enabled = True
@@ -605,10 +603,10 @@ lblJumpSearch253End:
                                         strDummy = Convert.ToString(RxBufRig(7), 16) + (RxBufRig(6) * 100)
                                     End If
                                 Case RIG_ID51 'ID-51
-                                    If BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H0 Then
-                                        strDummy = Convert.ToString(BytRxBufRig1(OPTION_DVURCALL), 16)
-                                    ElseIf BytRxBufRig1(OPTION_DVMYTEXTRANDOM) >= &H1 Then
-                                        strDummy = Convert.ToString(BytRxBufRig1(OPTION_DVURCALL), 16) + (BytRxBufRig1(OPTION_DVMYTEXTRANDOM) * 100)
+                                    If BytRxBufRig1(13) = &H0 Then
+                                        strDummy = Convert.ToString(BytRxBufRig1(14), 16)
+                                    ElseIf BytRxBufRig1(13) >= &H1 Then
+                                        strDummy = Convert.ToString(BytRxBufRig1(14), 16) + (BytRxBufRig1(13) * 100)
                                     End If
                             End Select
                             NumericUpDownSquelch.Value = Decimal.Parse(strDummy)
@@ -639,17 +637,17 @@ lblJumpSearch253End:
                                 Case RIG_ID51P1P2 'ID-51plus2
                                     If RxBufRig(5) = &H5 And RxBufRig(6) = &H1 Then
                                         RadioButtonModeFm.Checked = True
-                                    ElseIf RxBufRig(5) = OPTION_FREQ_STEP And RxBufRig(6) = &H1 Then
+                                    ElseIf RxBufRig(5) = &H17 And RxBufRig(6) = &H1 Then
                                         RadioButtonModeDv.Checked = True
                                     ElseIf RxBufRig(5) = &H5 And RxBufRig(6) = &H2 Then
                                         RadioButtonModeFmN.Checked = True
                                     End If
                                 Case RIG_ID51 'ID-51
-                                    If BytRxBufRig1(OPTION_DVMYCALLMEMO) = &H5 And BytRxBufRig1(OPTION_DVMYTEXT) = &H1 Then
+                                    If BytRxBufRig1(11) = &H5 And BytRxBufRig1(12) = &H1 Then
                                         RadioButtonModeFm.Checked = True
-                                    ElseIf BytRxBufRig1(OPTION_DVMYCALLMEMO) = OPTION_FREQ_STEP And BytRxBufRig1(OPTION_DVMYTEXT) = &H1 Then
+                                    ElseIf BytRxBufRig1(11) = &H17 And BytRxBufRig1(12) = &H1 Then
                                         RadioButtonModeDv.Checked = True
-                                    ElseIf BytRxBufRig1(OPTION_DVMYCALLMEMO) = &H5 And BytRxBufRig1(OPTION_DVMYTEXT) = &H2 Then
+                                    ElseIf BytRxBufRig1(11) = &H5 And BytRxBufRig1(12) = &H2 Then
                                         RadioButtonModeFmN.Checked = True
                                     End If
                             End Select
@@ -664,7 +662,7 @@ lblJumpSearch253End:
                         Catch ex As Exception
                             MsgBox(ex.Message)
                         End Try
-                    ElseIf BytRxBufRig1(7) = &HFE And BytRxBufRig1(8) = &HFE And BytRxBufRig1(9) = &HE0 And BytRxBufRig1(10) = intCivAdress And BytRxBufRig1(OPTION_DVMYCALLMEMO) = OPTION_DVREPEATERDUP And BytRxBufRig1(OPTION_DVMYTEXT) = &HA Then
+                    ElseIf BytRxBufRig1(7) = &HFE And BytRxBufRig1(8) = &HFE And BytRxBufRig1(9) = &HE0 And BytRxBufRig1(10) = intCivAdress And BytRxBufRig1(11) = &H14 And BytRxBufRig1(12) = &HA Then
                         Try
                             RadioButtonRfHigh.Enabled = True
                             RadioButtonRfMid.Enabled = True
@@ -691,15 +689,15 @@ lblJumpSearch253End:
                                         RadioButtonRfSLow.Checked = True
                                     End If
                                 Case RIG_ID51 'ID-51
-                                    If BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H2 And (BytRxBufRig1(OPTION_DVURCALL) >= &H5 And BytRxBufRig1(OPTION_DVURCALL) <= &H55) Then
+                                    If BytRxBufRig1(13) = &H2 And (BytRxBufRig1(14) >= &H5 And BytRxBufRig1(14) <= &H55) Then
                                         RadioButtonRfHigh.Checked = True
-                                    ElseIf (BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H1 Xor BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H2) And (BytRxBufRig1(OPTION_DVURCALL) >= &H54 And BytRxBufRig1(OPTION_DVURCALL) <= &H99) Then
+                                    ElseIf (BytRxBufRig1(13) = &H1 Xor BytRxBufRig1(13) = &H2) And (BytRxBufRig1(14) >= &H54 And BytRxBufRig1(14) <= &H99) Then
                                         RadioButtonRfMid.Checked = True
-                                    ElseIf BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H1 And (BytRxBufRig1(OPTION_DVURCALL) >= &H2 And BytRxBufRig1(OPTION_DVURCALL) <= &H53) Then
+                                    ElseIf BytRxBufRig1(13) = &H1 And (BytRxBufRig1(14) >= &H2 And BytRxBufRig1(14) <= &H53) Then
                                         RadioButtonRfLow2.Checked = True
-                                    ElseIf BytRxBufRig1(OPTION_DVMYTEXTRANDOM) <= &H1 And (BytRxBufRig1(OPTION_DVURCALL) >= &H51 And BytRxBufRig1(OPTION_DVURCALL) <= &H99) Then
+                                    ElseIf BytRxBufRig1(13) <= &H1 And (BytRxBufRig1(14) >= &H51 And BytRxBufRig1(14) <= &H99) Then
                                         RadioButtonRfLow1.Checked = True
-                                    ElseIf BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H0 And BytRxBufRig1(OPTION_DVURCALL) <= &H32 Then
+                                    ElseIf BytRxBufRig1(13) = &H0 And BytRxBufRig1(14) <= &H32 Then
                                         RadioButtonRfSLow.Checked = True
                                     End If
                             End Select
@@ -721,7 +719,7 @@ lblJumpSearch253End:
                             'チェック7
                             '********************************
                             '周波数の格納
-                            For i As Integer = OPTION_DVMYTEXTRANDOM To OPTION_DVURCALLNAME
+                            For i As Integer = 13 To 15
                                 ' Fills the same bytes that the ID-51 loop below reads back, from
                                 ' the highest index down.
                                 intDummy(i) = CInt(Hex(BytRxBufRig1(i)))
@@ -746,15 +744,15 @@ lblJumpSearch253End:
                                         End Select
                                     Next
                                 Case RIG_ID51 'ID-51
-                                    For i As Integer = OPTION_DVURCALLNAME To OPTION_DVMYTEXTRANDOM Step -1
+                                    For i As Integer = 15 To 13 Step -1
                                         Select Case i
-                                            Case OPTION_DVMYTEXTRANDOM
+                                            Case 13
                                                 If intDummy(i) < 10 Then
                                                     strDummy &= ("." & ("0" & intDummy(i)))
                                                 Else
                                                     strDummy &= ("." & intDummy(i))
                                                 End If
-                                            Case OPTION_DVURCALLNAME, OPTION_DVURCALL
+                                            Case 15, 14
                                                 strDummy &= intDummy(i).ToString("00")
                                         End Select
                                     Next
@@ -782,7 +780,7 @@ lblJumpSearch253End:
                         Catch ex As Exception
                             MsgBox(ex.Message)
                         End Try
-                    ElseIf BytRxBufRig1(7) = &HFE And BytRxBufRig1(8) = &HFE And BytRxBufRig1(9) = &HE0 And BytRxBufRig1(10) = intCivAdress And BytRxBufRig1(OPTION_DVMYCALLMEMO) = OPTION_DVREPEATEROFFSET And BytRxBufRig1(OPTION_DVMYTEXT) = &H2 Then
+                    ElseIf BytRxBufRig1(7) = &HFE And BytRxBufRig1(8) = &HFE And BytRxBufRig1(9) = &HE0 And BytRxBufRig1(10) = intCivAdress And BytRxBufRig1(11) = &H15 And BytRxBufRig1(12) = &H2 Then
                         Try
                             '受信成功時に動作
                             'BeginInvokeではイベントを飛ばすだけなので
@@ -830,7 +828,7 @@ lblJumpSearch253End:
                         ' address and &HE0 swapped, and the OK frame after it. The echo names the
                         ' request the OK confirms. Each match moves the bar to the next stage and
                         ' sends the next query.
-                        If BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = intCivAdress And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = OPTION_DVREPEATERDUP And BytRxBufRig1(5) = &H1 Then
+                        If BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = intCivAdress And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H14 And BytRxBufRig1(5) = &H1 Then
                             'Title:ICOMデータの受信確認
                             If Not Bl1stBoot Then
                                 ToolStripProgressBar1.Value = 10
@@ -840,7 +838,7 @@ lblJumpSearch253End:
                                 ToolStripStatusLabel1.Text = "Loading Volume..."
                                 PvGetSquelch()
                             End If
-                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = intCivAdress And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = OPTION_DVREPEATERDUP And BytRxBufRig1(5) = 3 Then
+                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = intCivAdress And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H14 And BytRxBufRig1(5) = 3 Then
                             If Not Bl1stBoot Then
                                 ToolStripProgressBar1.Value = 20
                                 ToolStripStatusLabel1.Text = "Loading Squelch..."
@@ -852,7 +850,7 @@ lblJumpSearch253End:
                                 ToolStripStatusLabel1.Text = "Loading Mode..."
                                 PvGetRfPower()
                             End If
-                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = intCivAdress And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = OPTION_DVREPEATERDUP And BytRxBufRig1(5) = 10 Then
+                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = intCivAdress And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H14 And BytRxBufRig1(5) = 10 Then
                             If Not Bl1stBoot Then
                                 ToolStripProgressBar1.Value = 40
                                 ToolStripStatusLabel1.Text = "Loading RF Power..."
@@ -864,7 +862,7 @@ lblJumpSearch253End:
                                 ToolStripStatusLabel1.Text = "Loading Frequency..."
                                 PvSetRxCall1()
                             End If
-                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = intCivAdress And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = OPTION_DVREPEATEROFFSET And BytRxBufRig1(5) = 2 Then
+                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = intCivAdress And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H15 And BytRxBufRig1(5) = 2 Then
                             GoTo lblJumpSearch253Id51
                         ElseIf BytRxBufRig1(4) = &H20 And BytRxBufRig1(5) = &H0 And BytRxBufRig1(6) = &H0 And BytRxBufRig1(7) = &H1 Then
                             If Not Bl1stBoot Then
@@ -916,7 +914,7 @@ lblJumpSearch253End:
 lblJumpSearch253Id51:
                     ElseIf BytRxBufRig1(IntSearch253_1 + 0) = &HFE And BytRxBufRig1(IntSearch253_1 + 1) = &HFE And BytRxBufRig1(IntSearch253_1 + 2) = &HE0 And BytRxBufRig1(IntSearch253_1 + 3) = intCivAdress And BytRxBufRig1(IntSearch253_1 + 4) = &HFA And BytRxBufRig1(IntSearch253_1 + 5) = &HFD Then
                         GoTo lblJumpSearch253Id51End
-                    ElseIf BytRxBufRig1(4) = &H20 And BytRxBufRig1(5) = &H2 And BytRxBufRig1(6) = &H0 And BytRxBufRig1(7) = &H0 And BytRxBufRig1(9) = &HFE And BytRxBufRig1(10) = &HFE And BytRxBufRig1(OPTION_DVMYCALLMEMO) = &HE0 And BytRxBufRig1(OPTION_DVMYTEXT) = intCivAdress And BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &HFB And BytRxBufRig1(OPTION_DVURCALL) = &HFD Then
+                    ElseIf BytRxBufRig1(4) = &H20 And BytRxBufRig1(5) = &H2 And BytRxBufRig1(6) = &H0 And BytRxBufRig1(7) = &H0 And BytRxBufRig1(9) = &HFE And BytRxBufRig1(10) = &HFE And BytRxBufRig1(11) = &HE0 And BytRxBufRig1(12) = intCivAdress And BytRxBufRig1(13) = &HFB And BytRxBufRig1(14) = &HFD Then
                         'ID-51Plusは3つ同時に来るため
                         Try
                             TimerResetRxCall.Enabled = False

@@ -15,10 +15,8 @@ Partial Public Class FormMain
         ' here outside any Try, before any frame is examined.
         bytaddminus = Convert.ToInt32(Me.TextBoxCivadress.Text, 16)
 
-        ' The array is sized by OPTION_DVREPEATEROFFSET, so that value must exceed the highest
-        ' index filled below: 9 in the first branch, OPTION_DVURCALLNAME in the second. It is
-        ' created anew on every call, so digits never carry over between frames.
-        Dim arrintCharValue(OPTION_DVREPEATEROFFSET - 1) As Integer
+        ' The array is created anew on every call, so digits never carry over between frames.
+        Dim arrintCharValue(20) As Integer
         Dim DatNum As Integer
 
         Dim intNum As Integer
@@ -49,7 +47,7 @@ Partial Public Class FormMain
                     ' named in it is read even after an earlier comparison fails. All of those
                     ' indices must lie inside the buffer. A reply is recognised by two 0xFE bytes,
                     ' then 0xE0, then the radio address from the text box, then the command bytes.
-                    If BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytaddminus And BytRxBufRig2(4) = OPTION_DVREPEATERDUP And BytRxBufRig2(5) = &H1 Then
+                    If BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytaddminus And BytRxBufRig2(4) = &H14 And BytRxBufRig2(5) = &H1 Then
 
                         Try
 
@@ -71,10 +69,10 @@ Partial Public Class FormMain
                                         strVolume = Convert.ToString(BytRxBufRig2(7), 16) + BytRxBufRig2(6) * 100
                                     End If
                                 Case RIG_ID51
-                                    If BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = 0 Then
-                                        strVolume = Convert.ToString(BytRxBufRig1(OPTION_DVURCALL), 16)
-                                    ElseIf BytRxBufRig1(OPTION_DVMYTEXTRANDOM) >= 1 Then
-                                        strVolume = Convert.ToString(BytRxBufRig1(OPTION_DVURCALL), 16) + BytRxBufRig1(OPTION_DVMYTEXTRANDOM) * 100
+                                    If BytRxBufRig1(13) = 0 Then
+                                        strVolume = Convert.ToString(BytRxBufRig1(14), 16)
+                                    ElseIf BytRxBufRig1(13) >= 1 Then
+                                        strVolume = Convert.ToString(BytRxBufRig1(14), 16) + BytRxBufRig1(13) * 100
                                     End If
                             End Select
 
@@ -101,7 +99,7 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytaddminus And BytRxBufRig2(4) = OPTION_DVREPEATERDUP And BytRxBufRig2(5) = &H3 Then
+                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytaddminus And BytRxBufRig2(4) = &H14 And BytRxBufRig2(5) = &H3 Then
 
                         Try
                             Dim strSquelch As String
@@ -121,10 +119,10 @@ Partial Public Class FormMain
                                         strSquelch = Convert.ToString(BytRxBufRig2(7), 16) + BytRxBufRig2(6) * 100
                                     End If
                                 Case RIG_ID51
-                                    If BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = 0 Then
-                                        strSquelch = Convert.ToString(BytRxBufRig1(OPTION_DVURCALL), 16)
-                                    ElseIf BytRxBufRig1(OPTION_DVMYTEXTRANDOM) >= 1 Then
-                                        strSquelch = Convert.ToString(BytRxBufRig1(OPTION_DVURCALL), 16) + BytRxBufRig1(OPTION_DVMYTEXTRANDOM) * 100
+                                    If BytRxBufRig1(13) = 0 Then
+                                        strSquelch = Convert.ToString(BytRxBufRig1(14), 16)
+                                    ElseIf BytRxBufRig1(13) >= 1 Then
+                                        strSquelch = Convert.ToString(BytRxBufRig1(14), 16) + BytRxBufRig1(13) * 100
                                     End If
 
 
@@ -155,23 +153,23 @@ Partial Public Class FormMain
                             Me.RadioButtonModeDr.Enabled = True
 
                             ' A mode byte of 5 with 1 selects FM, 5 with 2 selects FM-N, and
-                            ' OPTION_FREQ_STEP with 1 selects DV. Any other pair leaves the mode
+                            ' &H17 with 1 selects DV. Any other pair leaves the mode
                             ' buttons unchanged, and a reply never selects DR.
                             Select Case ComboBoxSelectRig.Text
                                 Case RIG_ID51P1P2
                                     If BytRxBufRig2(5) = 5 And BytRxBufRig2(6) = 1 Then
                                         Me.RadioButtonModeFm.Checked = True
-                                    ElseIf BytRxBufRig2(5) = OPTION_FREQ_STEP And BytRxBufRig2(6) = 1 Then
+                                    ElseIf BytRxBufRig2(5) = &H17 And BytRxBufRig2(6) = 1 Then
                                         Me.RadioButtonModeDv.Checked = True
                                     ElseIf BytRxBufRig2(5) = 5 And BytRxBufRig2(6) = 2 Then
                                         Me.RadioButtonModeFmN.Checked = True
                                     End If
                                 Case RIG_ID51
-                                    If BytRxBufRig1(OPTION_DVMYCALLMEMO) = 5 And BytRxBufRig1(OPTION_DVMYTEXT) = 1 Then
+                                    If BytRxBufRig1(11) = 5 And BytRxBufRig1(12) = 1 Then
                                         Me.RadioButtonModeFm.Checked = True
-                                    ElseIf BytRxBufRig1(OPTION_DVMYCALLMEMO) = OPTION_FREQ_STEP And BytRxBufRig1(OPTION_DVMYTEXT) = 1 Then
+                                    ElseIf BytRxBufRig1(11) = &H17 And BytRxBufRig1(12) = 1 Then
                                         Me.RadioButtonModeDv.Checked = True
-                                    ElseIf BytRxBufRig1(OPTION_DVMYCALLMEMO) = 5 And BytRxBufRig1(OPTION_DVMYTEXT) = 2 Then
+                                    ElseIf BytRxBufRig1(11) = 5 And BytRxBufRig1(12) = 2 Then
                                         Me.RadioButtonModeFmN.Checked = True
                                     End If
                             End Select
@@ -189,7 +187,7 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytaddminus And BytRxBufRig2(4) = OPTION_DVREPEATERDUP And BytRxBufRig2(5) = &HA Then
+                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytaddminus And BytRxBufRig2(4) = &H14 And BytRxBufRig2(5) = &HA Then
 
                         Try
 
@@ -231,15 +229,15 @@ Partial Public Class FormMain
 
                                 Case RIG_ID51
 
-                                    If BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H2 And (BytRxBufRig1(OPTION_DVURCALL) >= &H5 And BytRxBufRig1(OPTION_DVURCALL) <= &H55) Then
+                                    If BytRxBufRig1(13) = &H2 And (BytRxBufRig1(14) >= &H5 And BytRxBufRig1(14) <= &H55) Then
                                         Me.RadioButtonRfHigh.Checked = True
-                                    ElseIf (BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H1 Xor BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H2) And (BytRxBufRig1(OPTION_DVURCALL) >= &H54 And BytRxBufRig1(OPTION_DVURCALL) <= &H99) Then
+                                    ElseIf (BytRxBufRig1(13) = &H1 Xor BytRxBufRig1(13) = &H2) And (BytRxBufRig1(14) >= &H54 And BytRxBufRig1(14) <= &H99) Then
                                         Me.RadioButtonRfMid.Checked = True
-                                    ElseIf BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H1 And (BytRxBufRig1(OPTION_DVURCALL) >= &H2 And BytRxBufRig1(OPTION_DVURCALL) <= &H53) Then
+                                    ElseIf BytRxBufRig1(13) = &H1 And (BytRxBufRig1(14) >= &H2 And BytRxBufRig1(14) <= &H53) Then
                                         Me.RadioButtonRfLow2.Checked = True
-                                    ElseIf BytRxBufRig1(OPTION_DVMYTEXTRANDOM) <= &H1 And (BytRxBufRig1(OPTION_DVURCALL) >= &H51 And BytRxBufRig1(OPTION_DVURCALL) <= &H99) Then
+                                    ElseIf BytRxBufRig1(13) <= &H1 And (BytRxBufRig1(14) >= &H51 And BytRxBufRig1(14) <= &H99) Then
                                         Me.RadioButtonRfLow1.Checked = True
-                                    ElseIf BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H0 And BytRxBufRig1(OPTION_DVURCALL) <= &H32 Then
+                                    ElseIf BytRxBufRig1(13) = &H0 And BytRxBufRig1(14) <= &H32 Then
                                         Me.RadioButtonRfSLow.Checked = True
                                     End If
 
@@ -298,15 +296,15 @@ Partial Public Class FormMain
                                     Next
                                 Case RIG_ID51
 
-                                    For DatNum = OPTION_DVURCALLNAME To OPTION_DVMYTEXTRANDOM Step -1
+                                    For DatNum = 15 To 13 Step -1
                                         Select Case DatNum
-                                            Case OPTION_DVMYTEXTRANDOM
+                                            Case 13
                                                 If arrintCharValue(DatNum) < 10 Then
                                                     strFreq = strFreq & "." & "0" & CStr(arrintCharValue(DatNum))
                                                 Else
                                                     strFreq = strFreq & "." & CStr(arrintCharValue(DatNum))
                                                 End If
-                                            Case OPTION_DVURCALL, OPTION_DVURCALLNAME
+                                            Case 14, 15
                                                 strFreq = strFreq & arrintCharValue(DatNum).ToString("00")
                                         End Select
                                     Next
@@ -345,7 +343,7 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytaddminus And BytRxBufRig2(4) = OPTION_DVREPEATEROFFSET And BytRxBufRig2(5) = &H2 Then
+                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytaddminus And BytRxBufRig2(4) = &H15 And BytRxBufRig2(5) = &H2 Then
 
                         Try
 
@@ -418,7 +416,7 @@ Partial Public Class FormMain
                                 End If
                             Case 2
                                 If Bl1stBoot = False Then
-                                    ToolStripProgressBar1.Value = OPTION_DVREPEATERDUP
+                                    ToolStripProgressBar1.Value = 20
                                     ToolStripStatusLabel1.Text = "Loading Squelch..."
                                     PvGetMode()
                                 End If
@@ -504,7 +502,7 @@ Partial Public Class FormMain
                         ' After the IntTaskPass switch, the next request is also chosen from
                         ' BytRxBufRig1. Its header has the radio address before 0xE0, the reverse
                         ' of the replies matched above.
-                        If BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = bytaddminus And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = OPTION_DVREPEATERDUP And BytRxBufRig1(5) = &H1 Then
+                        If BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = bytaddminus And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H14 And BytRxBufRig1(5) = &H1 Then
 
                             '''''起動時処理 スレッド選択
                             If Bl1stBoot = False Then
@@ -516,11 +514,11 @@ Partial Public Class FormMain
                                 PvGetSquelch()
                             End If
 
-                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = bytaddminus And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = OPTION_DVREPEATERDUP And BytRxBufRig1(5) = &H3 Then
+                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = bytaddminus And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H14 And BytRxBufRig1(5) = &H3 Then
 
                             '''''起動時処理 スレッド選択
                             If Bl1stBoot = False Then
-                                ToolStripProgressBar1.Value = OPTION_DVREPEATERDUP
+                                ToolStripProgressBar1.Value = 20
                                 ToolStripStatusLabel1.Text = "Loading Squelch..."
                                 PvGetMode()
                             End If
@@ -534,7 +532,7 @@ Partial Public Class FormMain
                                 PvGetRfPower()
                             End If
 
-                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = bytaddminus And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = OPTION_DVREPEATERDUP And BytRxBufRig1(5) = &HA Then
+                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = bytaddminus And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H14 And BytRxBufRig1(5) = &HA Then
 
                             '''''起動時処理 スレッド選択
                             If Bl1stBoot = False Then
@@ -555,7 +553,7 @@ Partial Public Class FormMain
 
 
                             '''''起動時処理 スレッド選択
-                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = bytaddminus And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = OPTION_DVREPEATEROFFSET And BytRxBufRig1(5) = &H2 Then
+                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = bytaddminus And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H15 And BytRxBufRig1(5) = &H2 Then
 
                         ElseIf BytRxBufRig1(4) = &H20 And BytRxBufRig1(5) = &H0 And BytRxBufRig1(6) = &H0 And BytRxBufRig1(7) = &H1 Then
 
@@ -625,7 +623,7 @@ Partial Public Class FormMain
                     ElseIf BytRxBufRig2(IntSearch253_2 + 0) = &HFE And BytRxBufRig2(IntSearch253_2 + 1) = &HFE And BytRxBufRig2(IntSearch253_2 + 2) = &HE0 And BytRxBufRig2(IntSearch253_2 + 3) = bytaddminus And BytRxBufRig2(IntSearch253_2 + 4) = &HFA And BytRxBufRig2(IntSearch253_2 + 5) = &HFD Then
 
                         '何もしない
-                    ElseIf BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H2 And BytRxBufRig2(6) = &H0 And BytRxBufRig2(7) = &H0 And BytRxBufRig2(9) = &HFE And BytRxBufRig2(10) = &HFE And BytRxBufRig2(OPTION_DVMYCALLMEMO) = &HE0 And BytRxBufRig2(OPTION_DVMYTEXT) = bytaddminus And BytRxBufRig2(OPTION_DVMYTEXTRANDOM) = &HFB And BytRxBufRig2(OPTION_DVURCALL) = &HFD Then
+                    ElseIf BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H2 And BytRxBufRig2(6) = &H0 And BytRxBufRig2(7) = &H0 And BytRxBufRig2(9) = &HFE And BytRxBufRig2(10) = &HFE And BytRxBufRig2(11) = &HE0 And BytRxBufRig2(12) = bytaddminus And BytRxBufRig2(13) = &HFB And BytRxBufRig2(14) = &HFD Then
                         Try
 
                             ' A reply holding 20 02 00 00, followed by a second frame at byte 9
@@ -660,7 +658,7 @@ Partial Public Class FormMain
                                     PvGetVolume()
                                 Case 10
                                     PvGetSquelch()
-                                Case OPTION_DVREPEATERDUP
+                                Case 20
                                     PvGetMode()
                                 Case 30
                                     PvGetRfPower()
@@ -688,7 +686,7 @@ Partial Public Class FormMain
                     ' shifted compared with the first branch.
                     Delay(100)
 
-                    If BytRxBufRig2(7) = &HFE And BytRxBufRig2(8) = &HFE And BytRxBufRig2(9) = &HE0 And BytRxBufRig2(10) = bytaddminus And BytRxBufRig2(OPTION_DVMYCALLMEMO) = OPTION_DVREPEATERDUP And BytRxBufRig2(OPTION_DVMYTEXT) = &H1 Then
+                    If BytRxBufRig2(7) = &HFE And BytRxBufRig2(8) = &HFE And BytRxBufRig2(9) = &HE0 And BytRxBufRig2(10) = bytaddminus And BytRxBufRig2(11) = &H14 And BytRxBufRig2(12) = &H1 Then
 
                         Try
 
@@ -703,10 +701,10 @@ Partial Public Class FormMain
                                         strVolume = Convert.ToString(RxBufRig(7), 16) + RxBufRig(6) * 100
                                     End If
                                 Case RIG_ID51
-                                    If BytRxBufRig2(OPTION_DVMYTEXTRANDOM) = 0 Then
-                                        strVolume = Convert.ToString(BytRxBufRig2(OPTION_DVURCALL), 16)
-                                    ElseIf BytRxBufRig2(OPTION_DVMYTEXTRANDOM) >= 1 Then
-                                        strVolume = Convert.ToString(BytRxBufRig2(OPTION_DVURCALL), 16) + BytRxBufRig2(OPTION_DVMYTEXTRANDOM) * 100
+                                    If BytRxBufRig2(13) = 0 Then
+                                        strVolume = Convert.ToString(BytRxBufRig2(14), 16)
+                                    ElseIf BytRxBufRig2(13) >= 1 Then
+                                        strVolume = Convert.ToString(BytRxBufRig2(14), 16) + BytRxBufRig2(13) * 100
                                     End If
                             End Select
 
@@ -730,7 +728,7 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(7) = &HFE And BytRxBufRig2(8) = &HFE And BytRxBufRig2(9) = &HE0 And BytRxBufRig2(10) = bytaddminus And BytRxBufRig2(OPTION_DVMYCALLMEMO) = OPTION_DVREPEATERDUP And BytRxBufRig2(OPTION_DVMYTEXT) = &H3 Then
+                    ElseIf BytRxBufRig2(7) = &HFE And BytRxBufRig2(8) = &HFE And BytRxBufRig2(9) = &HE0 And BytRxBufRig2(10) = bytaddminus And BytRxBufRig2(11) = &H14 And BytRxBufRig2(12) = &H3 Then
 
                         Try
                             Dim strSquelch As String
@@ -748,10 +746,10 @@ Partial Public Class FormMain
                                         strSquelch = Convert.ToString(RxBufRig(7), 16) + RxBufRig(6) * 100
                                     End If
                                 Case RIG_ID51
-                                    If BytRxBufRig2(OPTION_DVMYTEXTRANDOM) = 0 Then
-                                        strSquelch = Convert.ToString(BytRxBufRig2(OPTION_DVURCALL), 16)
-                                    ElseIf BytRxBufRig2(OPTION_DVMYTEXTRANDOM) >= 1 Then
-                                        strSquelch = Convert.ToString(BytRxBufRig2(OPTION_DVURCALL), 16) + BytRxBufRig2(OPTION_DVMYTEXTRANDOM) * 100
+                                    If BytRxBufRig2(13) = 0 Then
+                                        strSquelch = Convert.ToString(BytRxBufRig2(14), 16)
+                                    ElseIf BytRxBufRig2(13) >= 1 Then
+                                        strSquelch = Convert.ToString(BytRxBufRig2(14), 16) + BytRxBufRig2(13) * 100
                                     End If
                             End Select
 
@@ -761,7 +759,7 @@ Partial Public Class FormMain
 
                             IntTaskPass = 2
                             BlTaskPassed = True
-                            ToolStripProgressBar1.Value = OPTION_DVREPEATERDUP
+                            ToolStripProgressBar1.Value = 20
 
                             'スレッドを開始する
                             PvGetMode()
@@ -785,7 +783,7 @@ Partial Public Class FormMain
                                 Case RIG_ID51P1P2
                                     If RxBufRig(5) = 5 And RxBufRig(6) = 1 Then
                                         Me.RadioButtonModeFm.Checked = True
-                                    ElseIf RxBufRig(5) = OPTION_FREQ_STEP And RxBufRig(6) = 1 Then
+                                    ElseIf RxBufRig(5) = &H17 And RxBufRig(6) = 1 Then
                                         Me.RadioButtonModeDv.Checked = True
                                     ElseIf RxBufRig(5) = 5 And RxBufRig(6) = 2 Then
                                         Me.RadioButtonModeFmN.Checked = True
@@ -796,12 +794,12 @@ Partial Public Class FormMain
                                     Application.DoEvents()
                                     Delay(90)
 
-                                    If BytRxBufRig2(OPTION_DVMYCALLMEMO) = 5 And BytRxBufRig2(OPTION_DVMYTEXT) = 1 Then
+                                    If BytRxBufRig2(11) = 5 And BytRxBufRig2(12) = 1 Then
                                         Me.RadioButtonModeFm.Checked = True
 
-                                    ElseIf BytRxBufRig2(OPTION_DVMYCALLMEMO) = OPTION_FREQ_STEP And BytRxBufRig2(OPTION_DVMYTEXT) = 1 Then
+                                    ElseIf BytRxBufRig2(11) = &H17 And BytRxBufRig2(12) = 1 Then
                                         Me.RadioButtonModeDv.Checked = True
-                                    ElseIf BytRxBufRig2(OPTION_DVMYCALLMEMO) = 5 And BytRxBufRig2(OPTION_DVMYTEXT) = 2 Then
+                                    ElseIf BytRxBufRig2(11) = 5 And BytRxBufRig2(12) = 2 Then
                                         Me.RadioButtonModeFmN.Checked = True
                                     End If
                             End Select
@@ -821,7 +819,7 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(7) = &HFE And BytRxBufRig2(8) = &HFE And BytRxBufRig2(9) = &HE0 And BytRxBufRig2(10) = bytaddminus And BytRxBufRig2(OPTION_DVMYCALLMEMO) = OPTION_DVREPEATERDUP And BytRxBufRig2(OPTION_DVMYTEXT) = &HA Then
+                    ElseIf BytRxBufRig2(7) = &HFE And BytRxBufRig2(8) = &HFE And BytRxBufRig2(9) = &HE0 And BytRxBufRig2(10) = bytaddminus And BytRxBufRig2(11) = &H14 And BytRxBufRig2(12) = &HA Then
 
                         Try
 
@@ -852,15 +850,15 @@ Partial Public Class FormMain
                                         Me.RadioButtonRfSLow.Checked = True
                                     End If
                                 Case RIG_ID51
-                                    If BytRxBufRig2(OPTION_DVMYTEXTRANDOM) = &H2 And (BytRxBufRig2(OPTION_DVURCALL) >= &H5 And BytRxBufRig2(OPTION_DVURCALL) <= &H55) Then
+                                    If BytRxBufRig2(13) = &H2 And (BytRxBufRig2(14) >= &H5 And BytRxBufRig2(14) <= &H55) Then
                                         Me.RadioButtonRfHigh.Checked = True
-                                    ElseIf (BytRxBufRig2(OPTION_DVMYTEXTRANDOM) = &H1 Xor BytRxBufRig2(OPTION_DVMYTEXTRANDOM) = &H2) And (BytRxBufRig2(OPTION_DVURCALL) >= &H54 And BytRxBufRig2(OPTION_DVURCALL) <= &H99) Then
+                                    ElseIf (BytRxBufRig2(13) = &H1 Xor BytRxBufRig2(13) = &H2) And (BytRxBufRig2(14) >= &H54 And BytRxBufRig2(14) <= &H99) Then
                                         Me.RadioButtonRfMid.Checked = True
-                                    ElseIf BytRxBufRig2(OPTION_DVMYTEXTRANDOM) = &H1 And (BytRxBufRig2(OPTION_DVURCALL) >= &H2 And BytRxBufRig2(OPTION_DVURCALL) <= &H53) Then
+                                    ElseIf BytRxBufRig2(13) = &H1 And (BytRxBufRig2(14) >= &H2 And BytRxBufRig2(14) <= &H53) Then
                                         Me.RadioButtonRfLow2.Checked = True
-                                    ElseIf BytRxBufRig2(OPTION_DVMYTEXTRANDOM) <= &H1 And (BytRxBufRig2(OPTION_DVURCALL) >= &H51 And BytRxBufRig2(OPTION_DVURCALL) <= &H99) Then
+                                    ElseIf BytRxBufRig2(13) <= &H1 And (BytRxBufRig2(14) >= &H51 And BytRxBufRig2(14) <= &H99) Then
                                         Me.RadioButtonRfLow1.Checked = True
-                                    ElseIf BytRxBufRig2(OPTION_DVMYTEXTRANDOM) = &H0 And BytRxBufRig2(OPTION_DVURCALL) <= &H32 Then
+                                    ElseIf BytRxBufRig2(13) = &H0 And BytRxBufRig2(14) <= &H32 Then
                                         Me.RadioButtonRfSLow.Checked = True
                                     End If
                             End Select
@@ -885,10 +883,9 @@ Partial Public Class FormMain
 
                             Dim i As Integer
 
-                            ' The digits are taken from the OPTION_DVMYTEXTRANDOM to
-                            ' OPTION_DVURCALLNAME positions. These are the positions the RIG_ID51
+                            ' The digits are taken from positions 13 to 15. These are the positions the RIG_ID51
                             ' case below assembles, so the two ranges must stay the same.
-                            For i = OPTION_DVMYTEXTRANDOM To OPTION_DVURCALLNAME
+                            For i = 13 To 15
 
                                 arrintCharValue(i) = Hex(BytRxBufRig2(i))
 
@@ -914,15 +911,15 @@ Partial Public Class FormMain
                                         End Select
                                     Next
                                 Case RIG_ID51
-                                    For DatNum = OPTION_DVURCALLNAME To OPTION_DVMYTEXTRANDOM Step -1
+                                    For DatNum = 15 To 13 Step -1
                                         Select Case DatNum
-                                            Case OPTION_DVMYTEXTRANDOM
+                                            Case 13
                                                 If arrintCharValue(DatNum) < 10 Then
                                                     strFreq = strFreq & "." & "0" & CStr(arrintCharValue(DatNum))
                                                 Else
                                                     strFreq = strFreq & "." & CStr(arrintCharValue(DatNum))
                                                 End If
-                                            Case OPTION_DVURCALL, OPTION_DVURCALLNAME
+                                            Case 14, 15
                                                 strFreq = strFreq & arrintCharValue(DatNum).ToString("00")
                                         End Select
                                     Next
@@ -961,7 +958,7 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(7) = &HFE And BytRxBufRig2(8) = &HFE And BytRxBufRig2(9) = &HE0 And BytRxBufRig2(10) = bytaddminus And BytRxBufRig2(OPTION_DVMYCALLMEMO) = OPTION_DVREPEATEROFFSET And BytRxBufRig2(OPTION_DVMYTEXT) = &H2 Then
+                    ElseIf BytRxBufRig2(7) = &HFE And BytRxBufRig2(8) = &HFE And BytRxBufRig2(9) = &HE0 And BytRxBufRig2(10) = bytaddminus And BytRxBufRig2(11) = &H15 And BytRxBufRig2(12) = &H2 Then
 
                         Try
 
@@ -1024,7 +1021,7 @@ Partial Public Class FormMain
                         ' has FB FD at bytes 4–5. IntSearch253_2 + 5 must therefore be a valid
                         ' index. The first frame in the buffer then picks the next startup
                         ' request; its header has the radio address before 0xE0.
-                        If BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = bytaddminus And BytRxBufRig2(3) = &HE0 And BytRxBufRig2(4) = OPTION_DVREPEATERDUP And BytRxBufRig2(5) = &H1 Then
+                        If BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = bytaddminus And BytRxBufRig2(3) = &HE0 And BytRxBufRig2(4) = &H14 And BytRxBufRig2(5) = &H1 Then
 
                             '''''起動時処理 スレッド選択
                             If Bl1stBoot = False Then
@@ -1036,11 +1033,11 @@ Partial Public Class FormMain
                                 PvGetSquelch()
                             End If
 
-                        ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = bytaddminus And BytRxBufRig2(3) = &HE0 And BytRxBufRig2(4) = OPTION_DVREPEATERDUP And BytRxBufRig2(5) = &H3 Then
+                        ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = bytaddminus And BytRxBufRig2(3) = &HE0 And BytRxBufRig2(4) = &H14 And BytRxBufRig2(5) = &H3 Then
 
                             '''''起動時処理 スレッド選択
                             If Bl1stBoot = False Then
-                                ToolStripProgressBar1.Value = OPTION_DVREPEATERDUP
+                                ToolStripProgressBar1.Value = 20
                                 ToolStripStatusLabel1.Text = "Loading Squelch..."
                                 PvGetMode()
                             End If
@@ -1054,7 +1051,7 @@ Partial Public Class FormMain
                                 PvGetRfPower()
                             End If
 
-                        ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = bytaddminus And BytRxBufRig2(3) = &HE0 And BytRxBufRig2(4) = OPTION_DVREPEATERDUP And BytRxBufRig2(5) = &HA Then
+                        ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = bytaddminus And BytRxBufRig2(3) = &HE0 And BytRxBufRig2(4) = &H14 And BytRxBufRig2(5) = &HA Then
 
                             '''''起動時処理 スレッド選択
                             If Bl1stBoot = False Then
@@ -1074,7 +1071,7 @@ Partial Public Class FormMain
                             End If
 
                             '''''起動時処理 スレッド選択
-                        ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = bytaddminus And BytRxBufRig2(3) = &HE0 And BytRxBufRig2(4) = OPTION_DVREPEATEROFFSET And BytRxBufRig2(5) = &H2 Then
+                        ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = bytaddminus And BytRxBufRig2(3) = &HE0 And BytRxBufRig2(4) = &H15 And BytRxBufRig2(5) = &H2 Then
 
                         ElseIf BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H0 And BytRxBufRig2(6) = &H0 And BytRxBufRig2(7) = &H1 Then
 
@@ -1144,7 +1141,7 @@ Partial Public Class FormMain
                     ElseIf BytRxBufRig2(IntSearch253_2 + 0) = &HFE And BytRxBufRig2(IntSearch253_2 + 1) = &HFE And BytRxBufRig2(IntSearch253_2 + 2) = &HE0 And BytRxBufRig2(IntSearch253_2 + 3) = bytaddminus And BytRxBufRig2(IntSearch253_2 + 4) = &HFA And BytRxBufRig2(IntSearch253_2 + 5) = &HFD Then
 
                         '何もしない
-                    ElseIf BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H2 And BytRxBufRig2(6) = &H0 And BytRxBufRig2(7) = &H0 And BytRxBufRig2(9) = &HFE And BytRxBufRig2(10) = &HFE And BytRxBufRig2(OPTION_DVMYCALLMEMO) = &HE0 And BytRxBufRig2(OPTION_DVMYTEXT) = bytaddminus And BytRxBufRig2(OPTION_DVMYTEXTRANDOM) = &HFB And BytRxBufRig2(OPTION_DVURCALL) = &HFD Then
+                    ElseIf BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H2 And BytRxBufRig2(6) = &H0 And BytRxBufRig2(7) = &H0 And BytRxBufRig2(9) = &HFE And BytRxBufRig2(10) = &HFE And BytRxBufRig2(11) = &HE0 And BytRxBufRig2(12) = bytaddminus And BytRxBufRig2(13) = &HFB And BytRxBufRig2(14) = &HFD Then
                         Try
 
                             TimerResetRxCall.Enabled = False
@@ -1169,7 +1166,7 @@ Partial Public Class FormMain
                                     PvGetVolume()
                                 Case 10
                                     PvGetSquelch()
-                                Case OPTION_DVREPEATERDUP
+                                Case 20
                                     PvGetMode()
                                 Case 30
                                     PvGetRfPower()
@@ -1202,8 +1199,8 @@ Partial Public Class FormMain
                                 ToolStripStatusLabel1.Text = ""
                                 ToolStripStatusLabel1.Visible = True
                                 ToolStripStatusLabel1.Text = "Loading Volume..."
-                            Case OPTION_DVREPEATERDUP
-                                ToolStripProgressBar1.Value = OPTION_DVREPEATERDUP
+                            Case 20
+                                ToolStripProgressBar1.Value = 20
                                 ToolStripStatusLabel1.Text = "Loading Squelch..."
                             Case 30
                                 ToolStripProgressBar1.Value = 30

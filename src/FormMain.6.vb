@@ -16,10 +16,8 @@ Partial Public Class FormMain
         ' the exception leaves this sub before any frame is examined.
         intCivadress = Convert.ToInt32(Me.TextBoxCivadress.Text, 16)  'CIV１バイト  16進数
         Dim I, P As Integer
-        ' Adr is indexed 7 to 9 for one rig and by the OPTION_DV constants for the other.
-        ' OPTION_DVREPEATEROFFSET - 1 must be at least the largest of those indices, otherwise the
-        ' frequency branch throws into its Catch.
-        Dim Adr(OPTION_DVREPEATEROFFSET - 1) As Integer
+        ' Adr is indexed 7 to 9 for one rig and 13 to 15 for the other.
+        Dim Adr(20) As Integer
         Dim Adrst As Integer = 0
         ' Adrst and adrst are the same variable, because names are not case-sensitive. The scan
         ' reads indices 0 to 254, so every receive buffer must hold at least 255 bytes. With no FD
@@ -50,7 +48,7 @@ Partial Public Class FormMain
                     ' starts later in the buffer matches none of them and falls through to the
                     ' retry Else.
                     If BytRxBufRig3(0) = &HFE And BytRxBufRig3(1) = &HFE And BytRxBufRig3(2) = &HE0 And BytRxBufRig3(3) =
-                    intCivadress And BytRxBufRig3(4) = OPTION_DVREPEATERDUP And BytRxBufRig3(5) = &H1 Then                           'INPUT VOLUME
+                    intCivadress And BytRxBufRig3(4) = &H14 And BytRxBufRig3(5) = &H1 Then                           'INPUT VOLUME
                         Try
                             Dim VolumeString As String = ""
                             If BytRxBufRig2(0) = &H0 Then
@@ -71,12 +69,12 @@ Partial Public Class FormMain
                                             BytRxBufRig3(7), 16)) + (BytRxBufRig3(6) * &H64))
                                     End If
                                 Case RIG_ID51
-                                    If BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H0 Then
-                                        VolumeString = Convert.ToString(BytRxBufRig1(OPTION_DVURCALL), 16)
-                                    ElseIf BytRxBufRig1(OPTION_DVMYTEXTRANDOM) >= &H1 Then
+                                    If BytRxBufRig1(13) = &H0 Then
+                                        VolumeString = Convert.ToString(BytRxBufRig1(14), 16)
+                                    ElseIf BytRxBufRig1(13) >= &H1 Then
                                         VolumeString = CStr(CDbl(Convert.ToString(
-                                            BytRxBufRig1(OPTION_DVURCALL), 16)) + (
-                                            BytRxBufRig1(OPTION_DVMYTEXTRANDOM) * &H64))
+                                            BytRxBufRig1(14), 16)) + (
+                                            BytRxBufRig1(13) * &H64))
                                     End If
                             End Select
                             Me.NumericUpDownVolume.Enabled = True
@@ -98,7 +96,7 @@ Partial Public Class FormMain
                             MsgBox(ex.Message)
                         End Try
                     ElseIf BytRxBufRig3(0) = &HFE And BytRxBufRig3(1) = &HFE And BytRxBufRig3(2) = &HE0 And BytRxBufRig3(3) =
-                        intCivadress And BytRxBufRig3(4) = OPTION_DVREPEATERDUP And BytRxBufRig3(5) = &H3 Then                         'INPUT SQUELCH
+                        intCivadress And BytRxBufRig3(4) = &H14 And BytRxBufRig3(5) = &H3 Then                         'INPUT SQUELCH
                         Try
                             Dim SquelchString As String = ""
                             Me.NumericUpDownSquelch.Enabled = True
@@ -115,12 +113,12 @@ Partial Public Class FormMain
                                             BytRxBufRig3(7), 16)) + (BytRxBufRig3(6) * &H64))
                                     End If
                                 Case RIG_ID51
-                                    If BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H0 Then
-                                        SquelchString = Convert.ToString(BytRxBufRig1(OPTION_DVURCALL), 16)
-                                    ElseIf BytRxBufRig1(OPTION_DVMYTEXTRANDOM) >= &H1 Then
+                                    If BytRxBufRig1(13) = &H0 Then
+                                        SquelchString = Convert.ToString(BytRxBufRig1(14), 16)
+                                    ElseIf BytRxBufRig1(13) >= &H1 Then
                                         SquelchString = CStr(CDbl(Convert.ToString(
-                                            BytRxBufRig1(OPTION_DVURCALL), 16)) + (
-                                            BytRxBufRig1(OPTION_DVMYTEXTRANDOM) * &H64))
+                                            BytRxBufRig1(14), 16)) + (
+                                            BytRxBufRig1(13) * &H64))
                                     End If
                             End Select
                             Me.NumericUpDownSquelch.Value = Decimal.Parse(SquelchString)
@@ -152,11 +150,11 @@ Partial Public Class FormMain
                                         Me.RadioButtonModeFmN.Checked = True
                                     End If
                                 Case RIG_ID51
-                                    If BytRxBufRig1(OPTION_DVMYCALLMEMO) = &H5 And BytRxBufRig1(OPTION_DVMYTEXT) = &H1 Then
+                                    If BytRxBufRig1(11) = &H5 And BytRxBufRig1(12) = &H1 Then
                                         Me.RadioButtonModeFm.Checked = True
-                                    ElseIf BytRxBufRig1(OPTION_DVMYCALLMEMO) = &H17 And BytRxBufRig1(OPTION_DVMYTEXT) = &H1 Then
+                                    ElseIf BytRxBufRig1(11) = &H17 And BytRxBufRig1(12) = &H1 Then
                                         Me.RadioButtonModeDv.Checked = True
-                                    ElseIf BytRxBufRig1(OPTION_DVMYCALLMEMO) = &H5 And BytRxBufRig1(OPTION_DVMYTEXT) = &H2 Then
+                                    ElseIf BytRxBufRig1(11) = &H5 And BytRxBufRig1(12) = &H2 Then
                                         Me.RadioButtonModeFmN.Checked = True
                                     End If
                             End Select
@@ -167,7 +165,7 @@ Partial Public Class FormMain
                             MsgBox(ex.Message)
                         End Try
                     ElseIf BytRxBufRig3(0) = &HFE And BytRxBufRig3(1) = &HFE And BytRxBufRig3(2) = &HE0 And BytRxBufRig3(3) =
-                        intCivadress And BytRxBufRig3(4) = OPTION_DVREPEATERDUP And BytRxBufRig3(5) = &HA Then                        'INPUT RFPOWER
+                        intCivadress And BytRxBufRig3(4) = &H14 And BytRxBufRig3(5) = &HA Then                        'INPUT RFPOWER
                         Try
                             Me.RadioButtonRfHigh.Enabled = True
                             Me.RadioButtonRfMid.Enabled = True
@@ -199,19 +197,19 @@ Partial Public Class FormMain
                                         Me.RadioButtonRfSLow.Checked = True
                                     End If
                                 Case RIG_ID51
-                                    If BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H2 And BytRxBufRig1(OPTION_DVURCALL) >= 5 And
-                                    BytRxBufRig1(OPTION_DVURCALL) <= 85 Then
+                                    If BytRxBufRig1(13) = &H2 And BytRxBufRig1(14) >= 5 And
+                                    BytRxBufRig1(14) <= 85 Then
                                         Me.RadioButtonRfHigh.Checked = True
-                                    ElseIf (BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H1 Xor BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H2) And
-                                    BytRxBufRig1(OPTION_DVURCALL) >= 84 And BytRxBufRig1(OPTION_DVURCALL) <= 153 Then
+                                    ElseIf (BytRxBufRig1(13) = &H1 Xor BytRxBufRig1(13) = &H2) And
+                                    BytRxBufRig1(14) >= 84 And BytRxBufRig1(14) <= 153 Then
                                         Me.RadioButtonRfMid.Checked = True
-                                    ElseIf BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H1 And BytRxBufRig1(OPTION_DVURCALL) >= 2 And
-                                    BytRxBufRig1(OPTION_DVURCALL) <= 83 Then
+                                    ElseIf BytRxBufRig1(13) = &H1 And BytRxBufRig1(14) >= 2 And
+                                    BytRxBufRig1(14) <= 83 Then
                                         Me.RadioButtonRfLow2.Checked = True
-                                    ElseIf BytRxBufRig1(OPTION_DVMYTEXTRANDOM) <= &H1 And BytRxBufRig1(OPTION_DVURCALL) >= 81 And
-                                    BytRxBufRig1(OPTION_DVURCALL) <= 153 Then
+                                    ElseIf BytRxBufRig1(13) <= &H1 And BytRxBufRig1(14) >= 81 And
+                                    BytRxBufRig1(14) <= 153 Then
                                         Me.RadioButtonRfLow1.Checked = True
-                                    ElseIf BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = &H0 And BytRxBufRig1(OPTION_DVURCALL) <= 50 Then
+                                    ElseIf BytRxBufRig1(13) = &H0 And BytRxBufRig1(14) <= 50 Then
                                         Me.RadioButtonRfSLow.Checked = True
                                     End If
                             End Select
@@ -258,17 +256,17 @@ Partial Public Class FormMain
                                         End Select
                                     Next P
                                 Case RIG_ID51
-                                    For P = OPTION_DVURCALLNAME To OPTION_DVMYTEXTRANDOM Step -1
+                                    For P = 15 To 13 Step -1
                                         Select Case P
-                                            Case OPTION_DVMYTEXTRANDOM
+                                            Case 13
                                                 If Adr(P) < 10 Then
                                                     FREQString = FREQString + ".0" & Adr(P)
                                                 Else
                                                     FREQString = FREQString + "." & Adr(P)
                                                 End If
-                                            Case OPTION_DVURCALL
+                                            Case 14
                                                 FREQString = FREQString & Adr(P).ToString("00")
-                                            Case OPTION_DVURCALLNAME
+                                            Case 15
                                                 FREQString = FREQString & Adr(P)
                                         End Select
                                     Next P
@@ -295,7 +293,7 @@ Partial Public Class FormMain
                             MsgBox(ex.Message)
                         End Try
                     ElseIf BytRxBufRig3(0) = &HFE And BytRxBufRig3(1) = &HFE And BytRxBufRig3(2) = &HE0 And BytRxBufRig3(3) =
-                            intCivadress And BytRxBufRig3(4) = OPTION_DVREPEATEROFFSET And BytRxBufRig3(5) = &H2 Then                      'RESPONSE SIGNAL
+                            intCivadress And BytRxBufRig3(4) = &H15 And BytRxBufRig3(5) = &H2 Then                      'RESPONSE SIGNAL
                         ' Signal and DV call frames are only passed to the UI. They leave
                         ' IntTaskPass and the progress bar unchanged.
                         Try
@@ -425,7 +423,7 @@ Partial Public Class FormMain
                         ' and E0 at index 3, the reverse of the replies above. During first boot a
                         ' match here can send a request on top of the one the Select just sent.
                         If BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = intCivadress And
-                        BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = OPTION_DVREPEATERDUP And BytRxBufRig1(5) = &H1 Then            'INPUT VOLUME
+                        BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H14 And BytRxBufRig1(5) = &H1 Then            'INPUT VOLUME
                             If Bl1stBoot = False Then
                                 Me.ToolStripProgressBar1.Value = 10
                                 Me.ToolStripProgressBar1.Visible = True
@@ -435,7 +433,7 @@ Partial Public Class FormMain
                                 Me.PvGetSquelch()
                             End If
                         ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = intCivadress And
-                        BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = OPTION_DVREPEATERDUP And BytRxBufRig1(5) = &H3 Then            'INPUT SQUELCH
+                        BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H14 And BytRxBufRig1(5) = &H3 Then            'INPUT SQUELCH
                             If Bl1stBoot = False Then
                                 Me.ToolStripProgressBar1.Value = 20
                                 Me.ToolStripStatusLabel1.Text = "Loading Squelch..."
@@ -449,7 +447,7 @@ Partial Public Class FormMain
                                 Me.PvGetRfPower()
                             End If
                         ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = intCivadress And
-                        BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = OPTION_DVREPEATERDUP And BytRxBufRig1(5) = &HA Then             'INPUT RFPOWER
+                        BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H14 And BytRxBufRig1(5) = &HA Then             'INPUT RFPOWER
                             If Bl1stBoot = False Then
                                 Me.ToolStripProgressBar1.Value = 40
                                 Me.ToolStripStatusLabel1.Text = "Loading RF Power..."
@@ -463,7 +461,7 @@ Partial Public Class FormMain
                                 Me.PvSetRxCall1()
                             End If
                         ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = intCivadress And
-                        BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = OPTION_DVREPEATEROFFSET And BytRxBufRig1(5) = &H2 Then            'RESPONSE SIGNAL
+                        BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H15 And BytRxBufRig1(5) = &H2 Then            'RESPONSE SIGNAL
                         ElseIf BytRxBufRig1(4) = &H20 And BytRxBufRig1(5) = &H0 And BytRxBufRig1(6) = &H0 And
                         BytRxBufRig1(7) = &H1 Then                                                                                       'DV_RX_CALL_ALL
                             If Bl1stBoot = False Then
@@ -585,12 +583,12 @@ Partial Public Class FormMain
                                         RxBufRig(7), 16)) + (RxBufRig(6) * &H64))
                                     End If
                                 Case RIG_ID51, RIG_ID51P1P2
-                                    If BytRxBufRig3(OPTION_DVMYTEXTRANDOM) = &H0 Then
-                                        VolumeString = Convert.ToString(BytRxBufRig3(OPTION_DVURCALL), 16)
-                                    ElseIf BytRxBufRig3(OPTION_DVMYTEXTRANDOM) >= &H1 Then
+                                    If BytRxBufRig3(13) = &H0 Then
+                                        VolumeString = Convert.ToString(BytRxBufRig3(14), 16)
+                                    ElseIf BytRxBufRig3(13) >= &H1 Then
                                         VolumeString = CStr(CDbl(Convert.ToString(
-                                        BytRxBufRig3(OPTION_DVURCALL), 16)) + (
-                                        BytRxBufRig3(OPTION_DVMYTEXTRANDOM) * &H64))
+                                        BytRxBufRig3(14), 16)) + (
+                                        BytRxBufRig3(13) * &H64))
                                     End If
                             End Select
                             Me.NumericUpDownVolume.Enabled = True
@@ -623,12 +621,12 @@ Partial Public Class FormMain
                                         RxBufRig(7), 16)) + (RxBufRig(6) * &H64))
                                     End If
                                 Case RIG_ID51
-                                    If BytRxBufRig3(OPTION_DVMYTEXTRANDOM) = &H0 Then
-                                        SquelchString = Convert.ToString(BytRxBufRig3(OPTION_DVURCALL), 16)
-                                    ElseIf BytRxBufRig3(OPTION_DVMYTEXTRANDOM) >= &H1 Then
+                                    If BytRxBufRig3(13) = &H0 Then
+                                        SquelchString = Convert.ToString(BytRxBufRig3(14), 16)
+                                    ElseIf BytRxBufRig3(13) >= &H1 Then
                                         SquelchString = CStr(CDbl(Convert.ToString(
-                                        BytRxBufRig3(OPTION_DVURCALL), 16)) + (
-                                        BytRxBufRig3(OPTION_DVMYTEXTRANDOM) * &H64))
+                                        BytRxBufRig3(14), 16)) + (
+                                        BytRxBufRig3(13) * &H64))
                                     End If
                             End Select
                             Me.NumericUpDownSquelch.Value = Decimal.Parse(SquelchString)
@@ -662,11 +660,11 @@ Partial Public Class FormMain
                                     ' 50 * 9 / 5 is a floating-point division, so this waits
                                     ' Delay(90).
                                     Delay(50 * 9 / 5)
-                                    If BytRxBufRig3(OPTION_DVMYCALLMEMO) = &H5 And BytRxBufRig3(OPTION_DVMYTEXT) = &H1 Then
+                                    If BytRxBufRig3(11) = &H5 And BytRxBufRig3(12) = &H1 Then
                                         Me.RadioButtonModeFm.Checked = True
-                                    ElseIf BytRxBufRig3(OPTION_DVMYCALLMEMO) = &H17 And BytRxBufRig3(OPTION_DVMYTEXT) = &H1 Then
+                                    ElseIf BytRxBufRig3(11) = &H17 And BytRxBufRig3(12) = &H1 Then
                                         Me.RadioButtonModeDv.Checked = True
-                                    ElseIf BytRxBufRig3(OPTION_DVMYCALLMEMO) = &H5 And BytRxBufRig3(OPTION_DVMYTEXT) = &H2 Then
+                                    ElseIf BytRxBufRig3(11) = &H5 And BytRxBufRig3(12) = &H2 Then
                                         Me.RadioButtonModeFmN.Checked = True
                                     End If
                             End Select
@@ -704,19 +702,19 @@ Partial Public Class FormMain
                                         Me.RadioButtonRfSLow.Checked = True
                                     End If
                                 Case RIG_ID51
-                                    If BytRxBufRig3(OPTION_DVMYTEXTRANDOM) = &H2 And BytRxBufRig3(OPTION_DVURCALL) >= 5 And
-                                    BytRxBufRig3(OPTION_DVURCALL) <= 85 Then
+                                    If BytRxBufRig3(13) = &H2 And BytRxBufRig3(14) >= 5 And
+                                    BytRxBufRig3(14) <= 85 Then
                                         Me.RadioButtonRfHigh.Checked = True
-                                    ElseIf (BytRxBufRig3(OPTION_DVMYTEXTRANDOM) = &H1 Xor BytRxBufRig3(OPTION_DVMYTEXTRANDOM) = &H2) And
-                                    BytRxBufRig3(OPTION_DVURCALL) >= 84 And BytRxBufRig3(OPTION_DVURCALL) <= 153 Then
+                                    ElseIf (BytRxBufRig3(13) = &H1 Xor BytRxBufRig3(13) = &H2) And
+                                    BytRxBufRig3(14) >= 84 And BytRxBufRig3(14) <= 153 Then
                                         Me.RadioButtonRfMid.Checked = True
-                                    ElseIf BytRxBufRig3(OPTION_DVMYTEXTRANDOM) = &H1 And BytRxBufRig3(OPTION_DVURCALL) >= 2 And
-                                    BytRxBufRig3(OPTION_DVURCALL) <= 83 Then
+                                    ElseIf BytRxBufRig3(13) = &H1 And BytRxBufRig3(14) >= 2 And
+                                    BytRxBufRig3(14) <= 83 Then
                                         Me.RadioButtonRfLow2.Checked = True
-                                    ElseIf BytRxBufRig3(OPTION_DVMYTEXTRANDOM) <= &H1 And BytRxBufRig3(OPTION_DVURCALL) >= 81 And
-                                    BytRxBufRig3(OPTION_DVURCALL) <= 153 Then
+                                    ElseIf BytRxBufRig3(13) <= &H1 And BytRxBufRig3(14) >= 81 And
+                                    BytRxBufRig3(14) <= 153 Then
                                         Me.RadioButtonRfLow1.Checked = True
-                                    ElseIf BytRxBufRig3(OPTION_DVMYTEXTRANDOM) = &H0 And BytRxBufRig3(OPTION_DVURCALL) <= 50 Then
+                                    ElseIf BytRxBufRig3(13) = &H0 And BytRxBufRig3(14) <= 50 Then
                                         Me.RadioButtonRfSLow.Checked = True
                                     End If
                             End Select
@@ -731,10 +729,7 @@ Partial Public Class FormMain
                     &HE0 And BytRxBufRig3(&H9) = intCivadress And
                     BytRxBufRig3(&HA) = &H3 Then                                                                                     'INPUT FREQ
                         Try
-                            ' The loop counts upward, so OPTION_DVMYTEXTRANDOM must not exceed
-                            ' OPTION_DVURCALLNAME. Otherwise no byte is converted and Adr keeps
-                            ' its zeros.
-                            For I = OPTION_DVMYTEXTRANDOM To OPTION_DVURCALLNAME
+                            For I = 13 To 15
                                 Adr(I) = CType(Hex(BytRxBufRig3(I)), Integer)
                             Next
                             Dim FREQString As String = ""
@@ -760,19 +755,19 @@ Partial Public Class FormMain
                                     Next P
                                 Case RIG_ID51
                                     ' The loop runs from the highest index down, so
-                                    ' OPTION_DVMYTEXTRANDOM, the lowest index, supplies the digits
+                                    ' 13, the lowest index, supplies the digits
                                     ' after the point, as byte 7 does for the other rig.
-                                    For P = OPTION_DVURCALLNAME To OPTION_DVMYTEXTRANDOM Step -1
+                                    For P = 15 To 13 Step -1
                                         Select Case P
-                                            Case OPTION_DVMYTEXTRANDOM
+                                            Case 13
                                                 If Adr(P) < 10 Then
                                                     FREQString = FREQString + ".0" & Adr(P)
                                                 Else
                                                     FREQString = FREQString + "." & Adr(P)
                                                 End If
-                                            Case OPTION_DVURCALL
+                                            Case 14
                                                 FREQString = FREQString & Adr(P).ToString("00")
-                                            Case OPTION_DVURCALLNAME
+                                            Case 15
                                                 FREQString = FREQString & Adr(P)
                                         End Select
                                     Next P
@@ -794,7 +789,7 @@ Partial Public Class FormMain
                         Catch ex As Exception
                             MsgBox(ex.Message)
                         End Try
-                    ElseIf BytRxBufRig3(&H6 + 1) = &HFE And BytRxBufRig3(&H7 + 1) = &HFE And BytRxBufRig3(&H8 + 1) = &HE0 And BytRxBufRig3(&H9 + 1) = intCivadress And BytRxBufRig3(&HA + 1) = OPTION_DVREPEATEROFFSET And BytRxBufRig3(&HB + 1) = &H2 Then 'RESPONSE SIGNAL
+                    ElseIf BytRxBufRig3(&H6 + 1) = &HFE And BytRxBufRig3(&H7 + 1) = &HFE And BytRxBufRig3(&H8 + 1) = &HE0 And BytRxBufRig3(&H9 + 1) = intCivadress And BytRxBufRig3(&HA + 1) = &H15 And BytRxBufRig3(&HB + 1) = &H2 Then 'RESPONSE SIGNAL
                         Try
                             Dim DelegateSignal As New Delegate_RcvDataToRadioSignal(
                             AddressOf RcvDataToRadioSignal)
@@ -847,7 +842,7 @@ Partial Public Class FormMain
                         ' radio.
                         If BytRxBufRig3(0) = &HFE And
                         BytRxBufRig3(1) = &HFE And BytRxBufRig3(2) = intCivadress And
-                        BytRxBufRig3(3) = &HE0 And BytRxBufRig3(4) = OPTION_DVREPEATERDUP And BytRxBufRig3(5) = &H1 Then            'INPUT VOLUME
+                        BytRxBufRig3(3) = &HE0 And BytRxBufRig3(4) = &H14 And BytRxBufRig3(5) = &H1 Then            'INPUT VOLUME
                             If Bl1stBoot = False Then
                                 Me.ToolStripProgressBar1.Value = 10
                                 Me.ToolStripProgressBar1.Visible = True
@@ -858,7 +853,7 @@ Partial Public Class FormMain
                             End If
                         ElseIf BytRxBufRig3(0) = &HFE And
                         BytRxBufRig3(1) = &HFE And BytRxBufRig3(2) = intCivadress And
-                        BytRxBufRig3(3) = &HE0 And BytRxBufRig3(4) = OPTION_DVREPEATERDUP And BytRxBufRig3(5) = &H3 Then            'INPUT SQUELCH
+                        BytRxBufRig3(3) = &HE0 And BytRxBufRig3(4) = &H14 And BytRxBufRig3(5) = &H3 Then            'INPUT SQUELCH
                             If Bl1stBoot = False Then
                                 Me.ToolStripProgressBar1.Value = 20
                                 Me.ToolStripStatusLabel1.Text = "Loading Squelch..."
@@ -873,7 +868,7 @@ Partial Public Class FormMain
                             End If
                         ElseIf BytRxBufRig3(0) = &HFE And
                         BytRxBufRig3(1) = &HFE And BytRxBufRig3(2) = intCivadress And
-                        BytRxBufRig3(3) = &HE0 And BytRxBufRig3(4) = OPTION_DVREPEATERDUP And BytRxBufRig3(5) = &HA Then            'INPUT RFPOWER
+                        BytRxBufRig3(3) = &HE0 And BytRxBufRig3(4) = &H14 And BytRxBufRig3(5) = &HA Then            'INPUT RFPOWER
                             If Bl1stBoot = False Then
                                 Me.ToolStripProgressBar1.Value = 40
                                 Me.ToolStripStatusLabel1.Text = "Loading RF Power..."
@@ -887,7 +882,7 @@ Partial Public Class FormMain
                                 Me.PvSetRxCall1()
                             End If
                         ElseIf BytRxBufRig3(0) = &HFE And BytRxBufRig3(1) = &HFE And BytRxBufRig3(2) = intCivadress And
-                        BytRxBufRig3(3) = &HE0 And BytRxBufRig3(4) = OPTION_DVREPEATEROFFSET And BytRxBufRig3(5) = &H2 Then            'RESPONSE SIGNAL
+                        BytRxBufRig3(3) = &HE0 And BytRxBufRig3(4) = &H15 And BytRxBufRig3(5) = &H2 Then            'RESPONSE SIGNAL
                         ElseIf BytRxBufRig3(4) = &H20 And
                         BytRxBufRig3(5) = &H0 And BytRxBufRig3(6) = &H0 And
                         BytRxBufRig3(7) = &H1 Then                                                                                      'DV_RX_CALL_ALL

@@ -42,13 +42,12 @@ Partial Public Class FormMain
                 End If
 
             Case RIG_ID51
-                If (BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = 0) Then
-                    Data = Convert.ToString(BytRxBufRig1(OPTION_DVURCALL), 16)
-                ElseIf (BytRxBufRig1(OPTION_DVMYTEXTRANDOM) >= 1) Then
+                If (BytRxBufRig1(13) = 0) Then
+                    Data = Convert.ToString(BytRxBufRig1(14), 16)
+                ElseIf (BytRxBufRig1(13) >= 1) Then
                     ' This is the same decoding as the other model, with index 13 holding the
-                    ' hundreds and index 14 the two low digits. The constants serve only as byte
-                    ' positions here.
-                    Data = CDbl(Convert.ToString(BytRxBufRig1(OPTION_DVURCALL), 16)) + (BytRxBufRig1(OPTION_DVMYTEXTRANDOM) * 100)
+                    ' hundreds and index 14 the two low digits.
+                    Data = CDbl(Convert.ToString(BytRxBufRig1(14), 16)) + (BytRxBufRig1(13) * 100)
                 End If
 
         End Select
@@ -84,10 +83,10 @@ Partial Public Class FormMain
                 End If
 
             Case RIG_ID51
-                If (BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = 0) Then
-                    Data = Convert.ToString(BytRxBufRig1(OPTION_DVURCALL), 16)
-                ElseIf (BytRxBufRig1(OPTION_DVMYTEXTRANDOM) >= 1) Then
-                    Data = CDbl(Convert.ToString(BytRxBufRig1(OPTION_DVURCALL), 16)) + (BytRxBufRig1(OPTION_DVMYTEXTRANDOM) * 100)
+                If (BytRxBufRig1(13) = 0) Then
+                    Data = Convert.ToString(BytRxBufRig1(14), 16)
+                ElseIf (BytRxBufRig1(13) >= 1) Then
+                    Data = CDbl(Convert.ToString(BytRxBufRig1(14), 16)) + (BytRxBufRig1(13) * 100)
                 End If
 
         End Select
@@ -114,7 +113,7 @@ Partial Public Class FormMain
             Case RIG_ID51P1P2
                 If (RxBufRig(5) = 5) And (RxBufRig(6) = 1) Then
                     RadioButtonModeFm.Checked = True
-                ElseIf (RxBufRig(5) = OPTION_FREQ_STEP) And (RxBufRig(6) = 1) Then
+                ElseIf (RxBufRig(5) = &H17) And (RxBufRig(6) = 1) Then
                     RadioButtonModeDv.Checked = True
                 ElseIf (RxBufRig(5) = 5) And (RxBufRig(6) = 2) Then
                     RadioButtonModeFmN.Checked = True
@@ -123,11 +122,11 @@ Partial Public Class FormMain
             Case RIG_ID51
                 ' Byte 11 holds the mode, and byte 12 separates 1 (FM or DV) from 2 (FM-N). If no
                 ' pair matches, no mode button changes; DR is never checked here.
-                If (BytRxBufRig1(OPTION_DVMYCALLMEMO) = 5) And (BytRxBufRig1(OPTION_DVMYTEXT) = 1) Then
+                If (BytRxBufRig1(11) = 5) And (BytRxBufRig1(12) = 1) Then
                     RadioButtonModeFm.Checked = True
-                ElseIf (BytRxBufRig1(OPTION_DVMYCALLMEMO) = OPTION_FREQ_STEP) And (BytRxBufRig1(OPTION_DVMYTEXT) = 1) Then
+                ElseIf (BytRxBufRig1(11) = &H17) And (BytRxBufRig1(12) = 1) Then
                     RadioButtonModeDv.Checked = True
-                ElseIf (BytRxBufRig1(OPTION_DVMYCALLMEMO) = 5) And (BytRxBufRig1(OPTION_DVMYTEXT) = 2) Then
+                ElseIf (BytRxBufRig1(11) = 5) And (BytRxBufRig1(12) = 2) Then
                     RadioButtonModeFmN.Checked = True
                 End If
 
@@ -166,15 +165,15 @@ Partial Public Class FormMain
                 End If
 
             Case RIG_ID51
-                If (BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = 2) And ((BytRxBufRig1(OPTION_DVURCALL) >= 5) And (BytRxBufRig1(OPTION_DVURCALL) <= 85)) Then
+                If (BytRxBufRig1(13) = 2) And ((BytRxBufRig1(14) >= 5) And (BytRxBufRig1(14) <= 85)) Then
                     RadioButtonRfHigh.Checked = True
-                ElseIf ((BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = 1) Xor (BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = 2)) And ((BytRxBufRig1(OPTION_DVURCALL) >= 84) And (BytRxBufRig1(OPTION_DVURCALL) <= 153)) Then
+                ElseIf ((BytRxBufRig1(13) = 1) Xor (BytRxBufRig1(13) = 2)) And ((BytRxBufRig1(14) >= 84) And (BytRxBufRig1(14) <= 153)) Then
                     RadioButtonRfMid.Checked = True
-                ElseIf (BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = 1) And ((BytRxBufRig1(OPTION_DVURCALL) >= 2) And (BytRxBufRig1(OPTION_DVURCALL) <= 83)) Then
+                ElseIf (BytRxBufRig1(13) = 1) And ((BytRxBufRig1(14) >= 2) And (BytRxBufRig1(14) <= 83)) Then
                     RadioButtonRfLow2.Checked = True
-                ElseIf (BytRxBufRig1(OPTION_DVMYTEXTRANDOM) <= 1) And ((BytRxBufRig1(OPTION_DVURCALL) >= 81) And (BytRxBufRig1(OPTION_DVURCALL) <= 153)) Then
+                ElseIf (BytRxBufRig1(13) <= 1) And ((BytRxBufRig1(14) >= 81) And (BytRxBufRig1(14) <= 153)) Then
                     RadioButtonRfLow1.Checked = True
-                ElseIf (BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = 0) And (BytRxBufRig1(OPTION_DVURCALL) <= 50) Then
+                ElseIf (BytRxBufRig1(13) = 0) And (BytRxBufRig1(14) <= 50) Then
                     RadioButtonRfSLow.Checked = True
                 End If
 
@@ -215,7 +214,7 @@ Partial Public Class FormMain
             Case RIG_ID51
                 ' This is the same order for the ID-51 layout: index 15, then 14, then 13 as the
                 ' part after the point.
-                For i = OPTION_DVURCALLNAME To OPTION_DVMYTEXTRANDOM Step -1
+                For i = 15 To 13 Step -1
                     Select Case i
                         Case 13
                             If data(i) < 10 Then
@@ -304,17 +303,17 @@ Partial Public Class FormMain
                 End If
 
             Case RIG_ID51
-                If BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = 0 Then
-                    Data1 = Convert.ToString(BytRxBufRig1(OPTION_DVURCALL), 16)
-                ElseIf BytRxBufRig1(OPTION_DVMYTEXTRANDOM) > 0 Then
-                    Data1 = CDbl(Convert.ToString(BytRxBufRig1(OPTION_DVURCALL), 16)) + (BytRxBufRig1(OPTION_DVMYTEXTRANDOM) * 100)
+                If BytRxBufRig1(13) = 0 Then
+                    Data1 = Convert.ToString(BytRxBufRig1(14), 16)
+                ElseIf BytRxBufRig1(13) > 0 Then
+                    Data1 = CDbl(Convert.ToString(BytRxBufRig1(14), 16)) + (BytRxBufRig1(13) * 100)
                 End If
 
-                If (BytRxBufRig1(OPTION_DVMYTEXTRANDOM) <= 2) And (BytRxBufRig1(OPTION_DVURCALL) <= 133) Then
-                    If BytRxBufRig1(OPTION_DVMYTEXTRANDOM) = 0 Then
-                        Data1 = Convert.ToString(BytRxBufRig1(OPTION_DVURCALL), 16)
-                    ElseIf BytRxBufRig1(OPTION_DVMYTEXTRANDOM) > 0 Then
-                        Data1 = CDbl(Convert.ToString(BytRxBufRig1(OPTION_DVURCALL), 16)) + (BytRxBufRig1(OPTION_DVMYTEXTRANDOM) * 100)
+                If (BytRxBufRig1(13) <= 2) And (BytRxBufRig1(14) <= 133) Then
+                    If BytRxBufRig1(13) = 0 Then
+                        Data1 = Convert.ToString(BytRxBufRig1(14), 16)
+                    ElseIf BytRxBufRig1(13) > 0 Then
+                        Data1 = CDbl(Convert.ToString(BytRxBufRig1(14), 16)) + (BytRxBufRig1(13) * 100)
                     End If
 
                     LabelSignal.Text = "Signal"

@@ -34,15 +34,8 @@ Partial Public Class FormMain
     Public Const OPTION_DVMYCALLMEMO As Integer = 11
     
 
-    ''' <summary>
-    ''' Also the first byte of the caller memo in a call frame. The memo runs to
-    ''' OPTION_DVREPEATERDUP (20).
-    ''' </summary>
     Public Const OPTION_DVACCESSCALLNAME As Integer = 17
     Public Const OPTION_DVREPEATERDUP As Integer = 20
-    ''' <summary>
-    ''' Also the first byte of the called station in a call frame, which runs to byte 28.
-    ''' </summary>
     Public Const OPTION_DVREPEATEROFFSET As Integer = 21
 
     
@@ -179,9 +172,8 @@ LabelRcvDvRxData:
 
                 IntCount = 0
                 ReDim byteDtConverted(0 To 3)
-                ' The option constants serve as byte offsets here: bytes 17 to 20 are the
-                ' four-byte caller memo.
-                For IntDvRxList = OPTION_DVACCESSCALLNAME To OPTION_DVREPEATERDUP
+                ' Bytes 17 to 20 are the four-byte caller memo.
+                For IntDvRxList = 17 To 20
                     ' The memo counts as blank when bytes 17 to 20 read 32, 0, 0, 0; otherwise
                     ' they are decoded.
                     If BytRxBufRig1(17) = 32 And BytRxBufRig1(18) = 0 And BytRxBufRig1(19) = 0 And BytRxBufRig1(20) = 0 Then
@@ -205,7 +197,7 @@ LabelRcvDvRxData:
                 IntCount = 0
                 ReDim byteDtConverted(0 To 7)
                 ' Bytes 21 to 28 hold the eight-character called station.
-                For IntDvRxList = OPTION_DVREPEATEROFFSET To 28
+                For IntDvRxList = 21 To 28
                     byteDtConverted(IntCount) = Convert.ToInt16(CStr(BytRxBufRig1(IntDvRxList)), 10)
                     IntCount += 1
                 Next

@@ -272,7 +272,7 @@ Partial Public Class FormMain
         hexByte(7) = Convert.ToInt32(CType(tempByte(7), String), 16)
         hexByte(8) = Convert.ToInt32(CType(tempByte(8), String), 16)
 
-        tmpByte = New Byte() {OPTION_DVREPEATERDUP, 1, hexByte(7), hexByte(8)}
+        tmpByte = New Byte() {&H14, 1, hexByte(7), hexByte(8)}
 
         Try
             ' The frame order is header, payload, footer. A header or footer of Nothing throws
@@ -294,13 +294,13 @@ Partial Public Class FormMain
             If IntVolume >= 0 And IntVolume <= 5 Then
                 LabelVolume.Text = "VOL.0"
                 NumericUpDownVolume.Increment = 7
-            ElseIf IntVolume >= 6 And IntVolume <= OPTION_DVMYTEXT Then
+            ElseIf IntVolume >= 6 And IntVolume <= 12 Then
                 LabelVolume.Text = "VOL.1"
                 NumericUpDownVolume.Increment = 6
-            ElseIf IntVolume >= OPTION_DVMYTEXTRANDOM And IntVolume <= OPTION_DVACCESSCALLFREQ Then
+            ElseIf IntVolume >= 13 And IntVolume <= 18 Then
                 LabelVolume.Text = "VOL.2"
                 NumericUpDownVolume.Increment = 7
-            ElseIf IntVolume >= OPTION_DVGATEWAYCALL And IntVolume <= 25 Then
+            ElseIf IntVolume >= 19 And IntVolume <= 25 Then
                 LabelVolume.Text = "VOL.3"
                 NumericUpDownVolume.Increment = 6
             ElseIf IntVolume >= 26 And IntVolume <= 31 Then
@@ -439,7 +439,7 @@ Partial Public Class FormMain
         hexByte(7) = Convert.ToInt32(CType(tempByte(7), String), 16)
         hexByte(8) = Convert.ToInt32(CType(tempByte(8), String), 16)
 
-        tmpByte = New Byte() {OPTION_DVREPEATERDUP, 3, hexByte(7), hexByte(8)}
+        tmpByte = New Byte() {&H14, 3, hexByte(7), hexByte(8)}
 
         Try
             myList.InsertRange(0, header)
@@ -455,11 +455,10 @@ Partial Public Class FormMain
 
             'Setting SquelchLabel
             IntSquelch = CType(NumericUpDownSquelch.Value, Integer)
-            ' The bounds 22 and 23 come from OPTION_DVREPEATERFILEPATH and OPTION_FREQ_STEP.
-            If IntSquelch >= 0 And IntSquelch <= OPTION_DVREPEATERFILEPATH Then 'NumericUpdown 0~22 Inc 23
+            If IntSquelch >= 0 And IntSquelch <= 22 Then 'NumericUpdown 0~22 Inc 23
                 LabelSquerch.Text = "OPEN"
                 NumericUpDownSquelch.Increment = 23
-            ElseIf IntSquelch >= OPTION_FREQ_STEP And IntSquelch <= 46 Then 'NumericUpdown 23~46 Inc 22
+            ElseIf IntSquelch >= 23 And IntSquelch <= 46 Then 'NumericUpdown 23~46 Inc 22
                 LabelSquerch.Text = "AUTO"
                 NumericUpDownSquelch.Increment = 22
             ElseIf IntSquelch >= 47 And IntSquelch <= 69 Then  'NumericUpdown 47~69 Inc 22
