@@ -43,25 +43,25 @@ Public Class DialogDvChat
                     StrOptionDvChatText8 = ""
                     StrOptionDvChatText9 = ""
                     StrOptionDvChatText10 = ""
-                Case 1
+                Case OPTION_DV_CHAT_TEXT1
                     StrOptionDvChatText1 = ComboBoxMsgSelector.Items(i - 1)
-                Case 2
+                Case OPTION_DV_CHAT_TEXT2
                     StrOptionDvChatText2 = ComboBoxMsgSelector.Items(i - 1)
-                Case 3
+                Case OPTION_DV_CHAT_TEXT3
                     StrOptionDvChatText3 = ComboBoxMsgSelector.Items(i - 1)
-                Case 4
+                Case OPTION_DV_CHAT_TEXT4
                     StrOptionDvChatText4 = ComboBoxMsgSelector.Items(i - 1)
-                Case 5
+                Case OPTION_DV_CHAT_TEXT5
                     StrOptionDvChatText5 = ComboBoxMsgSelector.Items(i - 1)
-                Case 6
+                Case OPTION_DV_CHAT_TEXT6
                     StrOptionDvChatText6 = ComboBoxMsgSelector.Items(i - 1)
-                Case 7
+                Case OPTION_DV_CHAT_TEXT7
                     StrOptionDvChatText7 = ComboBoxMsgSelector.Items(i - 1)
-                Case 8
+                Case OPTION_DV_CHAT_TEXT8
                     StrOptionDvChatText8 = ComboBoxMsgSelector.Items(i - 1)
-                Case 9
+                Case OPTION_DV_CHAT_TEXT9
                     StrOptionDvChatText9 = ComboBoxMsgSelector.Items(i - 1)
-                Case 10
+                Case OPTION_DV_CHAT_TEXT10
                     StrOptionDvChatText10 = ComboBoxMsgSelector.Items(i - 1)
             End Select
         Next
@@ -78,25 +78,25 @@ Public Class DialogDvChat
         ' ten lines.
         For i As Integer = 1 To OPTION_DV_CHAT_TEXT10
             Select Case i
-                Case 1
+                Case OPTION_DV_CHAT_TEXT1
                     StrListDvChatText(i) = "DVCHATTEXT1=" + StrOptionDvChatText1
-                Case 2
+                Case OPTION_DV_CHAT_TEXT2
                     StrListDvChatText(i) = "DVCHATTEXT2=" + StrOptionDvChatText2
-                Case 3
+                Case OPTION_DV_CHAT_TEXT3
                     StrListDvChatText(i) = "DVCHATTEXT3=" + StrOptionDvChatText3
-                Case 4
+                Case OPTION_DV_CHAT_TEXT4
                     StrListDvChatText(i) = "DVCHATTEXT4=" + StrOptionDvChatText4
-                Case 5
+                Case OPTION_DV_CHAT_TEXT5
                     StrListDvChatText(i) = "DVCHATTEXT5=" + StrOptionDvChatText5
-                Case 6
+                Case OPTION_DV_CHAT_TEXT6
                     StrListDvChatText(i) = "DVCHATTEXT6=" + StrOptionDvChatText6
-                Case 7
+                Case OPTION_DV_CHAT_TEXT7
                     StrListDvChatText(i) = "DVCHATTEXT7=" + StrOptionDvChatText7
-                Case 8
+                Case OPTION_DV_CHAT_TEXT8
                     StrListDvChatText(i) = "DVCHATTEXT8=" + StrOptionDvChatText8
-                Case 9
+                Case OPTION_DV_CHAT_TEXT9
                     StrListDvChatText(i) = "DVCHATTEXT9=" + StrOptionDvChatText9
-                Case 10
+                Case OPTION_DV_CHAT_TEXT10
                     StrListDvChatText(i) = "DVCHATTEXT10=" + StrOptionDvChatText10
             End Select
             Try
@@ -109,14 +109,14 @@ Public Class DialogDvChat
     End Sub
 
     Sub PlLoadDvChatText()
-        Dim tcid51filenames() As String
+        Dim StrLoadDvChatTextOption() As String
         Dim StrName() As String
         Dim ret As Integer
         Dim num As Integer
 
         'Read Text File
         Try
-            tcid51filenames = System.IO.File.ReadAllLines(Application.StartupPath + "\" + "dvchattext.ini")
+            StrLoadDvChatTextOption = System.IO.File.ReadAllLines(Application.StartupPath + "\" + "dvchattext.ini")
         Catch ex As FileNotFoundException
             ' A missing file is created empty, and the list starts with no items.
             My.Computer.FileSystem.WriteAllText(Application.StartupPath + "\" + "dvchattext.ini", "", False)
@@ -125,8 +125,8 @@ Public Class DialogDvChat
 
         ReDim StrName(OPTION_DV_CHAT_TEXT10)
         num = 1
-        For Each val As String In tcid51filenames
-            StrName(num) = CStr(val)
+        For Each val As String In StrLoadDvChatTextOption
+            StrName(num) = val
             ' If a line has no "=", InStr returns 0 and Mid keeps the whole line as the value.
             ret = InStr(StrName(num), "=")
             StrName(num) = Mid(StrName(num), ret + 1)
@@ -136,36 +136,36 @@ Public Class DialogDvChat
                 Exit Sub
             End If
             Select Case num
-                Case 1
+                Case OPTION_DV_CHAT_TEXT1
                     StrOptionDvChatText1 = StrName(num)
                     ' Each entry is added at the end, so the list shows the file lines in the
                     ' order they were saved.
                     ComboBoxMsgSelector.Items.Add(StrOptionDvChatText1)
-                Case 2
+                Case OPTION_DV_CHAT_TEXT2
                     StrOptionDvChatText2 = StrName(num)
                     ComboBoxMsgSelector.Items.Add(StrOptionDvChatText2)
-                Case 3
+                Case OPTION_DV_CHAT_TEXT3
                     StrOptionDvChatText3 = StrName(num)
                     ComboBoxMsgSelector.Items.Add(StrOptionDvChatText3)
-                Case 4
+                Case OPTION_DV_CHAT_TEXT4
                     StrOptionDvChatText4 = StrName(num)
                     ComboBoxMsgSelector.Items.Add(StrOptionDvChatText4)
-                Case 5
+                Case OPTION_DV_CHAT_TEXT5
                     StrOptionDvChatText5 = StrName(num)
                     ComboBoxMsgSelector.Items.Add(StrOptionDvChatText5)
-                Case 6
+                Case OPTION_DV_CHAT_TEXT6
                     StrOptionDvChatText6 = StrName(num)
                     ComboBoxMsgSelector.Items.Add(StrOptionDvChatText6)
-                Case 7
+                Case OPTION_DV_CHAT_TEXT7
                     StrOptionDvChatText7 = StrName(num)
                     ComboBoxMsgSelector.Items.Add(StrOptionDvChatText7)
-                Case 8
+                Case OPTION_DV_CHAT_TEXT8
                     StrOptionDvChatText8 = StrName(num)
                     ComboBoxMsgSelector.Items.Add(StrOptionDvChatText8)
-                Case 9
+                Case OPTION_DV_CHAT_TEXT9
                     StrOptionDvChatText9 = StrName(num)
                     ComboBoxMsgSelector.Items.Add(StrOptionDvChatText9)
-                Case 10
+                Case OPTION_DV_CHAT_TEXT10
                     StrOptionDvChatText10 = StrName(num)
                     ComboBoxMsgSelector.Items.Add(StrOptionDvChatText10)
             End Select

@@ -5,22 +5,22 @@
 ''' </summary>
 Public Class DialogDvStationWatcher
     ''' <summary>
-    ''' An upper bound of OPTION_DVWATCHERCALL5_2 - 1 = 9 gives indexes 0 to 9: ten slots, matching
-    ''' STATION_WATCHER_ARRAY and the ten grid rows.
+    ''' An upper bound of STATION_WATCHER_ARRAY = 9 gives indexes 0 to 9: ten slots, matching the
+    ''' ten grid rows.
     ''' </summary>
-    Dim strWatchDateTimeHit(OPTION_DVWATCHERCALL5_2 - 1) As String
-    Dim strWatchRpt2Call(OPTION_DVWATCHERCALL5_2 - 1) As String
-    Dim strWatchRpt1Call(OPTION_DVWATCHERCALL5_2 - 1) As String
-    Dim strWatchUrCall(OPTION_DVWATCHERCALL5_2 - 1) As String
-    Dim strWatchMyCall(OPTION_DVWATCHERCALL5_2 - 1) As String
-    Dim BlWatchMyCall(OPTION_DVWATCHERCALL5_2 - 1) As Boolean
+    Dim strWatchDateTimeHit(STATION_WATCHER_ARRAY) As String
+    Dim strWatchRpt2Call(STATION_WATCHER_ARRAY) As String
+    Dim strWatchRpt1Call(STATION_WATCHER_ARRAY) As String
+    Dim strWatchUrCall(STATION_WATCHER_ARRAY) As String
+    Dim strWatchMyCall(STATION_WATCHER_ARRAY) As String
+    Dim BlWatchMyCall(STATION_WATCHER_ARRAY) As Boolean
     ''' <summary>
     ''' Holds -1 when no hit is pending, as every slot does at first; any other value is used by
     ''' TimerBlink_Tick as the grid row whose HIT! cell flashes.
     ''' </summary>
     Dim intWatchMyCallHit() As Integer = {-1, -1, -1, -1, -1, -1, -1, -1, -1, -1}
     Private Const STATION_WATCHER_ARRAY As Integer = 9
-    Dim dtWatchDateTimeStart(OPTION_DVWATCHERCALL5_2 - 1) As DateTime
+    Dim dtWatchDateTimeStart(STATION_WATCHER_ARRAY) As DateTime
 
     ''' <summary>
     ''' Appended straight to Application.StartupPath, so the leading backslash is needed; the file
@@ -83,7 +83,7 @@ Public Class DialogDvStationWatcher
     ''' Per-slot text handed to the main window by Select or by double-clicking My Call. It is
     ''' shifted and cleared along with the other slot arrays on delete and Clear All.
     ''' </summary>
-    Dim strSearchResultMyCall(OPTION_DVWATCHERCALL5_2 - 1) As String
+    Dim strSearchResultMyCall(STATION_WATCHER_ARRAY) As String
 
     Public Sub New()
         InitializeComponent()
@@ -181,7 +181,7 @@ Public Class DialogDvStationWatcher
         End Try
 
         ' Runs 1 to 20 to match the constants. Index 0 is never written.
-        For intIndex = 1 To 20
+        For intIndex = 1 To OPTION_DV_WATCHERCALL_MAX
             Select Case intIndex
                 Case OPTION_DVWATCHERCALL1_1
                     StrSaveDvWatcherCall(intIndex) = "DVWATCHERCALL1=" & StrOptionDvWatcherCall1
@@ -612,7 +612,7 @@ Public Class DialogDvStationWatcher
         Do
             DataGridViewDvStationWatcher.Rows.Add()
             intIndex += 1
-        Loop While intIndex <= 9
+        Loop While intIndex <= STATION_WATCHER_ARRAY
 
         ' An image column shows a placeholder picture for null cells by default. Nothing leaves
         ' empty HIT! cells blank.
@@ -697,7 +697,7 @@ Public Class DialogDvStationWatcher
             FormMain.BlDvStationMonitorGo = True
             WebBrowserDvStationMonitor.Navigate("http://log.d-star.info/usr/monitor.html")
 
-            For intIndex = 0 To 9
+            For intIndex = 0 To STATION_WATCHER_ARRAY
                 ' An unset cell holds Nothing, which compares as False. Hit -1 marks no pending
                 ' hit for each watched slot.
                 If DataGridViewDvStationWatcher.Rows(intIndex).Cells(1).Value = True Then
@@ -775,7 +775,7 @@ Public Class DialogDvStationWatcher
         ' The Focused test limits this to a user click, so setting Checked from code changes no
         ' rows.
         If CheckBoxDvStationMonitor.Focused = True And CheckBoxDvStationMonitor.Checked = True Then
-            For intIndex = 0 To 9
+            For intIndex = 0 To STATION_WATCHER_ARRAY
                 ' Stops at the first empty slot, which relies on slots being packed from 0.
                 If strWatchMyCall(intIndex) = Nothing Then Exit For
 
@@ -788,7 +788,7 @@ Public Class DialogDvStationWatcher
                 End If
             Next
         ElseIf CheckBoxDvStationMonitor.Focused = True And CheckBoxDvStationMonitor.Checked = False Then
-            For intIndex = 0 To 9
+            For intIndex = 0 To STATION_WATCHER_ARRAY
 
                 If strWatchMyCall(intIndex) = Nothing Then Exit For
 
