@@ -82,11 +82,11 @@ Partial Public Class FormMain
         ' With random rotation on, this only records the choice and nothing is sent.
         If CheckBoxDvTxMessageRandom.Checked = True Then
             BlDvTxMessageRandom = True
-            StroptionDvTextRandomOn = CStr(1)
+            StroptionDvTextRandomOn = "1"
         ElseIf CheckBoxDvTxMessageRandom.Checked = False And
             ButtonConnect.Text = "Disconnect" And ComboBoxDvTxMessage.SelectedItem IsNot Nothing Then
             BlDvTxMessageRandom = False
-            StroptionDvTextRandomOn = CStr(0)
+            StroptionDvTextRandomOn = "0"
             ' PvStopGetSignal runs before the write, and nothing in this handler calls anything to
             ' restart it.
             Call PvStopGetSignal()
@@ -99,16 +99,17 @@ Partial Public Class FormMain
                                            GetEncoding(932).
                                            GetByteCount(Me.ComboBoxDvTxMessage.SelectedItem))
             Dim result As Integer = Len(ComboBoxDvTxMessage.SelectedItem)
-            ' The trailing space always encodes to a byte that the filter below keeps, so temp
-            ' gets at least one element and is never Nothing when it is added to sendData.
+            ' The trailing space always encodes to a byte that the filter below keeps, so
+            ' bytTrimmed gets at least one element and is never Nothing when it is added to
+            ' sendData.
             readstring += " "
             Dim strcomboboxdvtxmessage As String = CStr(ComboBoxDvTxMessage.SelectedItem & readstring)
 
 
             '---------------
-            Dim temp() As Byte
+            Dim bytTrimmed() As Byte
 
-            Dim SJis_test2() As Byte
+            Dim bytDataHexBytes() As Byte
             'Unicode-->Sjis
             '---------------
             Dim data As Byte() = If((BlTrial = False), (Encoding.GetEncoding(932).GetBytes(strcomboboxdvtxmessage)), (Encoding.UTF8.GetBytes(strcomboboxdvtxmessage)))
@@ -124,8 +125,8 @@ Partial Public Class FormMain
                     count += 1
                 Else
 
-                    ReDim Preserve temp(i - count)
-                    temp(i - count) = data(i)
+                    ReDim Preserve bytTrimmed(i - count)
+                    bytTrimmed(i - count) = data(i)
 
                 End If
             Next
@@ -133,27 +134,25 @@ Partial Public Class FormMain
             'Remove Identification_code
             '---------------
             result = data.Count
-            Dim junk As String = BitConverter.ToString(data)
-            Dim Str() As String = junk.Split(CChar("-"))
+            Dim strDataHex As String = BitConverter.ToString(data)
+            Dim strDataHexParts() As String = strDataHex.Split("-"c)
 
-            ReDim SJis_test2(Str.Length)
-            For i As Integer = 0 To Str.Length - 1
-                SJis_test2(i) = CByte("&H" & Str(i))
+            ReDim bytDataHexBytes(strDataHexParts.Length)
+            For i As Integer = 0 To strDataHexParts.Length - 1
+                bytDataHexBytes(i) = CByte("&H" & strDataHexParts(i))
             Next
             '---------------
 
             Dim sendData As New List(Of Byte)
-            Dim SJis_test3() As Byte = {31, 2}
-            Dim Utf8_test1 = SJis_test3
-            Dim Utf8_test0 = temp
+            Dim bytCommand() As Byte = {31, 2}
 
             ' Frame order is the 4 header bytes (indices 0 to 3), the pair 31 2, the filtered
             ' text, then the single footer byte. A failed write only shows a message box and is
             ' not retried.
             Try
                 sendData.InsertRange(0, header)
-                sendData.AddRange(Utf8_test1)
-                sendData.AddRange(Utf8_test0)
+                sendData.AddRange(bytCommand)
+                sendData.AddRange(bytTrimmed)
                 sendData.AddRange(footer)
                 Delay(50)
                 SerialPort1.Write(sendData.ToArray, 0, sendData.Count)

@@ -66,13 +66,13 @@ Partial Public Class FormMain
         End Select
 
         'Encoding!
-        Dim aaa As Byte() = Encoding.UTF8.GetBytes(my_call_8)
+        Dim my_call_bytes As Byte() = Encoding.UTF8.GetBytes(my_call_8)
 
-        Dim ppp As String = BitConverter.ToString(aaa)
-        Dim qqq As String() = ppp.Split(New Char() {"-"c})
-        Dim rrr As Byte() = New Byte(qqq.Length) {}
-        For i As Integer = 0 To qqq.Length - 1 Step 1
-            rrr(i) = CType("&H" & qqq(i), Byte)
+        Dim my_call_hex As String = BitConverter.ToString(my_call_bytes)
+        Dim my_call_hex_parts As String() = my_call_hex.Split(New Char() {"-"c})
+        Dim my_call_hex_bytes As Byte() = New Byte(my_call_hex_parts.Length) {}
+        For i As Integer = 0 To my_call_hex_parts.Length - 1 Step 1
+            my_call_hex_bytes(i) = CType("&H" & my_call_hex_parts(i), Byte)
         Next
 
 
@@ -80,7 +80,7 @@ Partial Public Class FormMain
         Dim data_to_send() As Byte = {&H1F, &H0}
         data_out = data_to_send
 
-        Dim data_in2() As Byte = aaa
+        Dim data_in2() As Byte = my_call_bytes
 
         Try
             list_send.InsertRange(0, header)
@@ -101,94 +101,94 @@ Partial Public Class FormMain
 
         'RPT1
 
-        Dim my_call_7 As String
+        Dim ur_call_8 As String
 
 
         ' The MyCall frame has already been sent by now. Returning here skips the routing, message
         ' and offset frames.
         Select Case Len(TextBoxDvUrCall.Text)
             Case 8
-                my_call_7 = TextBoxDvUrCall.Text
+                ur_call_8 = TextBoxDvUrCall.Text
             Case 7
-                my_call_7 = TextBoxDvUrCall.Text & " "
+                ur_call_8 = TextBoxDvUrCall.Text & " "
             Case 6
-                my_call_7 = TextBoxDvUrCall.Text & "  "
+                ur_call_8 = TextBoxDvUrCall.Text & "  "
             Case 5
-                my_call_7 = TextBoxDvUrCall.Text & "   "
+                ur_call_8 = TextBoxDvUrCall.Text & "   "
             Case 4
-                my_call_7 = TextBoxDvUrCall.Text & "    "
+                ur_call_8 = TextBoxDvUrCall.Text & "    "
             Case 3
-                my_call_7 = TextBoxDvUrCall.Text & "     "
+                ur_call_8 = TextBoxDvUrCall.Text & "     "
             Case 2
-                my_call_7 = TextBoxDvUrCall.Text & "      "
+                ur_call_8 = TextBoxDvUrCall.Text & "      "
             Case 1
-                my_call_7 = TextBoxDvUrCall.Text & "       "
+                ur_call_8 = TextBoxDvUrCall.Text & "       "
             Case 0
                 MsgBox("DV UR Callが記入されていません。", MsgBoxStyle.Critical)
                 TextBoxDvUrCall.Select()
                 Exit Sub
         End Select
 
-        Dim my_call_8_access_r1 As String
+        Dim access_r1_8 As String
 
         ' An empty access repeater also stops the method before the routing frame.
         Select Case Len(TextBoxDvAccessR1.Text)
             Case 8
-                my_call_8_access_r1 = TextBoxDvAccessR1.Text
+                access_r1_8 = TextBoxDvAccessR1.Text
             Case 7
-                my_call_8_access_r1 = TextBoxDvAccessR1.Text & " "
+                access_r1_8 = TextBoxDvAccessR1.Text & " "
             Case 6
-                my_call_8_access_r1 = TextBoxDvAccessR1.Text & "  "
+                access_r1_8 = TextBoxDvAccessR1.Text & "  "
             Case 5
-                my_call_8_access_r1 = TextBoxDvAccessR1.Text & "   "
+                access_r1_8 = TextBoxDvAccessR1.Text & "   "
             Case 4
-                my_call_8_access_r1 = TextBoxDvAccessR1.Text & "    "
+                access_r1_8 = TextBoxDvAccessR1.Text & "    "
             Case 3
-                my_call_8_access_r1 = TextBoxDvAccessR1.Text & "     "
+                access_r1_8 = TextBoxDvAccessR1.Text & "     "
             Case 2
-                my_call_8_access_r1 = TextBoxDvAccessR1.Text & "      "
+                access_r1_8 = TextBoxDvAccessR1.Text & "      "
             Case 1
-                my_call_8_access_r1 = TextBoxDvAccessR1.Text & "       "
+                access_r1_8 = TextBoxDvAccessR1.Text & "       "
             Case 0
                 MsgBox("DV UR Callが記入されていません。", MsgBoxStyle.Critical)
                 TextBoxDvUrCall.Select()
                 Exit Sub
         End Select
 
-        Dim my_call_8_gateway As String
+        Dim gateway_r2_8 As String
 
 
         ' The gateway is optional. When it is empty, eight spaces keep the block at full length.
         Select Case Len(TextBoxDvGatewayR2.Text)
             Case 8
-                my_call_8_gateway = TextBoxDvGatewayR2.Text
+                gateway_r2_8 = TextBoxDvGatewayR2.Text
             Case 7
-                my_call_8_gateway = TextBoxDvGatewayR2.Text & " "
+                gateway_r2_8 = TextBoxDvGatewayR2.Text & " "
             Case 6
-                my_call_8_gateway = TextBoxDvGatewayR2.Text & "  "
+                gateway_r2_8 = TextBoxDvGatewayR2.Text & "  "
             Case 5
-                my_call_8_gateway = TextBoxDvGatewayR2.Text & "   "
+                gateway_r2_8 = TextBoxDvGatewayR2.Text & "   "
             Case 4
-                my_call_8_gateway = TextBoxDvGatewayR2.Text & "    "
+                gateway_r2_8 = TextBoxDvGatewayR2.Text & "    "
             Case 3
-                my_call_8_gateway = TextBoxDvGatewayR2.Text & "     "
+                gateway_r2_8 = TextBoxDvGatewayR2.Text & "     "
             Case 2
-                my_call_8_gateway = TextBoxDvGatewayR2.Text & "      "
+                gateway_r2_8 = TextBoxDvGatewayR2.Text & "      "
             Case 1
-                my_call_8_gateway = TextBoxDvGatewayR2.Text & "       "
+                gateway_r2_8 = TextBoxDvGatewayR2.Text & "       "
             Case 0
-                my_call_8_gateway = "        "
+                gateway_r2_8 = "        "
         End Select
 
-        Dim my_call_24 As String
+        Dim route_calls_24 As String
 
         ' Three 8-character fields make 24 characters. Example: "CQCQCQ  " + "R1      " + "
         ' ".
-        my_call_24 = my_call_7 & my_call_8_access_r1 & my_call_8_gateway
-        System.Diagnostics.Debug.Print(my_call_24)
+        route_calls_24 = ur_call_8 & access_r1_8 & gateway_r2_8
+        System.Diagnostics.Debug.Print(route_calls_24)
 
         'Encoding!
-        Dim qqqq As Byte() = Encoding.UTF8.GetBytes(my_call_24)
+        Dim route_call_bytes As Byte() = Encoding.UTF8.GetBytes(route_calls_24)
 
 
         '---------
@@ -201,7 +201,7 @@ Partial Public Class FormMain
         Dim data_to_send2() As Byte = {&H1F, &H1}
         data_out2 = data_to_send2
 
-        Dim data_in3() As Byte = qqqq
+        Dim data_in3() As Byte = route_call_bytes
 
         Try
             list_send2.InsertRange(0, header)
@@ -219,7 +219,7 @@ Partial Public Class FormMain
         Delay(500)
 
         Dim dv_message_memo As String = ""
-        Dim dv_message_space As Integer = 0
+        Dim dropped_ef_count As Integer = 0
 
 
         ' The message frame is skipped when nothing is selected. VB compares Nothing equal to an
@@ -242,13 +242,13 @@ Partial Public Class FormMain
             ' The message is always sent with one trailing space.
             dv_message_memo = dv_message_memo & " "
             Dim message_to_send As String = ComboBoxDvTxMessage.SelectedItem & dv_message_memo
-            Dim aaa2 As Byte()
+            Dim message_bytes As Byte()
 
             ' BlTrial picks the byte encoding: code page 932 (Shift_JIS), or UTF-8.
             If BlTrial = False Then
-                aaa2 = Encoding.GetEncoding(932).GetBytes(message_to_send)
+                message_bytes = Encoding.GetEncoding(932).GetBytes(message_to_send)
             ElseIf BlTrial = True Then
-                aaa2 = Encoding.UTF8.GetBytes(message_to_send)
+                message_bytes = Encoding.UTF8.GetBytes(message_to_send)
             End If
 
 
@@ -258,25 +258,25 @@ Partial Public Class FormMain
             ' 0xBD and 0xBE (half-width katakana in code page 932) are kept. Example: {41, EF,
             ' 42} becomes {41, 42}. The trailing space encodes as 0x20, which is never dropped,
             ' so the array is never left as Nothing.
-            For i = 0 To aaa2.Count - 1
-                If aaa2(0) = &HEF And i = 0 Then
-                    dv_message_space = dv_message_space + 1
-                ElseIf aaa2(i) = &HEF Then
-                    dv_message_space = dv_message_space + 1
+            For i = 0 To message_bytes.Count - 1
+                If message_bytes(0) = &HEF And i = 0 Then
+                    dropped_ef_count = dropped_ef_count + 1
+                ElseIf message_bytes(i) = &HEF Then
+                    dropped_ef_count = dropped_ef_count + 1
                 Else
-                    ReDim Preserve trimed_byte_data_to_send(i - dv_message_space)
-                    trimed_byte_data_to_send(i - dv_message_space) = aaa2(i)
+                    ReDim Preserve trimed_byte_data_to_send(i - dropped_ef_count)
+                    trimed_byte_data_to_send(i - dropped_ef_count) = message_bytes(i)
                 End If
             Next
 
 
-            byte_length = aaa2.Count
+            byte_length = message_bytes.Count
 
-            Dim qqq2 As String = BitConverter.ToString(aaa2)
-            Dim rrr2 As String() = qqq2.Split(New Char() {"-"c})
-            Dim sss2 As Byte() = New Byte(rrr2.Length) {}
-            For i As Integer = 0 To rrr2.Length - 1 Step 1
-                sss2(i) = CType("&H" & rrr2(i), Byte)
+            Dim message_hex As String = BitConverter.ToString(message_bytes)
+            Dim message_hex_parts As String() = message_hex.Split(New Char() {"-"c})
+            Dim message_hex_bytes As Byte() = New Byte(message_hex_parts.Length) {}
+            For i As Integer = 0 To message_hex_parts.Length - 1 Step 1
+                message_hex_bytes(i) = CType("&H" & message_hex_parts(i), Byte)
             Next
 
 
@@ -490,8 +490,8 @@ Partial Public Class FormMain
             If existFlag = False Then
 
                 Dim origin_text As String = ComboBoxDvTxMessage.Text
-                Dim hira_text As String = StrConv(origin_text, VbStrConv.Katakana)
-                Dim narrow_text As String = StrConv(hira_text, VbStrConv.Narrow)
+                Dim kata_text As String = StrConv(origin_text, VbStrConv.Katakana)
+                Dim narrow_text As String = StrConv(kata_text, VbStrConv.Narrow)
                 ' New messages go to the top of the list.
                 ComboBoxDvTxMessage.Items.Insert(0, narrow_text)
                 ' Random selection needs at least two messages.

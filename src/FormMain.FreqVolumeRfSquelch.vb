@@ -233,16 +233,16 @@ Partial Public Class FormMain
     End Sub
 
     ''' <summary>
-    ''' The first tick only sets axCheck, so the read goes out one interval later. The request goes
+    ''' The first tick only sets TimerGetVolumeBusy, so the read goes out one interval later. The request goes
     ''' out only while IntTaskPass is 0.
     ''' </summary>
     Private Sub TimerGetVolume_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerGetVolume.Tick
-        If axCheck = False Then
-            axCheck = True '周波数取得のコマンドより優先
+        If TimerGetVolumeBusy = False Then
+            TimerGetVolumeBusy = True '周波数取得のコマンドより優先
             Exit Sub
         End If
 
-        If axCheck = True And IntTaskPass = 0 Then
+        If TimerGetVolumeBusy = True And IntTaskPass = 0 Then
             Dim listData As New List(Of Byte)
             Dim options() As Byte = New Byte() {&H14, &H1}
             Try
@@ -461,16 +461,16 @@ Partial Public Class FormMain
     End Sub
 
     ''' <summary>
-    ''' The first tick only sets ayCheck. Unlike volume and squelch, this read does not wait on
+    ''' The first tick only sets TimerGetRfPowerBusy. Unlike volume and squelch, this read does not wait on
     ''' IntTaskPass.
     ''' </summary>
     Private Sub TimerGetRfPower_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerGetRfPower.Tick
-        If ayCheck = False Then
-            ayCheck = True  '周波数取得のコマンドより優先
+        If TimerGetRfPowerBusy = False Then
+            TimerGetRfPowerBusy = True  '周波数取得のコマンドより優先
             Exit Sub
         End If
 
-        If ayCheck = True Then
+        If TimerGetRfPowerBusy = True Then
             Dim listData As New List(Of Byte)
             Dim options() As Byte = New Byte() {&H14, &HA}
             Try
@@ -532,17 +532,17 @@ Partial Public Class FormMain
     End Sub
 
     ''' <summary>
-    ''' The first tick only sets azCheck. The read goes out only while IntTaskPass is 1, which keeps
+    ''' The first tick only sets TimerGetSquelchBusy. The read goes out only while IntTaskPass is 1, which keeps
     ''' it apart from the volume read that needs 0.
     ''' </summary>
     Private Sub TimerGetSquelch_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerGetSquelch.Tick
-        If azCheck = False Then
-            azCheck = True  '周波数取得のコマンドより優先
+        If TimerGetSquelchBusy = False Then
+            TimerGetSquelchBusy = True  '周波数取得のコマンドより優先
             Exit Sub
         End If
 
 
-        If azCheck = True And IntTaskPass = 1 Then
+        If TimerGetSquelchBusy = True And IntTaskPass = 1 Then
             Dim listData As New List(Of Byte)
             Dim options() As Byte = New Byte() {&H14, &H3}
             Try

@@ -551,16 +551,16 @@ Partial Public Class FormMain
 
     '■テキストをセットするための乱数
     Private Function PvRandomSelectDvText(ByVal intLower As Integer, ByVal intUpper As Integer)
-        ' Next excludes intUpper: (0, 3) gives 0, 1 or 2. A draw equal to bs causes one more draw,
-        ' which is returned without updating bs and can still match. A new Random seeded from the
+        ' Next excludes intUpper: (0, 3) gives 0, 1 or 2. A draw equal to IntPrevRandomDvText causes one more draw,
+        ' which is returned without updating IntPrevRandomDvText and can still match. A new Random seeded from the
         ' clock is made on each call, so calls within the same clock tick draw the same numbers.
         Dim randomNumbers As New Random()
         Dim intSelect As Integer
         intSelect = randomNumbers.Next(intLower, intUpper)
-        If bs = intSelect Then
+        If IntPrevRandomDvText = intSelect Then
             Return randomNumbers.Next(intLower, intUpper)
-        ElseIf bs <> intSelect Then
-            bs = intSelect
+        ElseIf IntPrevRandomDvText <> intSelect Then
+            IntPrevRandomDvText = intSelect
             Return intSelect
         End If
     End Function

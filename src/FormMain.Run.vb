@@ -48,8 +48,8 @@ Partial Public Class FormMain
 
 #Region "vars,const"
     ' Fields keep the threading timers of Run alive; locals could be collected.
-    Private timer1 As Timer
-    Private timer3 As Timer
+    Private ThreadingTimerTask As Timer
+    Private ThreadingTimerGetVolume As Timer
 #End Region
 
     ''' <summary>
@@ -87,8 +87,8 @@ Partial Public Class FormMain
     Sub Run()
         ' Threading timers with due time 0 fire at once and then every 1000 ms on thread-pool
         ' threads, not the UI thread; MyTimerTask passes itself on to the UI thread.
-        timer1 = New Timer(New TimerCallback(AddressOf MyTimerTask), Nothing, 0, 1000)
-        timer3 = New Timer(New TimerCallback(AddressOf MyTimerGetVolume), Nothing, 0, 1000)
+        ThreadingTimerTask = New Timer(New TimerCallback(AddressOf MyTimerTask), Nothing, 0, 1000)
+        ThreadingTimerGetVolume = New Timer(New TimerCallback(AddressOf MyTimerGetVolume), Nothing, 0, 1000)
     End Sub
 
     Sub MyTimerTask(ByVal o As Object)

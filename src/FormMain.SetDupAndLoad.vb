@@ -31,11 +31,6 @@ Partial Public Class FormMain
     Sub SetDup()
 
         Dim ListBSetG As New List(Of Byte)
-        Dim Setday() As Byte
-        Dim Setrandom() As Byte
-        Dim SetOffset() As Byte
-
-        Dim strtoSend As Integer
 
         ' And binds tighter than Or, so this reads as (FM or FM-N, not 439.*) or (DV, neither
         ' 439.* nor 434.*). The match uses the Decimal's ToString, so it depends on the current
@@ -46,23 +41,20 @@ Partial Public Class FormMain
             ' Here the offset frame goes out before the duplex frame. The later branches reverse
             ' that order.
             If RadioButtonOffsetZero.Checked Then
-                Dim strArraytoSend() As Byte = System.Text.Encoding.UTF8.GetBytes(strtoSend)
                 Dim ListBS2 As New List(Of Byte)
                 Dim Setdv(0) As Byte
                 Setdv(0) = &HD
-                Setrandom = Setdv
                 ' Offset payload is &HD then 00 00 05, so the frame is
                 ' header, 0D 00 00 05, footer.
                 Dim SetPass(2) As Byte
                 SetPass(0) = &H0
                 SetPass(1) = &H0
                 SetPass(2) = &H5
-                SetOffset = SetPass
 
                 Try
                     ListBS2.InsertRange(0, header)
-                    ListBS2.AddRange(Setrandom)
-                    ListBS2.AddRange(SetOffset)
+                    ListBS2.AddRange(Setdv)
+                    ListBS2.AddRange(SetPass)
                     ListBS2.AddRange(footer)
                     SerialPort1.Write(ListBS2.ToArray, 0, ListBS2.Count)
                 Catch ex As Exception
@@ -83,11 +75,10 @@ Partial Public Class FormMain
             Dim Setdvset(1) As Byte
             Setdvset(0) = &HF
             Setdvset(1) = &H10
-            Setday = Setdvset
 
             Try
                 ListBSetG.InsertRange(0, header)
-                ListBSetG.AddRange(Setday)
+                ListBSetG.AddRange(Setdvset)
                 ListBSetG.AddRange(footer)
                 SerialPort1.Write(ListBSetG.ToArray, 0, ListBSetG.Count)
 
@@ -104,10 +95,9 @@ Partial Public Class FormMain
             Dim SetdvSet(1) As Byte
             SetdvSet(0) = &HF
             SetdvSet(1) = &H11
-            Setday = SetdvSet
             Try
                 ListBSetG.InsertRange(0, header)
-                ListBSetG.AddRange(Setday)
+                ListBSetG.AddRange(SetdvSet)
                 ListBSetG.AddRange(footer)
                 SerialPort1.Write(ListBSetG.ToArray, 0, ListBSetG.Count)
 
@@ -122,21 +112,18 @@ Partial Public Class FormMain
                 Application.DoEvents()
                 Delay(100)
 
-                Dim strArraytoSend() As Byte = System.Text.Encoding.UTF8.GetBytes(strtoSend)
                 Dim ListBS2 As New List(Of Byte)
                 Dim Setdv(0) As Byte
                 Setdv(0) = &HD
-                Setrandom = Setdv
                 Dim SetPass(2) As Byte
                 SetPass(0) = &H0
                 SetPass(1) = &H0
                 SetPass(2) = &H5
-                SetOffset = SetPass
 
                 Try
                     ListBS2.InsertRange(0, header)
-                    ListBS2.AddRange(Setrandom)
-                    ListBS2.AddRange(SetOffset)
+                    ListBS2.AddRange(Setdv)
+                    ListBS2.AddRange(SetPass)
                     ListBS2.AddRange(footer)
                     SerialPort1.Write(ListBS2.ToArray, 0, ListBS2.Count)
                 Catch ex As Exception
@@ -150,10 +137,9 @@ Partial Public Class FormMain
             Dim SetdvSet(1) As Byte
             SetdvSet(0) = &HF
             SetdvSet(1) = &H11
-            Setday = SetdvSet
             Try
                 ListBSetG.InsertRange(0, header)
-                ListBSetG.AddRange(Setday)
+                ListBSetG.AddRange(SetdvSet)
                 ListBSetG.AddRange(footer)
                 SerialPort1.Write(ListBSetG.ToArray, 0, ListBSetG.Count)
 
@@ -166,21 +152,18 @@ Partial Public Class FormMain
             If RadioButtonOffsetZero.Checked Then
                 Application.DoEvents()
                 Delay(100)
-                Dim strArraytoSend() As Byte = System.Text.Encoding.UTF8.GetBytes(strtoSend)
                 Dim ListBS2 As New List(Of Byte)
                 Dim Setdv(0) As Byte
                 Setdv(0) = &HD
-                Setrandom = Setdv
                 Dim SetPass(2) As Byte
                 SetPass(0) = &H0
                 SetPass(1) = &H0
                 SetPass(2) = &H5
-                SetOffset = SetPass
 
                 Try
                     ListBS2.InsertRange(0, header)
-                    ListBS2.AddRange(Setrandom)
-                    ListBS2.AddRange(SetOffset)
+                    ListBS2.AddRange(Setdv)
+                    ListBS2.AddRange(SetPass)
                     ListBS2.AddRange(footer)
                     SerialPort1.Write(ListBS2.ToArray, 0, ListBS2.Count)
                 Catch ex As Exception
@@ -196,10 +179,9 @@ Partial Public Class FormMain
             Dim SetdvSet(1) As Byte
             SetdvSet(0) = &HF
             SetdvSet(1) = &H12
-            Setday = SetdvSet
             Try
                 ListBSetG.InsertRange(0, header)
-                ListBSetG.AddRange(Setday)
+                ListBSetG.AddRange(SetdvSet)
                 ListBSetG.AddRange(footer)
                 SerialPort1.Write(ListBSetG.ToArray, 0, ListBSetG.Count)
 
@@ -212,21 +194,18 @@ Partial Public Class FormMain
             If RadioButtonOffsetZero.Checked Then
                 Application.DoEvents()
                 Delay(100)
-                Dim strArraytoSend() As Byte = System.Text.Encoding.UTF8.GetBytes(strtoSend)
                 Dim ListBS2 As New List(Of Byte)
                 Dim Setdv(0) As Byte
                 Setdv(0) = &HD
-                Setrandom = Setdv
                 Dim SetPass(2) As Byte
                 SetPass(0) = &H0
                 SetPass(1) = &H0
                 SetPass(2) = &H5
-                SetOffset = SetPass
 
                 Try
                     ListBS2.InsertRange(0, header)
-                    ListBS2.AddRange(Setrandom)
-                    ListBS2.AddRange(SetOffset)
+                    ListBS2.AddRange(Setdv)
+                    ListBS2.AddRange(SetPass)
                     ListBS2.AddRange(footer)
                     SerialPort1.Write(ListBS2.ToArray, 0, ListBS2.Count)
                 Catch ex As Exception
@@ -242,10 +221,9 @@ Partial Public Class FormMain
             Dim SetdvSet(1) As Byte
             SetdvSet(0) = &HF
             SetdvSet(1) = &H11
-            Setday = SetdvSet
             Try
                 ListBSetG.InsertRange(0, header)
-                ListBSetG.AddRange(Setday)
+                ListBSetG.AddRange(SetdvSet)
                 ListBSetG.AddRange(footer)
                 SerialPort1.Write(ListBSetG.ToArray, 0, ListBSetG.Count)
 
@@ -258,21 +236,18 @@ Partial Public Class FormMain
             If RadioButtonOffset5M.Checked Then
                 Application.DoEvents()
                 Delay(100)
-                Dim strArraytoSend() As Byte = System.Text.Encoding.UTF8.GetBytes(strtoSend)
                 Dim ListBS2 As New List(Of Byte)
                 Dim Setdv(0) As Byte
                 Setdv(0) = &HD
-                Setrandom = Setdv
                 Dim SetPass(2) As Byte
                 SetPass(0) = &H0
                 SetPass(1) = &H0
                 SetPass(2) = &H0
-                SetOffset = SetPass
 
                 Try
                     ListBS2.InsertRange(0, header)
-                    ListBS2.AddRange(Setrandom)
-                    ListBS2.AddRange(SetOffset)
+                    ListBS2.AddRange(Setdv)
+                    ListBS2.AddRange(SetPass)
                     ListBS2.AddRange(footer)
                     SerialPort1.Write(ListBS2.ToArray, 0, ListBS2.Count)
                 Catch ex As Exception
@@ -286,11 +261,10 @@ Partial Public Class FormMain
             Dim SetdvSet(1) As Byte
             SetdvSet(0) = &HF
             SetdvSet(1) = &H12
-            SetOffset = SetdvSet
 
             Try
                 ListBSetG.InsertRange(0, header)
-                ListBSetG.AddRange(SetOffset)
+                ListBSetG.AddRange(SetdvSet)
                 ListBSetG.AddRange(footer)
                 SerialPort1.Write(ListBSetG.ToArray, 0, ListBSetG.Count)
 
@@ -303,21 +277,18 @@ Partial Public Class FormMain
             If RadioButtonOffset5M.Checked Then
                 Application.DoEvents()
                 Delay(100)
-                Dim strArraytoSend() As Byte = System.Text.Encoding.UTF8.GetBytes(strtoSend)
                 Dim ListBS2 As New List(Of Byte)
                 Dim Setdv(0) As Byte
                 Setdv(0) = &HD
-                Setrandom = Setdv
                 Dim SetPass(2) As Byte
                 SetPass(0) = &H0
                 SetPass(1) = &H0
                 SetPass(2) = &H0
-                SetOffset = SetPass
 
                 Try
                     ListBS2.InsertRange(0, header)
-                    ListBS2.AddRange(Setrandom)
-                    ListBS2.AddRange(SetOffset)
+                    ListBS2.AddRange(Setdv)
+                    ListBS2.AddRange(SetPass)
                     ListBS2.AddRange(footer)
                     SerialPort1.Write(ListBS2.ToArray, 0, ListBS2.Count)
                 Catch ex As Exception
@@ -333,10 +304,9 @@ Partial Public Class FormMain
             Dim SetdvSet(1) As Byte
             SetdvSet(0) = &HF
             SetdvSet(1) = &H11
-            SetOffset = SetdvSet
             Try
                 ListBSetG.InsertRange(0, header)
-                ListBSetG.AddRange(SetOffset)
+                ListBSetG.AddRange(SetdvSet)
                 ListBSetG.AddRange(footer)
                 SerialPort1.Write(ListBSetG.ToArray, 0, ListBSetG.Count)
 
@@ -349,10 +319,9 @@ Partial Public Class FormMain
             Dim SetdvSet(1) As Byte
             SetdvSet(0) = &HF
             SetdvSet(1) = &H12
-            SetOffset = SetdvSet
             Try
                 ListBSetG.InsertRange(0, header)
-                ListBSetG.AddRange(SetOffset)
+                ListBSetG.AddRange(SetdvSet)
                 ListBSetG.AddRange(footer)
                 SerialPort1.Write(ListBSetG.ToArray, 0, ListBSetG.Count)
 
@@ -374,10 +343,9 @@ Partial Public Class FormMain
 
         Setdv(0) = &H15
         Setdv(1) = &H11
-        Dim SetPass2() As Byte = Setdv
         Try
             ListBS2.InsertRange(0, header)
-            ListBS2.AddRange(SetPass2)
+            ListBS2.AddRange(Setdv)
             ListBS2.AddRange(footer)
             SerialPort1.Write(ListBS2.ToArray, 0, ListBS2.Count)
 

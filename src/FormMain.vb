@@ -161,7 +161,7 @@ Partial Public Class FormMain
     Private IntRxSignalMemory As Integer
     Private StrMemoCh As String
     Private StrPrevFreqMemo As String
-    Private bs As Integer
+    Private IntPrevRandomDvText As Integer
     Private cntPowerOn As Integer
     Private cntPowerOff As Integer
 
@@ -178,9 +178,9 @@ Partial Public Class FormMain
     Private TimerGetModeBusy As Boolean
     Private TimerGetIntervalBusy As Boolean
     Private TimerGetFreqBusy As Boolean
-    Private axCheck As Boolean
-    Private ayCheck As Boolean
-    Private azCheck As Boolean
+    Private TimerGetVolumeBusy As Boolean
+    Private TimerGetRfPowerBusy As Boolean
+    Private TimerGetSquelchBusy As Boolean
     Private blFirstTimeOpenPort As Boolean
     Private blGetControlTask As Boolean
 
