@@ -9,8 +9,8 @@ Partial Public Class FormMain
     Private Sub RcvDataToRadio1()
         '出力データバッファの定義
         Dim intCivAdress As Byte 'CIV アドレス
-        Dim intDummy(20) As Integer
-        Dim strDummy As String 'データバッファ
+        Dim intFreqDigits(20) As Integer
+        Dim strRcvValue As String 'データバッファ
         ' The address box must hold a hex byte from 00 to FF. Empty or other text throws here,
         ' outside every Try, before any frame is looked at.
         intCivAdress = Convert.ToInt32(TextBoxCivadress.Text, 16)
@@ -18,9 +18,9 @@ Partial Public Class FormMain
         ' it, where a second frame in the same buffer starts. The buffer must hold at least 255
         ' bytes. If no &HFD is found, IntSearch253_1 keeps its value from the previous call. Any
         ' check at IntSearch253_1 + 5 then reads from that old position.
-        For intHeader As Integer = 0 To 254
-            If BytRxBufRig1(intHeader) = &HFD Then
-                IntSearch253_1 = intHeader
+        For intFdPos As Integer = 0 To 254
+            If BytRxBufRig1(intFdPos) = &HFD Then
+                IntSearch253_1 = intFdPos
                 IntSearch253_1 += 1
                 Exit For
             End If
@@ -33,7 +33,7 @@ Partial Public Class FormMain
                     ' command and sub-command, with data from index 6.
                     If BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = &HE0 And BytRxBufRig1(3) = intCivAdress And BytRxBufRig1(4) = &H14 And BytRxBufRig1(5) = 1 Then
                         Try
-                            strDummy = ""
+                            strRcvValue = ""
                             If Not BytRxBufRig2(0) = &H0 Then
                             End If
                             '************************
@@ -42,20 +42,20 @@ Partial Public Class FormMain
                             Select Case ComboBoxSelectRig.Text
                                 Case RIG_ID51P1P2 'ID-51plus2
                                     If BytRxBufRig1(6) = &H0 Then
-                                        strDummy = Convert.ToString(BytRxBufRig1(7), 16)
+                                        strRcvValue = Convert.ToString(BytRxBufRig1(7), 16)
                                     ElseIf BytRxBufRig1(6) >= &H1 Then
                                         ' The bytes are BCD. Byte 7 is turned into its hex digits
                                         ' and byte 6 counts hundreds. The + makes VB add the two
                                         ' as numbers, so 01 28 gives "28" + 100 = 128, and 00 55
                                         ' gives "55". A byte 7 with a digit A to F gives letters,
                                         ' which fail the parse below and go to the Catch.
-                                        strDummy = Convert.ToString(BytRxBufRig1(7), 16) + (BytRxBufRig1(6) * 100)
+                                        strRcvValue = Convert.ToString(BytRxBufRig1(7), 16) + (BytRxBufRig1(6) * 100)
                                     End If
                                 Case RIG_ID51 'ID-51
                                     If BytRxBufRig1(13) = &H0 Then
-                                        strDummy = Convert.ToString(BytRxBufRig1(14), 16)
+                                        strRcvValue = Convert.ToString(BytRxBufRig1(14), 16)
                                     ElseIf BytRxBufRig1(13) >= &H1 Then
-                                        strDummy = Convert.ToString(BytRxBufRig1(14), 16) + (BytRxBufRig1(13) * 100)
+                                        strRcvValue = Convert.ToString(BytRxBufRig1(14), 16) + (BytRxBufRig1(13) * 100)
                                     End If
                             End Select
                             'Volume Enable
@@ -64,7 +64,7 @@ Partial Public Class FormMain
                             ' The controls are enabled before the parse. A value that fails to
                             ' parse, or lies outside the control's range, leaves them enabled. It
                             ' also stops the chain, because the next query below is not sent.
-                            NumericUpDownVolume.Value = Decimal.Parse(strDummy)
+                            NumericUpDownVolume.Value = Decimal.Parse(strRcvValue)
 
                             '********************
                             'Loading Start工程開始
@@ -79,13 +79,12 @@ Partial Public Class FormMain
                         End Try
                     ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = &HE0 And BytRxBufRig1(3) = intCivAdress And BytRxBufRig1(4) = &H14 And BytRxBufRig1(5) = 3 Then
                         Try
-                            strDummy = ""
+                            strRcvValue = ""
                             NumericUpDownSquelch.Enabled = True
                             RadioButtonSqOpen.Enabled = True
                             RadioButtonSqAuto.Enabled = True
                             '********************************
                             'Title:スクェルチレベルの読み込み
-                            'チェック4
                             '********************************
                             If BytRxBufRig2(0) = &HFE And Not BytRxBufRig1(0) = &HFE Then
                             End If
@@ -95,18 +94,18 @@ Partial Public Class FormMain
                             Select Case ComboBoxSelectRig.Text
                                 Case RIG_ID51P1P2 'ID-51plus2
                                     If BytRxBufRig1(6) = &H0 Then
-                                        strDummy = Convert.ToString(BytRxBufRig1(7), 16)
+                                        strRcvValue = Convert.ToString(BytRxBufRig1(7), 16)
                                     ElseIf BytRxBufRig1(6) >= &H1 Then
-                                        strDummy = Convert.ToString(BytRxBufRig1(7), 16) + (BytRxBufRig1(6) * 100)
+                                        strRcvValue = Convert.ToString(BytRxBufRig1(7), 16) + (BytRxBufRig1(6) * 100)
                                     End If
                                 Case RIG_ID51 'ID-51
                                     If BytRxBufRig1(13) = &H0 Then
-                                        strDummy = Convert.ToString(BytRxBufRig1(14), 16)
+                                        strRcvValue = Convert.ToString(BytRxBufRig1(14), 16)
                                     ElseIf BytRxBufRig1(13) >= &H1 Then
-                                        strDummy = Convert.ToString(BytRxBufRig1(14), 16) + (BytRxBufRig1(13) * 100)
+                                        strRcvValue = Convert.ToString(BytRxBufRig1(14), 16) + (BytRxBufRig1(13) * 100)
                                     End If
                             End Select
-                            NumericUpDownSquelch.Value = Decimal.Parse(strDummy)
+                            NumericUpDownSquelch.Value = Decimal.Parse(strRcvValue)
                             '********************
                             'Loading Start工程開始
                             '********************
@@ -123,9 +122,6 @@ Partial Public Class FormMain
                             RadioButtonModeDv.Enabled = True
                             RadioButtonModeFmN.Enabled = True
                             RadioButtonModeDr.Enabled = True
-                            '********************************
-                            'チェック5
-                            '********************************
                             If Not BytRxBufRig2(0) = &H0 Then
                             End If
                             Select Case ComboBoxSelectRig.Text
@@ -166,9 +162,6 @@ Partial Public Class FormMain
                             RadioButtonRfLow2.Enabled = True
                             RadioButtonRfLow1.Enabled = True
                             RadioButtonRfSLow.Enabled = True
-                            '********************************
-                            'チェック6
-                            '********************************
                             If Not BytRxBufRig2(0) = &H0 Then
                             End If
                             Select Case ComboBoxSelectRig.Text
@@ -217,16 +210,15 @@ Partial Public Class FormMain
                         Try
                             '********************************
                             'Title:周波数の読込
-                            'チェック7
                             '********************************
                             '周波数の格納
                             For i As Integer = 7 To 9
                                 ' Hex then CInt reads a BCD byte's digits as a decimal number, so
                                 ' &H45 becomes 45 and &H05 becomes 5. A byte with a digit A to F
                                 ' throws and goes to the Catch.
-                                intDummy(i) = CInt(Hex(BytRxBufRig1(i)))
+                                intFreqDigits(i) = CInt(Hex(BytRxBufRig1(i)))
                             Next
-                            strDummy = ""
+                            strRcvValue = ""
                             NumericUpDownFreq.Enabled = True
                             ButtonTuning.Enabled = True
                             If Not BytRxBufRig2(0) = &H0 Then
@@ -241,33 +233,33 @@ Partial Public Class FormMain
                                             Case 7
                                                 ' The two digits after the point are padded too, so
                                                 ' 5 gives ".05".
-                                                If intDummy(i) < 10 Then
-                                                    strDummy &= ("." & ("0" & intDummy(i)))
+                                                If intFreqDigits(i) < 10 Then
+                                                    strRcvValue &= ("." & ("0" & intFreqDigits(i)))
                                                 Else
-                                                    strDummy &= ("." & intDummy(i))
+                                                    strRcvValue &= ("." & intFreqDigits(i))
                                                 End If
                                             Case 9, 8
-                                                strDummy &= intDummy(i).ToString("00")
+                                                strRcvValue &= intFreqDigits(i).ToString("00")
                                         End Select
                                     Next
                                 Case RIG_ID51 'ID-51
                                     For i As Integer = 15 To 13 Step -1
                                         Select Case i
                                             Case 13
-                                                If intDummy(i) < 10 Then
-                                                    strDummy &= ("." & ("0" & intDummy(i)))
+                                                If intFreqDigits(i) < 10 Then
+                                                    strRcvValue &= ("." & ("0" & intFreqDigits(i)))
                                                 Else
-                                                    strDummy &= ("." & intDummy(i))
+                                                    strRcvValue &= ("." & intFreqDigits(i))
                                                 End If
                                             Case 15, 14
-                                                strDummy &= intDummy(i).ToString("00")
+                                                strRcvValue &= intFreqDigits(i).ToString("00")
                                         End Select
                                     Next
                             End Select
-                            NumericUpDownFreq.Value = Decimal.Parse(strDummy)
+                            NumericUpDownFreq.Value = Decimal.Parse(strRcvValue)
                             ' intPrevFreq is updated only when DR mode is not selected.
                             If Not RadioButtonModeDr.Checked Then
-                                intPrevFreq = Decimal.Parse(strDummy)
+                                intPrevFreq = Decimal.Parse(strRcvValue)
                             End If
                             '********************
                             'Loading Start工程開始
@@ -543,7 +535,7 @@ lblJumpSearch253End:
                     ' is one byte shorter and the reply is matched from index 6.
                     If BytRxBufRig1(7) = &HFE And BytRxBufRig1(8) = &HFE And BytRxBufRig1(9) = &HE0 And BytRxBufRig1(10) = intCivAdress And BytRxBufRig1(11) = &H14 And BytRxBufRig1(12) = &H1 Then
                         Try
-                            strDummy = ""
+                            strRcvValue = ""
                             If Not BytRxBufRig2(0) = &H0 Then
                             End If
                             '************************
@@ -552,21 +544,21 @@ lblJumpSearch253End:
                             Select Case ComboBoxSelectRig.Text
                                 Case RIG_ID51P1P2 'ID-51plus2
                                     If RxBufRig(6) = &H0 Then
-                                        strDummy = Convert.ToString(RxBufRig(7), 16)
+                                        strRcvValue = Convert.ToString(RxBufRig(7), 16)
                                     ElseIf RxBufRig(6) >= &H1 Then
-                                        strDummy = Convert.ToString(RxBufRig(7), 16) + (RxBufRig(6) * 100)
+                                        strRcvValue = Convert.ToString(RxBufRig(7), 16) + (RxBufRig(6) * 100)
                                     End If
                                 Case RIG_ID51 'ID-51
                                     If BytRxBufRig1(13) = &H0 Then
-                                        strDummy = Convert.ToString(BytRxBufRig1(14), 16)
+                                        strRcvValue = Convert.ToString(BytRxBufRig1(14), 16)
                                     ElseIf BytRxBufRig1(13) >= &H1 Then
-                                        strDummy = Convert.ToString(BytRxBufRig1(14), 16) + (BytRxBufRig1(13) * 100)
+                                        strRcvValue = Convert.ToString(BytRxBufRig1(14), 16) + (BytRxBufRig1(13) * 100)
                                     End If
                             End Select
                             'Volume Enable
                             NumericUpDownVolume.Enabled = True
                             CheckBoxVolMute.Enabled = True
-                            NumericUpDownVolume.Value = Decimal.Parse(strDummy)
+                            NumericUpDownVolume.Value = Decimal.Parse(strRcvValue)
 
                             '********************
                             'Loading Start工程開始
@@ -582,13 +574,12 @@ lblJumpSearch253End:
                         End Try
                     ElseIf BytRxBufRig1(7) = &HFE And BytRxBufRig1(8) = &HFE And BytRxBufRig1(9) = &HE0 And BytRxBufRig1(10) = intCivAdress And BytRxBufRig1(11) = &H14 And BytRxBufRig1(12) = &H3 Then
                         Try
-                            strDummy = ""
+                            strRcvValue = ""
                             NumericUpDownSquelch.Enabled = True
                             RadioButtonSqOpen.Enabled = True
                             RadioButtonSqAuto.Enabled = True
                             '********************************
                             'Title:スクェルチレベルの読み込み
-                            'チェック4
                             '********************************
                             If BytRxBufRig2(0) = &HFE And Not BytRxBufRig1(0) = &HFE Then
                             End If
@@ -598,18 +589,18 @@ lblJumpSearch253End:
                             Select Case ComboBoxSelectRig.Text
                                 Case RIG_ID51P1P2 'ID-51plus2
                                     If RxBufRig(6) = &H0 Then
-                                        strDummy = Convert.ToString(RxBufRig(7), 16)
+                                        strRcvValue = Convert.ToString(RxBufRig(7), 16)
                                     ElseIf RxBufRig(6) >= &H1 Then
-                                        strDummy = Convert.ToString(RxBufRig(7), 16) + (RxBufRig(6) * 100)
+                                        strRcvValue = Convert.ToString(RxBufRig(7), 16) + (RxBufRig(6) * 100)
                                     End If
                                 Case RIG_ID51 'ID-51
                                     If BytRxBufRig1(13) = &H0 Then
-                                        strDummy = Convert.ToString(BytRxBufRig1(14), 16)
+                                        strRcvValue = Convert.ToString(BytRxBufRig1(14), 16)
                                     ElseIf BytRxBufRig1(13) >= &H1 Then
-                                        strDummy = Convert.ToString(BytRxBufRig1(14), 16) + (BytRxBufRig1(13) * 100)
+                                        strRcvValue = Convert.ToString(BytRxBufRig1(14), 16) + (BytRxBufRig1(13) * 100)
                                     End If
                             End Select
-                            NumericUpDownSquelch.Value = Decimal.Parse(strDummy)
+                            NumericUpDownSquelch.Value = Decimal.Parse(strRcvValue)
                             '********************
                             'Loading Start工程開始
                             '********************
@@ -628,9 +619,6 @@ lblJumpSearch253End:
                             RadioButtonModeDv.Enabled = True
                             RadioButtonModeFmN.Enabled = True
                             RadioButtonModeDr.Enabled = True
-                            '********************************
-                            'チェック5
-                            '********************************
                             If Not BytRxBufRig2(0) = &H0 Then
                             End If
                             Select Case ComboBoxSelectRig.Text
@@ -669,9 +657,6 @@ lblJumpSearch253End:
                             RadioButtonRfLow2.Enabled = True
                             RadioButtonRfLow1.Enabled = True
                             RadioButtonRfSLow.Enabled = True
-                            '********************************
-                            'チェック6
-                            '********************************
 
                             If Not BytRxBufRig2(0) = &H0 Then
                             End If
@@ -716,15 +701,14 @@ lblJumpSearch253End:
                         Try
                             '********************************
                             'Title:周波数の読込
-                            'チェック7
                             '********************************
                             '周波数の格納
                             For i As Integer = 13 To 15
                                 ' Fills the same bytes that the ID-51 loop below reads back, from
                                 ' the highest index down.
-                                intDummy(i) = CInt(Hex(BytRxBufRig1(i)))
+                                intFreqDigits(i) = CInt(Hex(BytRxBufRig1(i)))
                             Next
-                            strDummy = ""
+                            strRcvValue = ""
                             NumericUpDownFreq.Enabled = True
                             ButtonTuning.Enabled = True
                             If Not BytRxBufRig2(0) = &H0 Then
@@ -734,32 +718,32 @@ lblJumpSearch253End:
                                     For i As Integer = 9 To 7 Step -1
                                         Select Case i
                                             Case 7
-                                                If intDummy(i) < 10 Then
-                                                    strDummy &= ("." & ("0" & intDummy(i)))
+                                                If intFreqDigits(i) < 10 Then
+                                                    strRcvValue &= ("." & ("0" & intFreqDigits(i)))
                                                 Else
-                                                    strDummy &= ("." & intDummy(i))
+                                                    strRcvValue &= ("." & intFreqDigits(i))
                                                 End If
                                             Case 9, 8
-                                                strDummy &= intDummy(i).ToString("00")
+                                                strRcvValue &= intFreqDigits(i).ToString("00")
                                         End Select
                                     Next
                                 Case RIG_ID51 'ID-51
                                     For i As Integer = 15 To 13 Step -1
                                         Select Case i
                                             Case 13
-                                                If intDummy(i) < 10 Then
-                                                    strDummy &= ("." & ("0" & intDummy(i)))
+                                                If intFreqDigits(i) < 10 Then
+                                                    strRcvValue &= ("." & ("0" & intFreqDigits(i)))
                                                 Else
-                                                    strDummy &= ("." & intDummy(i))
+                                                    strRcvValue &= ("." & intFreqDigits(i))
                                                 End If
                                             Case 15, 14
-                                                strDummy &= intDummy(i).ToString("00")
+                                                strRcvValue &= intFreqDigits(i).ToString("00")
                                         End Select
                                     Next
                             End Select
-                            NumericUpDownFreq.Value = Decimal.Parse(strDummy)
+                            NumericUpDownFreq.Value = Decimal.Parse(strRcvValue)
                             If Not RadioButtonModeDr.Checked Then
-                                intPrevFreq = Decimal.Parse(strDummy)
+                                intPrevFreq = Decimal.Parse(strRcvValue)
                             End If
                             '********************
                             'Loading Start工程開始

@@ -10,13 +10,13 @@ Partial Public Class FormMain
     ''' </summary>
     Private Sub RcvDataToRadio2()
 
-        Dim bytaddminus As Byte
+        Dim bytCivAdress As Byte
         ' The text box must hold a hex number from 0 to FF. Other text, or a larger number, throws
         ' here outside any Try, before any frame is examined.
-        bytaddminus = Convert.ToInt32(Me.TextBoxCivadress.Text, 16)
+        bytCivAdress = Convert.ToInt32(Me.TextBoxCivadress.Text, 16)
 
         ' The array is created anew on every call, so digits never carry over between frames.
-        Dim arrintCharValue(20) As Integer
+        Dim intFreqDigits(20) As Integer
         Dim DatNum As Integer
 
         Dim intNum As Integer
@@ -47,7 +47,7 @@ Partial Public Class FormMain
                     ' named in it is read even after an earlier comparison fails. All of those
                     ' indices must lie inside the buffer. A reply is recognised by two 0xFE bytes,
                     ' then 0xE0, then the radio address from the text box, then the command bytes.
-                    If BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytaddminus And BytRxBufRig2(4) = &H14 And BytRxBufRig2(5) = &H1 Then
+                    If BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytCivAdress And BytRxBufRig2(4) = &H14 And BytRxBufRig2(5) = &H1 Then
 
                         Try
 
@@ -99,7 +99,7 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytaddminus And BytRxBufRig2(4) = &H14 And BytRxBufRig2(5) = &H3 Then
+                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytCivAdress And BytRxBufRig2(4) = &H14 And BytRxBufRig2(5) = &H3 Then
 
                         Try
                             Dim strSquelch As String
@@ -143,7 +143,7 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytaddminus And BytRxBufRig2(4) = &H4 Then
+                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytCivAdress And BytRxBufRig2(4) = &H4 Then
 
                         Try
 
@@ -187,7 +187,7 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytaddminus And BytRxBufRig2(4) = &H14 And BytRxBufRig2(5) = &HA Then
+                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytCivAdress And BytRxBufRig2(4) = &H14 And BytRxBufRig2(5) = &HA Then
 
                         Try
 
@@ -257,7 +257,7 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytaddminus And BytRxBufRig2(4) = &H3 Then
+                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytCivAdress And BytRxBufRig2(4) = &H3 Then
 
                         Try
 
@@ -268,7 +268,7 @@ Partial Public Class FormMain
                                 ' Hex() yields the byte's hex digits, and storing them in an
                                 ' Integer reads them as decimal, so 0x47 becomes 47. A byte with a
                                 ' digit A–F makes this conversion throw into the Catch.
-                                arrintCharValue(i) = Hex(BytRxBufRig2(i))
+                                intFreqDigits(i) = Hex(BytRxBufRig2(i))
 
                             Next
 
@@ -285,13 +285,13 @@ Partial Public Class FormMain
                                     For DatNum = 9 To 7 Step -1
                                         Select Case DatNum
                                             Case 7
-                                                If arrintCharValue(DatNum) < 10 Then
-                                                    strFreq = strFreq & "." & "0" & CStr(arrintCharValue(DatNum))
+                                                If intFreqDigits(DatNum) < 10 Then
+                                                    strFreq = strFreq & "." & "0" & CStr(intFreqDigits(DatNum))
                                                 Else
-                                                    strFreq = strFreq & "." & CStr(arrintCharValue(DatNum))
+                                                    strFreq = strFreq & "." & CStr(intFreqDigits(DatNum))
                                                 End If
                                             Case 8, 9
-                                                strFreq = strFreq & arrintCharValue(DatNum).ToString("00")
+                                                strFreq = strFreq & intFreqDigits(DatNum).ToString("00")
                                         End Select
                                     Next
                                 Case RIG_ID51
@@ -299,13 +299,13 @@ Partial Public Class FormMain
                                     For DatNum = 15 To 13 Step -1
                                         Select Case DatNum
                                             Case 13
-                                                If arrintCharValue(DatNum) < 10 Then
-                                                    strFreq = strFreq & "." & "0" & CStr(arrintCharValue(DatNum))
+                                                If intFreqDigits(DatNum) < 10 Then
+                                                    strFreq = strFreq & "." & "0" & CStr(intFreqDigits(DatNum))
                                                 Else
-                                                    strFreq = strFreq & "." & CStr(arrintCharValue(DatNum))
+                                                    strFreq = strFreq & "." & CStr(intFreqDigits(DatNum))
                                                 End If
                                             Case 14, 15
-                                                strFreq = strFreq & arrintCharValue(DatNum).ToString("00")
+                                                strFreq = strFreq & intFreqDigits(DatNum).ToString("00")
                                         End Select
                                     Next
 
@@ -343,7 +343,7 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytaddminus And BytRxBufRig2(4) = &H15 And BytRxBufRig2(5) = &H2 Then
+                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytCivAdress And BytRxBufRig2(4) = &H15 And BytRxBufRig2(5) = &H2 Then
 
                         Try
 
@@ -358,7 +358,7 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytaddminus And BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H0 And BytRxBufRig2(6) = &H1 Then
+                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytCivAdress And BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H0 And BytRxBufRig2(6) = &H1 Then
 
                         Try
 
@@ -371,7 +371,7 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytaddminus And BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H1 And BytRxBufRig2(6) = &H1 Then
+                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytCivAdress And BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H1 And BytRxBufRig2(6) = &H1 Then
 
                         Try
 
@@ -384,7 +384,7 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytaddminus And BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H2 And BytRxBufRig2(6) = &H1 Then
+                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytCivAdress And BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H2 And BytRxBufRig2(6) = &H1 Then
 
                         Try
 
@@ -397,7 +397,7 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytaddminus And BytRxBufRig2(4) = &HFB And BytRxBufRig2(5) = &HFD Then
+                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytCivAdress And BytRxBufRig2(4) = &HFB And BytRxBufRig2(5) = &HFD Then
 
                         '''''起動時処理 スレッド選択
                         Select Case IntTaskPass
@@ -502,7 +502,7 @@ Partial Public Class FormMain
                         ' After the IntTaskPass switch, the next request is also chosen from
                         ' BytRxBufRig1. Its header has the radio address before 0xE0, the reverse
                         ' of the replies matched above.
-                        If BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = bytaddminus And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H14 And BytRxBufRig1(5) = &H1 Then
+                        If BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = bytCivAdress And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H14 And BytRxBufRig1(5) = &H1 Then
 
                             '''''起動時処理 スレッド選択
                             If Bl1stBoot = False Then
@@ -514,7 +514,7 @@ Partial Public Class FormMain
                                 PvGetSquelch()
                             End If
 
-                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = bytaddminus And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H14 And BytRxBufRig1(5) = &H3 Then
+                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = bytCivAdress And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H14 And BytRxBufRig1(5) = &H3 Then
 
                             '''''起動時処理 スレッド選択
                             If Bl1stBoot = False Then
@@ -523,7 +523,7 @@ Partial Public Class FormMain
                                 PvGetMode()
                             End If
 
-                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = bytaddminus And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H6 Then
+                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = bytCivAdress And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H6 Then
 
                             '''''起動時処理 スレッド選択
                             If Bl1stBoot = False Then
@@ -532,7 +532,7 @@ Partial Public Class FormMain
                                 PvGetRfPower()
                             End If
 
-                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = bytaddminus And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H14 And BytRxBufRig1(5) = &HA Then
+                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = bytCivAdress And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H14 And BytRxBufRig1(5) = &HA Then
 
                             '''''起動時処理 スレッド選択
                             If Bl1stBoot = False Then
@@ -541,7 +541,7 @@ Partial Public Class FormMain
                                 PvGetFreq()
                             End If
 
-                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = bytaddminus And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H3 Then
+                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = bytCivAdress And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H3 Then
 
                             '''''起動時処理 スレッド選択
                             If Bl1stBoot = False Then
@@ -553,7 +553,7 @@ Partial Public Class FormMain
 
 
                             '''''起動時処理 スレッド選択
-                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = bytaddminus And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H15 And BytRxBufRig1(5) = &H2 Then
+                        ElseIf BytRxBufRig1(0) = &HFE And BytRxBufRig1(1) = &HFE And BytRxBufRig1(2) = bytCivAdress And BytRxBufRig1(3) = &HE0 And BytRxBufRig1(4) = &H15 And BytRxBufRig1(5) = &H2 Then
 
                         ElseIf BytRxBufRig1(4) = &H20 And BytRxBufRig1(5) = &H0 And BytRxBufRig1(6) = &H0 And BytRxBufRig1(7) = &H1 Then
 
@@ -620,10 +620,10 @@ Partial Public Class FormMain
 
                         End If
 
-                    ElseIf BytRxBufRig2(IntSearch253_2 + 0) = &HFE And BytRxBufRig2(IntSearch253_2 + 1) = &HFE And BytRxBufRig2(IntSearch253_2 + 2) = &HE0 And BytRxBufRig2(IntSearch253_2 + 3) = bytaddminus And BytRxBufRig2(IntSearch253_2 + 4) = &HFA And BytRxBufRig2(IntSearch253_2 + 5) = &HFD Then
+                    ElseIf BytRxBufRig2(IntSearch253_2 + 0) = &HFE And BytRxBufRig2(IntSearch253_2 + 1) = &HFE And BytRxBufRig2(IntSearch253_2 + 2) = &HE0 And BytRxBufRig2(IntSearch253_2 + 3) = bytCivAdress And BytRxBufRig2(IntSearch253_2 + 4) = &HFA And BytRxBufRig2(IntSearch253_2 + 5) = &HFD Then
 
                         '何もしない
-                    ElseIf BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H2 And BytRxBufRig2(6) = &H0 And BytRxBufRig2(7) = &H0 And BytRxBufRig2(9) = &HFE And BytRxBufRig2(10) = &HFE And BytRxBufRig2(11) = &HE0 And BytRxBufRig2(12) = bytaddminus And BytRxBufRig2(13) = &HFB And BytRxBufRig2(14) = &HFD Then
+                    ElseIf BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H2 And BytRxBufRig2(6) = &H0 And BytRxBufRig2(7) = &H0 And BytRxBufRig2(9) = &HFE And BytRxBufRig2(10) = &HFE And BytRxBufRig2(11) = &HE0 And BytRxBufRig2(12) = bytCivAdress And BytRxBufRig2(13) = &HFB And BytRxBufRig2(14) = &HFD Then
                         Try
 
                             ' A reply holding 20 02 00 00, followed by a second frame at byte 9
@@ -686,7 +686,7 @@ Partial Public Class FormMain
                     ' shifted compared with the first branch.
                     Delay(100)
 
-                    If BytRxBufRig2(7) = &HFE And BytRxBufRig2(8) = &HFE And BytRxBufRig2(9) = &HE0 And BytRxBufRig2(10) = bytaddminus And BytRxBufRig2(11) = &H14 And BytRxBufRig2(12) = &H1 Then
+                    If BytRxBufRig2(7) = &HFE And BytRxBufRig2(8) = &HFE And BytRxBufRig2(9) = &HE0 And BytRxBufRig2(10) = bytCivAdress And BytRxBufRig2(11) = &H14 And BytRxBufRig2(12) = &H1 Then
 
                         Try
 
@@ -728,7 +728,7 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(7) = &HFE And BytRxBufRig2(8) = &HFE And BytRxBufRig2(9) = &HE0 And BytRxBufRig2(10) = bytaddminus And BytRxBufRig2(11) = &H14 And BytRxBufRig2(12) = &H3 Then
+                    ElseIf BytRxBufRig2(7) = &HFE And BytRxBufRig2(8) = &HFE And BytRxBufRig2(9) = &HE0 And BytRxBufRig2(10) = bytCivAdress And BytRxBufRig2(11) = &H14 And BytRxBufRig2(12) = &H3 Then
 
                         Try
                             Dim strSquelch As String
@@ -770,7 +770,7 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(6) = &HFE And BytRxBufRig2(7) = &HFE And BytRxBufRig2(8) = &HE0 And BytRxBufRig2(9) = bytaddminus And BytRxBufRig2(10) = &H4 Then
+                    ElseIf BytRxBufRig2(6) = &HFE And BytRxBufRig2(7) = &HFE And BytRxBufRig2(8) = &HE0 And BytRxBufRig2(9) = bytCivAdress And BytRxBufRig2(10) = &H4 Then
 
                         Try
 
@@ -819,7 +819,7 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(7) = &HFE And BytRxBufRig2(8) = &HFE And BytRxBufRig2(9) = &HE0 And BytRxBufRig2(10) = bytaddminus And BytRxBufRig2(11) = &H14 And BytRxBufRig2(12) = &HA Then
+                    ElseIf BytRxBufRig2(7) = &HFE And BytRxBufRig2(8) = &HFE And BytRxBufRig2(9) = &HE0 And BytRxBufRig2(10) = bytCivAdress And BytRxBufRig2(11) = &H14 And BytRxBufRig2(12) = &HA Then
 
                         Try
 
@@ -877,7 +877,7 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(6) = &HFE And BytRxBufRig2(7) = &HFE And BytRxBufRig2(8) = &HE0 And BytRxBufRig2(9) = bytaddminus And BytRxBufRig2(10) = &H3 Then
+                    ElseIf BytRxBufRig2(6) = &HFE And BytRxBufRig2(7) = &HFE And BytRxBufRig2(8) = &HE0 And BytRxBufRig2(9) = bytCivAdress And BytRxBufRig2(10) = &H3 Then
 
                         Try
 
@@ -887,7 +887,7 @@ Partial Public Class FormMain
                             ' case below assembles, so the two ranges must stay the same.
                             For i = 13 To 15
 
-                                arrintCharValue(i) = Hex(BytRxBufRig2(i))
+                                intFreqDigits(i) = Hex(BytRxBufRig2(i))
 
                             Next
 
@@ -901,26 +901,26 @@ Partial Public Class FormMain
                                     For DatNum = 9 To 7 Step -1
                                         Select Case DatNum
                                             Case 7
-                                                If arrintCharValue(DatNum) < 10 Then
-                                                    strFreq = strFreq & "." & "0" & CStr(arrintCharValue(DatNum))
+                                                If intFreqDigits(DatNum) < 10 Then
+                                                    strFreq = strFreq & "." & "0" & CStr(intFreqDigits(DatNum))
                                                 Else
-                                                    strFreq = strFreq & "." & CStr(arrintCharValue(DatNum))
+                                                    strFreq = strFreq & "." & CStr(intFreqDigits(DatNum))
                                                 End If
                                             Case 8, 9
-                                                strFreq = strFreq & arrintCharValue(DatNum).ToString("00")
+                                                strFreq = strFreq & intFreqDigits(DatNum).ToString("00")
                                         End Select
                                     Next
                                 Case RIG_ID51
                                     For DatNum = 15 To 13 Step -1
                                         Select Case DatNum
                                             Case 13
-                                                If arrintCharValue(DatNum) < 10 Then
-                                                    strFreq = strFreq & "." & "0" & CStr(arrintCharValue(DatNum))
+                                                If intFreqDigits(DatNum) < 10 Then
+                                                    strFreq = strFreq & "." & "0" & CStr(intFreqDigits(DatNum))
                                                 Else
-                                                    strFreq = strFreq & "." & CStr(arrintCharValue(DatNum))
+                                                    strFreq = strFreq & "." & CStr(intFreqDigits(DatNum))
                                                 End If
                                             Case 14, 15
-                                                strFreq = strFreq & arrintCharValue(DatNum).ToString("00")
+                                                strFreq = strFreq & intFreqDigits(DatNum).ToString("00")
                                         End Select
                                     Next
                             End Select
@@ -958,7 +958,7 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(7) = &HFE And BytRxBufRig2(8) = &HFE And BytRxBufRig2(9) = &HE0 And BytRxBufRig2(10) = bytaddminus And BytRxBufRig2(11) = &H15 And BytRxBufRig2(12) = &H2 Then
+                    ElseIf BytRxBufRig2(7) = &HFE And BytRxBufRig2(8) = &HFE And BytRxBufRig2(9) = &HE0 And BytRxBufRig2(10) = bytCivAdress And BytRxBufRig2(11) = &H15 And BytRxBufRig2(12) = &H2 Then
 
                         Try
 
@@ -973,7 +973,7 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytaddminus And BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H0 And BytRxBufRig2(6) = &H1 Then
+                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytCivAdress And BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H0 And BytRxBufRig2(6) = &H1 Then
 
                         Try
 
@@ -986,7 +986,7 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytaddminus And BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H1 And BytRxBufRig2(6) = &H1 Then
+                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytCivAdress And BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H1 And BytRxBufRig2(6) = &H1 Then
 
                         Try
 
@@ -1002,7 +1002,7 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytaddminus And BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H2 And BytRxBufRig2(6) = &H1 Then
+                    ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = &HE0 And BytRxBufRig2(3) = bytCivAdress And BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H2 And BytRxBufRig2(6) = &H1 Then
 
                         Try
 
@@ -1015,13 +1015,13 @@ Partial Public Class FormMain
 
                         End Try
 
-                    ElseIf BytRxBufRig2(IntSearch253_2 + 0) = &HFE And BytRxBufRig2(IntSearch253_2 + 1) = &HFE And BytRxBufRig2(IntSearch253_2 + 2) = &HE0 And BytRxBufRig2(IntSearch253_2 + 3) = bytaddminus And BytRxBufRig2(IntSearch253_2 + 4) = &HFB And BytRxBufRig2(IntSearch253_2 + 5) = &HFD Then
+                    ElseIf BytRxBufRig2(IntSearch253_2 + 0) = &HFE And BytRxBufRig2(IntSearch253_2 + 1) = &HFE And BytRxBufRig2(IntSearch253_2 + 2) = &HE0 And BytRxBufRig2(IntSearch253_2 + 3) = bytCivAdress And BytRxBufRig2(IntSearch253_2 + 4) = &HFB And BytRxBufRig2(IntSearch253_2 + 5) = &HFD Then
 
                         ' This is reached when the frame starting just past the first terminator
                         ' has FB FD at bytes 4–5. IntSearch253_2 + 5 must therefore be a valid
                         ' index. The first frame in the buffer then picks the next startup
                         ' request; its header has the radio address before 0xE0.
-                        If BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = bytaddminus And BytRxBufRig2(3) = &HE0 And BytRxBufRig2(4) = &H14 And BytRxBufRig2(5) = &H1 Then
+                        If BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = bytCivAdress And BytRxBufRig2(3) = &HE0 And BytRxBufRig2(4) = &H14 And BytRxBufRig2(5) = &H1 Then
 
                             '''''起動時処理 スレッド選択
                             If Bl1stBoot = False Then
@@ -1033,7 +1033,7 @@ Partial Public Class FormMain
                                 PvGetSquelch()
                             End If
 
-                        ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = bytaddminus And BytRxBufRig2(3) = &HE0 And BytRxBufRig2(4) = &H14 And BytRxBufRig2(5) = &H3 Then
+                        ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = bytCivAdress And BytRxBufRig2(3) = &HE0 And BytRxBufRig2(4) = &H14 And BytRxBufRig2(5) = &H3 Then
 
                             '''''起動時処理 スレッド選択
                             If Bl1stBoot = False Then
@@ -1042,7 +1042,7 @@ Partial Public Class FormMain
                                 PvGetMode()
                             End If
 
-                        ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = bytaddminus And BytRxBufRig2(3) = &HE0 And BytRxBufRig2(4) = &H6 Then
+                        ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = bytCivAdress And BytRxBufRig2(3) = &HE0 And BytRxBufRig2(4) = &H6 Then
 
                             '''''起動時処理 スレッド選択
                             If Bl1stBoot = False Then
@@ -1051,7 +1051,7 @@ Partial Public Class FormMain
                                 PvGetRfPower()
                             End If
 
-                        ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = bytaddminus And BytRxBufRig2(3) = &HE0 And BytRxBufRig2(4) = &H14 And BytRxBufRig2(5) = &HA Then
+                        ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = bytCivAdress And BytRxBufRig2(3) = &HE0 And BytRxBufRig2(4) = &H14 And BytRxBufRig2(5) = &HA Then
 
                             '''''起動時処理 スレッド選択
                             If Bl1stBoot = False Then
@@ -1060,7 +1060,7 @@ Partial Public Class FormMain
                                 PvGetFreq()
                             End If
 
-                        ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = bytaddminus And BytRxBufRig2(3) = &HE0 And BytRxBufRig2(4) = &H3 Then
+                        ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = bytCivAdress And BytRxBufRig2(3) = &HE0 And BytRxBufRig2(4) = &H3 Then
 
                             '''''起動時処理 スレッド選択
                             If Bl1stBoot = False Then
@@ -1071,7 +1071,7 @@ Partial Public Class FormMain
                             End If
 
                             '''''起動時処理 スレッド選択
-                        ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = bytaddminus And BytRxBufRig2(3) = &HE0 And BytRxBufRig2(4) = &H15 And BytRxBufRig2(5) = &H2 Then
+                        ElseIf BytRxBufRig2(0) = &HFE And BytRxBufRig2(1) = &HFE And BytRxBufRig2(2) = bytCivAdress And BytRxBufRig2(3) = &HE0 And BytRxBufRig2(4) = &H15 And BytRxBufRig2(5) = &H2 Then
 
                         ElseIf BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H0 And BytRxBufRig2(6) = &H0 And BytRxBufRig2(7) = &H1 Then
 
@@ -1138,10 +1138,10 @@ Partial Public Class FormMain
 
                         End If
 
-                    ElseIf BytRxBufRig2(IntSearch253_2 + 0) = &HFE And BytRxBufRig2(IntSearch253_2 + 1) = &HFE And BytRxBufRig2(IntSearch253_2 + 2) = &HE0 And BytRxBufRig2(IntSearch253_2 + 3) = bytaddminus And BytRxBufRig2(IntSearch253_2 + 4) = &HFA And BytRxBufRig2(IntSearch253_2 + 5) = &HFD Then
+                    ElseIf BytRxBufRig2(IntSearch253_2 + 0) = &HFE And BytRxBufRig2(IntSearch253_2 + 1) = &HFE And BytRxBufRig2(IntSearch253_2 + 2) = &HE0 And BytRxBufRig2(IntSearch253_2 + 3) = bytCivAdress And BytRxBufRig2(IntSearch253_2 + 4) = &HFA And BytRxBufRig2(IntSearch253_2 + 5) = &HFD Then
 
                         '何もしない
-                    ElseIf BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H2 And BytRxBufRig2(6) = &H0 And BytRxBufRig2(7) = &H0 And BytRxBufRig2(9) = &HFE And BytRxBufRig2(10) = &HFE And BytRxBufRig2(11) = &HE0 And BytRxBufRig2(12) = bytaddminus And BytRxBufRig2(13) = &HFB And BytRxBufRig2(14) = &HFD Then
+                    ElseIf BytRxBufRig2(4) = &H20 And BytRxBufRig2(5) = &H2 And BytRxBufRig2(6) = &H0 And BytRxBufRig2(7) = &H0 And BytRxBufRig2(9) = &HFE And BytRxBufRig2(10) = &HFE And BytRxBufRig2(11) = &HE0 And BytRxBufRig2(12) = bytCivAdress And BytRxBufRig2(13) = &HFB And BytRxBufRig2(14) = &HFD Then
                         Try
 
                             TimerResetRxCall.Enabled = False

@@ -16,15 +16,14 @@ Partial Public Class FormMain
         ' the exception leaves this sub before any frame is examined.
         intCivadress = Convert.ToInt32(Me.TextBoxCivadress.Text, 16)  'CIV１バイト  16進数
         Dim I, P As Integer
-        ' Adr is indexed 7 to 9 for one rig and 13 to 15 for the other.
-        Dim Adr(20) As Integer
-        Dim Adrst As Integer = 0
-        ' Adrst and adrst are the same variable, because names are not case-sensitive. The scan
-        ' reads indices 0 to 254, so every receive buffer must hold at least 255 bytes. With no FD
-        ' in that range, IntSearch253_3 keeps its value from the previous call.
-        For adrst = 0 To 254
-            If BytRxBufRig3(adrst) = &HFD Then    '終了コード検索
-                IntSearch253_3 = adrst  '終了コード１個目の配列
+        ' intFreqDigits is indexed 7 to 9 for one rig and 13 to 15 for the other.
+        Dim intFreqDigits(20) As Integer
+        Dim intFdPos As Integer = 0
+        ' The scan reads indices 0 to 254, so every receive buffer must hold at least 255 bytes.
+        ' With no FD in that range, IntSearch253_3 keeps its value from the previous call.
+        For intFdPos = 0 To 254
+            If BytRxBufRig3(intFdPos) = &HFD Then    '終了コード検索
+                IntSearch253_3 = intFdPos  '終了コード１個目の配列
                 ' This points one past the first FD; for example, an FD at index 5 gives 6. The
                 ' ID51 ACK and NG tests read the following frame from there up to IntSearch253_3 +
                 ' 5, so those indices must also be inside the buffer.
@@ -227,7 +226,7 @@ Partial Public Class FormMain
                                 ' back as a decimal integer, so &H45 becomes 45 and &H05 becomes
                                 ' 5. A byte with an A to F digit fails the conversion and ends in
                                 ' the Catch.
-                                Adr(I) = CType(Hex(BytRxBufRig3(I)), Integer)
+                                intFreqDigits(I) = CType(Hex(BytRxBufRig3(I)), Integer)
                             Next
                             Dim FREQString As String = ""
                             Me.NumericUpDownFreq.Enabled = True
@@ -244,30 +243,30 @@ Partial Public Class FormMain
                                     For P = 9 To 7 Step -1
                                         Select Case P
                                             Case 7
-                                                If Adr(P) < 10 Then
-                                                    FREQString = FREQString + ".0" & Adr(P)
+                                                If intFreqDigits(P) < 10 Then
+                                                    FREQString = FREQString + ".0" & intFreqDigits(P)
                                                 Else
-                                                    FREQString = FREQString + "." & Adr(P)
+                                                    FREQString = FREQString + "." & intFreqDigits(P)
                                                 End If
                                             Case 8
-                                                FREQString = FREQString & Adr(P).ToString("00")
+                                                FREQString = FREQString & intFreqDigits(P).ToString("00")
                                             Case 9
-                                                FREQString = FREQString & Adr(P)
+                                                FREQString = FREQString & intFreqDigits(P)
                                         End Select
                                     Next P
                                 Case RIG_ID51
                                     For P = 15 To 13 Step -1
                                         Select Case P
                                             Case 13
-                                                If Adr(P) < 10 Then
-                                                    FREQString = FREQString + ".0" & Adr(P)
+                                                If intFreqDigits(P) < 10 Then
+                                                    FREQString = FREQString + ".0" & intFreqDigits(P)
                                                 Else
-                                                    FREQString = FREQString + "." & Adr(P)
+                                                    FREQString = FREQString + "." & intFreqDigits(P)
                                                 End If
                                             Case 14
-                                                FREQString = FREQString & Adr(P).ToString("00")
+                                                FREQString = FREQString & intFreqDigits(P).ToString("00")
                                             Case 15
-                                                FREQString = FREQString & Adr(P)
+                                                FREQString = FREQString & intFreqDigits(P)
                                         End Select
                                     Next P
                             End Select
@@ -730,7 +729,7 @@ Partial Public Class FormMain
                     BytRxBufRig3(&HA) = &H3 Then                                                                                     'INPUT FREQ
                         Try
                             For I = 13 To 15
-                                Adr(I) = CType(Hex(BytRxBufRig3(I)), Integer)
+                                intFreqDigits(I) = CType(Hex(BytRxBufRig3(I)), Integer)
                             Next
                             Dim FREQString As String = ""
                             Me.NumericUpDownFreq.Enabled = True
@@ -742,15 +741,15 @@ Partial Public Class FormMain
                                     For P = 9 To 7 Step -1
                                         Select Case P
                                             Case 7
-                                                If Adr(P) < 10 Then
-                                                    FREQString = FREQString + ".0" & Adr(P)
+                                                If intFreqDigits(P) < 10 Then
+                                                    FREQString = FREQString + ".0" & intFreqDigits(P)
                                                 Else
-                                                    FREQString = FREQString + "." & Adr(P)
+                                                    FREQString = FREQString + "." & intFreqDigits(P)
                                                 End If
                                             Case 8
-                                                FREQString = FREQString & Adr(P).ToString("00")
+                                                FREQString = FREQString & intFreqDigits(P).ToString("00")
                                             Case 9
-                                                FREQString = FREQString & Adr(P)
+                                                FREQString = FREQString & intFreqDigits(P)
                                         End Select
                                     Next P
                                 Case RIG_ID51
@@ -760,15 +759,15 @@ Partial Public Class FormMain
                                     For P = 15 To 13 Step -1
                                         Select Case P
                                             Case 13
-                                                If Adr(P) < 10 Then
-                                                    FREQString = FREQString + ".0" & Adr(P)
+                                                If intFreqDigits(P) < 10 Then
+                                                    FREQString = FREQString + ".0" & intFreqDigits(P)
                                                 Else
-                                                    FREQString = FREQString + "." & Adr(P)
+                                                    FREQString = FREQString + "." & intFreqDigits(P)
                                                 End If
                                             Case 14
-                                                FREQString = FREQString & Adr(P).ToString("00")
+                                                FREQString = FREQString & intFreqDigits(P).ToString("00")
                                             Case 15
-                                                FREQString = FREQString & Adr(P)
+                                                FREQString = FREQString & intFreqDigits(P)
                                         End Select
                                     Next P
                             End Select
