@@ -74,12 +74,12 @@ Public Class DialogDrSet
 
                 'TreeNodeの作成
                 Dim root_CSVFile As New TreeNodeEx(RepeaterListfileName)
-                Dim rc1 As String
-                Dim rc2 As String
-                Dim rc3 As String
-                rc1 = "Nothing"
-                rc2 = "Nothing"
-                rc3 = "Nothing"
+                Dim strPrevRegion As String
+                Dim strPrevService As String
+                Dim strPrevRepeater As String
+                strPrevRegion = "Nothing"
+                strPrevService = "Nothing"
+                strPrevRepeater = "Nothing"
                 Dim i1 As Integer = 0
                 Dim i2 As Integer = 0
                 Dim i3 As Integer = 0
@@ -98,12 +98,12 @@ Public Class DialogDrSet
                     End If
                     ' Only the previous region is compared, so rows must be grouped by region for each
                     ' region to get a single node.
-                    If csvRecords(j + i1) <> rc1 Then
+                    If csvRecords(j + i1) <> strPrevRegion Then
                         Dim r_csvRegionFolder As New TreeNodeEx(csvRecords(j + i1))
                         r_csvRegionFolder.SubFoldersAdded = True
                         root_CSVFile.Nodes.Add(r_csvRegionFolder)
-                        rc1 = csvRecords(j + i1)
-                        rc2 = "Nothing"
+                        strPrevRegion = csvRecords(j + i1)
+                        strPrevService = "Nothing"
                         ' Pass n reads (19 + 16n) + (n + 1) = 20 + 17n, which is field 3 of each row.
                         ' Field 1 of the same row sits two places back.
                         For k As Integer = 19 To csvRecords.Count - 1 Step 16
@@ -116,11 +116,11 @@ Public Class DialogDrSet
                             End If
                             ' A row belongs here only if its field 1 equals the current region. Equal
                             ' consecutive field-3 values in the region give one node.
-                            If csvRecords(k + i2) <> rc2 And csvRecords(k + i2 - 2) = rc1 Then
+                            If csvRecords(k + i2) <> strPrevService And csvRecords(k + i2 - 2) = strPrevRegion Then
                                 Dim r_csvServiceFolder As New TreeNodeEx(csvRecords(k + i2))
                                 r_csvServiceFolder.SubFoldersAdded = True
                                 r_csvRegionFolder.Nodes.Add(r_csvServiceFolder)
-                                rc2 = csvRecords(k + i2)
+                                strPrevService = csvRecords(k + i2)
                                 ' Pass n reads (18 + 16n) + (n + 1) = 19 + 17n, which is field 2 of
                                 ' each row. Its field 1 is one place back, its field 3 one place ahead.
                                 For l As Integer = 18 To csvRecords.Count - 1 Step 16
@@ -133,11 +133,11 @@ Public Class DialogDrSet
                                     End If
                                     ' A field-2 node is added only under the region and service named
                                     ' in the fields around it. Equal consecutive values give one node.
-                                    If csvRecords(l + i3) <> rc3 And csvRecords(l + i3 + 1) = rc2 And csvRecords(l + i3 - 1) = rc1 Then
-                                        Dim r_csvFrequencyFolder As New TreeNodeEx(csvRecords(l + i3))
-                                        r_csvFrequencyFolder.SubFoldersAdded = True
-                                        r_csvServiceFolder.Nodes.Add(r_csvFrequencyFolder)
-                                        rc3 = csvRecords(l + i3)
+                                    If csvRecords(l + i3) <> strPrevRepeater And csvRecords(l + i3 + 1) = strPrevService And csvRecords(l + i3 - 1) = strPrevRegion Then
+                                        Dim r_csvRepeaterFolder As New TreeNodeEx(csvRecords(l + i3))
+                                        r_csvRepeaterFolder.SubFoldersAdded = True
+                                        r_csvServiceFolder.Nodes.Add(r_csvRepeaterFolder)
+                                        strPrevRepeater = csvRecords(l + i3)
                                     End If
                                 Next l
                             End If
@@ -194,16 +194,16 @@ Public Class DialogDrSet
                         Next
 
                         FormMain.StrDvGatewayRepeaterCall = ""
-                        Dim FaultSpaceFlag As Boolean
+                        Dim SpaceFlag As Boolean
                         ' Builds "/" plus the call. "ABCDEF G" gives "/ABCDEFG" with the space
                         ' dropped. "ABCDE  G" fits both patterns and gives "/ABCDE G": the first
                         ' space is kept and the second skipped. A call that fits neither pattern
                         ' leaves just "/".
                         For Each c As Char In csvRecords(idxRepeater + 2)
-                            If (csvRecords(idxRepeater + 2) Like "?????? ?" And c <> " ") Or (csvRecords(idxRepeater + 2) Like "?????  ?" And FaultSpaceFlag = False) Then
+                            If (csvRecords(idxRepeater + 2) Like "?????? ?" And c <> " ") Or (csvRecords(idxRepeater + 2) Like "?????  ?" And SpaceFlag = False) Then
                                 FormMain.StrDvGatewayRepeaterCall = FormMain.StrDvGatewayRepeaterCall + (c)
                                 If c = " " Then
-                                    FaultSpaceFlag = True
+                                    SpaceFlag = True
                                 End If
                             End If
                         Next
@@ -400,12 +400,12 @@ Public Class DialogDrSet
 
                 'TreeNodeの作成
                 Dim root_CSVFile As New TreeNodeEx(RepeaterListfileName)
-                Dim rc1 As String
-                Dim rc2 As String
-                Dim rc3 As String
-                rc1 = "Nothing"
-                rc2 = "Nothing"
-                rc3 = "Nothing"
+                Dim strPrevRegion As String
+                Dim strPrevService As String
+                Dim strPrevRepeater As String
+                strPrevRegion = "Nothing"
+                strPrevService = "Nothing"
+                strPrevRepeater = "Nothing"
                 Dim i1 As Integer = 0
                 Dim i2 As Integer = 0
                 Dim i3 As Integer = 0
@@ -421,12 +421,12 @@ Public Class DialogDrSet
                         i1 = 0
                         Exit For
                     End If
-                    If csvRecords(j + i1) <> rc1 Then
+                    If csvRecords(j + i1) <> strPrevRegion Then
                         Dim r_csvRegionFolder As New TreeNodeEx(csvRecords(j + i1))
                         r_csvRegionFolder.SubFoldersAdded = True
                         root_CSVFile.Nodes.Add(r_csvRegionFolder)
-                        rc1 = csvRecords(j + i1)
-                        rc2 = "Nothing"
+                        strPrevRegion = csvRecords(j + i1)
+                        strPrevService = "Nothing"
                         ' Index 20 + 17n, field 3 of each row; the region check looks two places back
                         ' at field 1.
                         For k As Integer = 19 To csvRecords.Count - 1 Step 16
@@ -435,11 +435,11 @@ Public Class DialogDrSet
                                 i2 = 0
                                 Exit For
                             End If
-                            If csvRecords(k + i2) <> rc2 And csvRecords(k + i2 - 2) = rc1 Then
+                            If csvRecords(k + i2) <> strPrevService And csvRecords(k + i2 - 2) = strPrevRegion Then
                                 Dim r_csvServiceFolder As New TreeNodeEx(csvRecords(k + i2))
                                 r_csvServiceFolder.SubFoldersAdded = True
                                 r_csvRegionFolder.Nodes.Add(r_csvServiceFolder)
-                                rc2 = csvRecords(k + i2)
+                                strPrevService = csvRecords(k + i2)
                                 ' Index 19 + 17n, field 2 of each row; the region and service checks
                                 ' look one place back at field 1 and one place ahead at field 3.
                                 For l As Integer = 18 To csvRecords.Count - 1 Step 16
@@ -448,11 +448,11 @@ Public Class DialogDrSet
                                         i3 = 0
                                         Exit For
                                     End If
-                                    If csvRecords(l + i3) <> rc3 And csvRecords(l + i3 + 1) = rc2 And csvRecords(l + i3 - 1) = rc1 Then
-                                        Dim r_csvFrequencyFolder As New TreeNodeEx(csvRecords(l + i3))
-                                        r_csvFrequencyFolder.SubFoldersAdded = True
-                                        r_csvServiceFolder.Nodes.Add(r_csvFrequencyFolder)
-                                        rc3 = csvRecords(l + i3)
+                                    If csvRecords(l + i3) <> strPrevRepeater And csvRecords(l + i3 + 1) = strPrevService And csvRecords(l + i3 - 1) = strPrevRegion Then
+                                        Dim r_csvRepeaterFolder As New TreeNodeEx(csvRecords(l + i3))
+                                        r_csvRepeaterFolder.SubFoldersAdded = True
+                                        r_csvServiceFolder.Nodes.Add(r_csvRepeaterFolder)
+                                        strPrevRepeater = csvRecords(l + i3)
                                     End If
                                 Next l
                             End If

@@ -13,12 +13,12 @@ Public Class DialogDvJarlMultiForwardList
         Dim colWebRows As HtmlElementCollection
         Dim strTmp As String
         Dim strRptNum As String
-        Dim strRptName As String
         Dim strCallSign As String
-        Dim strFreqMod As String
-        Dim strHz As String
+        Dim strMod As String
+        Dim strRptName As String
         Dim strConnect As String
         Dim strTransmit As String
+        Dim strReceive As String
         Dim dgvcCell As DataGridViewTextBoxCell
         Dim intPercent As Integer
         Dim strSave As String
@@ -47,40 +47,40 @@ Public Class DialogDvJarlMultiForwardList
                         intEnd = InStr(Trim(strTmp), "</TD>")
                         ' Start 7 skips two characters plus the 4-character "<TD>", so the page
                         ' layout must put exactly two characters before this tag.
-                        strRptName = Mid$(Trim(strTmp), 7, (intEnd - 7))
+                        strCallSign = Mid$(Trim(strTmp), 7, (intEnd - 7))
                         strTmp = Mid$(Trim(strTmp), (intEnd + 5))
                         intStart = InStr(Trim(strTmp), "<TD align=center>")
                         intEnd = InStr(Trim(strTmp), "</TD>")
                         ' Start 20 is two characters plus the 17-character "<TD align=center>"
                         ' plus 1.
-                        strCallSign = Mid$(Trim(strTmp), 20, (intEnd - 20))
+                        strMod = Mid$(Trim(strTmp), 20, (intEnd - 20))
                         strTmp = Mid$(Trim(strTmp), (intEnd + 5))
                         intStart = InStr(Trim(strTmp), "<TD>")
                         intEnd = InStr(Trim(strTmp), "</TD>")
-                        strFreqMod = Mid$(Trim(strTmp), 7, (intEnd - 7))
+                        strRptName = Mid$(Trim(strTmp), 7, (intEnd - 7))
                         strTmp = Mid$(Trim(strTmp), (intEnd + 5))
                         intStart = InStr(Trim(strTmp), "<TD align=center>")
                         intEnd = InStr(Trim(strTmp), "</TD>")
-                        strHz = Mid$(Trim(strTmp), 20, (intEnd - 20))
+                        strConnect = Mid$(Trim(strTmp), 20, (intEnd - 20))
                         strTmp = Mid$(Trim(strTmp), (intEnd + 5))
                         intStart = InStr(Trim(strTmp), "<TD align=center>")
                         intEnd = InStr(Trim(strTmp), "</TD>")
-                        strTransmit = Mid$(Trim(strTmp), 20, (intEnd - 20))
+                        strReceive = Mid$(Trim(strTmp), 20, (intEnd - 20))
                         strTmp = Mid$(Trim(strTmp), (intEnd + 5))
                         intStart = InStr(Trim(strTmp), "<TD align=center>")
-                        ' Without a seventh cell, strConnect is empty for this row.
+                        ' Without a seventh cell, strTransmit is empty for this row.
                         If (intStart > 0) Then
                             intEnd = InStr(Trim(strTmp), "</TD>")
-                            strConnect = Mid$(Trim(strTmp), 20, (intEnd - 20))
+                            strTransmit = Mid$(Trim(strTmp), 20, (intEnd - 20))
                         Else
-                            strConnect = vbNullString
+                            strTransmit = vbNullString
                         End If
                         If (strRptNum <> vbNullString) Then
                             dgvcCell = New DataGridViewTextBoxCell
                             ' Values fill columns by position, and the select handlers read
                             ' Cells(1), Cells(2) and Cells(3), so changing this order changes what
                             ' they copy.
-                            DataGridViewJarlMultiForwardList.Rows.Add(strRptNum, strRptName, strCallSign, strFreqMod, strHz, strTransmit, strConnect)
+                            DataGridViewJarlMultiForwardList.Rows.Add(strRptNum, strCallSign, strMod, strRptName, strConnect, strReceive, strTransmit)
                             ' For example, row 45 of 100 gives 45, which shows six stars. 0 leaves
                             ' the title unchanged, and since intI is less than Count the value
                             ' stays under 100.
