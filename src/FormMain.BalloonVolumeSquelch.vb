@@ -68,61 +68,61 @@ Partial Public Class FormMain
             Case RIG_ID51P1P2
                 Select Case StackBuf
                     Case 0
-                        If ArrDvCaller(3) <> "" Or (ArrDvCaller(3) = CStr(BufDvCaller) And ArrDvCallerDate(3) = CDate(BufDvCallerDate)) Then
+                        If ArrDvCaller(3) <> "" Or (ArrDvCaller(3) = BufDvCaller And ArrDvCallerDate(3) = BufDvCallerDate) Then
                             ' An early exit adds no row and leaves StackBuf where it was.
                             Exit Sub
                         Else
-                            ArrDvCalled(StackBuf) = CStr(BufDvCalled)
-                            ArrDvCaller(StackBuf) = CStr(BufDvCaller)
-                            ArrDvCallerMemo(StackBuf) = CStr(BufDvCallerMemo)
-                            ArrDvRxRpt1(StackBuf) = CStr(BufDvRxRpt1)
-                            ArrDvCallerMessage(StackBuf) = CStr(BufDvCallerMessage)
-                            ArrDvCallerDate(StackBuf) = CDate(BufDvCallerDate)
+                            ArrDvCalled(StackBuf) = BufDvCalled
+                            ArrDvCaller(StackBuf) = BufDvCaller
+                            ArrDvCallerMemo(StackBuf) = BufDvCallerMemo
+                            ArrDvRxRpt1(StackBuf) = BufDvRxRpt1
+                            ArrDvCallerMessage(StackBuf) = BufDvCallerMessage
+                            ArrDvCallerDate(StackBuf) = BufDvCallerDate
                             'Call Add list to DialogDvRxList Datagridview
                             DialogDvRxList.DataGridViewDvRxList.Rows.Add(ArrDvCalled(StackBuf), ArrDvCaller(StackBuf), ArrDvCallerMemo(StackBuf), ArrDvRxRpt1(StackBuf), ArrDvCallerMessage(StackBuf), ArrDvCallerDate(StackBuf))
                             StackBuf = 1
                         End If
 
                     Case 1
-                        If ArrDvCaller(StackBuf - 1) = CStr(BufDvCaller) And ArrDvCallerDate(StackBuf - 1) = CDate(BufDvCallerDate) Then
+                        If ArrDvCaller(StackBuf - 1) = BufDvCaller And ArrDvCallerDate(StackBuf - 1) = BufDvCallerDate Then
                             Exit Sub
                         Else
-                            ArrDvCalled(StackBuf) = CStr(BufDvCalled)
-                            ArrDvCaller(StackBuf) = CStr(BufDvCaller)
-                            ArrDvCallerMemo(StackBuf) = CStr(BufDvCallerMemo)
-                            ArrDvRxRpt1(StackBuf) = CStr(BufDvRxRpt1)
-                            ArrDvCallerMessage(StackBuf) = CStr(BufDvCallerMessage)
-                            ArrDvCallerDate(StackBuf) = CDate(BufDvCallerDate)
+                            ArrDvCalled(StackBuf) = BufDvCalled
+                            ArrDvCaller(StackBuf) = BufDvCaller
+                            ArrDvCallerMemo(StackBuf) = BufDvCallerMemo
+                            ArrDvRxRpt1(StackBuf) = BufDvRxRpt1
+                            ArrDvCallerMessage(StackBuf) = BufDvCallerMessage
+                            ArrDvCallerDate(StackBuf) = BufDvCallerDate
                             'Call Add list to DialogDvRxList Datagridview
                             DialogDvRxList.DataGridViewDvRxList.Rows.Add(ArrDvCalled(StackBuf), ArrDvCaller(StackBuf), ArrDvCallerMemo(StackBuf), ArrDvRxRpt1(StackBuf), ArrDvCallerMessage(StackBuf), ArrDvCallerDate(StackBuf))
                             StackBuf = 2
                         End If
 
                     Case 2
-                        If ArrDvCaller(StackBuf - 1) = CStr(BufDvCaller) And ArrDvCallerDate(StackBuf - 1) = CDate(BufDvCallerDate) Then
+                        If ArrDvCaller(StackBuf - 1) = BufDvCaller And ArrDvCallerDate(StackBuf - 1) = BufDvCallerDate Then
                             Exit Sub
                         Else
-                            ArrDvCalled(StackBuf) = CStr(BufDvCalled)
-                            ArrDvCaller(StackBuf) = CStr(BufDvCaller)
-                            ArrDvCallerMemo(StackBuf) = CStr(BufDvCallerMemo)
-                            ArrDvRxRpt1(StackBuf) = CStr(BufDvRxRpt1)
-                            ArrDvCallerMessage(StackBuf) = CStr(BufDvCallerMessage)
-                            ArrDvCallerDate(StackBuf) = CDate(BufDvCallerDate)
+                            ArrDvCalled(StackBuf) = BufDvCalled
+                            ArrDvCaller(StackBuf) = BufDvCaller
+                            ArrDvCallerMemo(StackBuf) = BufDvCallerMemo
+                            ArrDvRxRpt1(StackBuf) = BufDvRxRpt1
+                            ArrDvCallerMessage(StackBuf) = BufDvCallerMessage
+                            ArrDvCallerDate(StackBuf) = BufDvCallerDate
                             'Call Add list to DialogDvRxList Datagridview
                             DialogDvRxList.DataGridViewDvRxList.Rows.Add(ArrDvCalled(StackBuf), ArrDvCaller(StackBuf), ArrDvCallerMemo(StackBuf), ArrDvRxRpt1(StackBuf), ArrDvCallerMessage(StackBuf), ArrDvCallerDate(StackBuf))
                             StackBuf = 3
                         End If
 
                     Case 3
-                        If ArrDvCaller(StackBuf - 1) = CStr(BufDvCaller) And ArrDvCallerDate(StackBuf - 1) = CDate(BufDvCallerDate) Then
+                        If ArrDvCaller(StackBuf - 1) = BufDvCaller And ArrDvCallerDate(StackBuf - 1) = BufDvCallerDate Then
                             Exit Sub
                         Else
-                            ArrDvCalled(StackBuf) = CStr(BufDvCalled)
-                            ArrDvCaller(StackBuf) = CStr(BufDvCaller)
-                            ArrDvCallerMemo(StackBuf) = CStr(BufDvCallerMemo)
-                            ArrDvRxRpt1(StackBuf) = CStr(BufDvRxRpt1)
-                            ArrDvCallerMessage(StackBuf) = CStr(BufDvCallerMessage)
-                            ArrDvCallerDate(StackBuf) = CDate(BufDvCallerDate)
+                            ArrDvCalled(StackBuf) = BufDvCalled
+                            ArrDvCaller(StackBuf) = BufDvCaller
+                            ArrDvCallerMemo(StackBuf) = BufDvCallerMemo
+                            ArrDvRxRpt1(StackBuf) = BufDvRxRpt1
+                            ArrDvCallerMessage(StackBuf) = BufDvCallerMessage
+                            ArrDvCallerDate(StackBuf) = BufDvCallerDate
                             'Call Add list to DialogDvRxList Datagridview
                             DialogDvRxList.DataGridViewDvRxList.Rows.Add(ArrDvCalled(StackBuf), ArrDvCaller(StackBuf), ArrDvCallerMemo(StackBuf), ArrDvRxRpt1(StackBuf), ArrDvCallerMessage(StackBuf), ArrDvCallerDate(StackBuf))
                             StackBuf = 0
@@ -133,12 +133,12 @@ Partial Public Class FormMain
                 ' This branch has no duplicate check, so every call adds a row.
                 Select Case StackBuf
                     Case 0
-                        ArrDvCalled(StackBuf) = CStr(BufDvCalled)
-                        ArrDvCaller(StackBuf) = CStr(BufDvCaller)
-                        ArrDvCallerMemo(StackBuf) = CStr(BufDvCallerMemo)
-                        ArrDvRxRpt1(StackBuf) = CStr(BufDvRxRpt1)
-                        ArrDvCallerMessage(StackBuf) = CStr(BufDvCallerMessage)
-                        ArrDvCallerDate(StackBuf) = CDate(BufDvCallerDate)
+                        ArrDvCalled(StackBuf) = BufDvCalled
+                        ArrDvCaller(StackBuf) = BufDvCaller
+                        ArrDvCallerMemo(StackBuf) = BufDvCallerMemo
+                        ArrDvRxRpt1(StackBuf) = BufDvRxRpt1
+                        ArrDvCallerMessage(StackBuf) = BufDvCallerMessage
+                        ArrDvCallerDate(StackBuf) = BufDvCallerDate
                         ' DoEvents runs queued messages before the row is added. StackBuf advances
                         ' only after Rows.Add, so a handler that calls this method again in the
                         ' meantime writes the same slot.
@@ -148,36 +148,36 @@ Partial Public Class FormMain
                         DialogDvRxList.DataGridViewDvRxList.Rows.Add(ArrDvCalled(StackBuf), ArrDvCaller(StackBuf), ArrDvCallerMemo(StackBuf), ArrDvRxRpt1(StackBuf), ArrDvCallerMessage(StackBuf), ArrDvCallerDate(StackBuf))
                         StackBuf = 1
                     Case 1
-                        ArrDvCalled(StackBuf) = CStr(BufDvCalled)
-                        ArrDvCaller(StackBuf) = CStr(BufDvCaller)
-                        ArrDvCallerMemo(StackBuf) = CStr(BufDvCallerMemo)
-                        ArrDvRxRpt1(StackBuf) = CStr(BufDvRxRpt1)
-                        ArrDvCallerMessage(StackBuf) = CStr(BufDvCallerMessage)
-                        ArrDvCallerDate(StackBuf) = CDate(BufDvCallerDate)
+                        ArrDvCalled(StackBuf) = BufDvCalled
+                        ArrDvCaller(StackBuf) = BufDvCaller
+                        ArrDvCallerMemo(StackBuf) = BufDvCallerMemo
+                        ArrDvRxRpt1(StackBuf) = BufDvRxRpt1
+                        ArrDvCallerMessage(StackBuf) = BufDvCallerMessage
+                        ArrDvCallerDate(StackBuf) = BufDvCallerDate
                         Application.DoEvents()
                         Delay(6)
                         'Call Add list to DialogDvRxList Datagridview
                         DialogDvRxList.DataGridViewDvRxList.Rows.Add(ArrDvCalled(StackBuf), ArrDvCaller(StackBuf), ArrDvCallerMemo(StackBuf), ArrDvRxRpt1(StackBuf), ArrDvCallerMessage(StackBuf), ArrDvCallerDate(StackBuf))
                         StackBuf = 2
                     Case 2
-                        ArrDvCalled(StackBuf) = CStr(BufDvCalled)
-                        ArrDvCaller(StackBuf) = CStr(BufDvCaller)
-                        ArrDvCallerMemo(StackBuf) = CStr(BufDvCallerMemo)
-                        ArrDvRxRpt1(StackBuf) = CStr(BufDvRxRpt1)
-                        ArrDvCallerMessage(StackBuf) = CStr(BufDvCallerMessage)
-                        ArrDvCallerDate(StackBuf) = CDate(BufDvCallerDate)
+                        ArrDvCalled(StackBuf) = BufDvCalled
+                        ArrDvCaller(StackBuf) = BufDvCaller
+                        ArrDvCallerMemo(StackBuf) = BufDvCallerMemo
+                        ArrDvRxRpt1(StackBuf) = BufDvRxRpt1
+                        ArrDvCallerMessage(StackBuf) = BufDvCallerMessage
+                        ArrDvCallerDate(StackBuf) = BufDvCallerDate
                         Application.DoEvents()
                         Delay(6)
                         'Call Add list to DialogDvRxList Datagridview
                         DialogDvRxList.DataGridViewDvRxList.Rows.Add(ArrDvCalled(StackBuf), ArrDvCaller(StackBuf), ArrDvCallerMemo(StackBuf), ArrDvRxRpt1(StackBuf), ArrDvCallerMessage(StackBuf), ArrDvCallerDate(StackBuf))
                         StackBuf = 3
                     Case 3
-                        ArrDvCalled(StackBuf) = CStr(BufDvCalled)
-                        ArrDvCaller(StackBuf) = CStr(BufDvCaller)
-                        ArrDvCallerMemo(StackBuf) = CStr(BufDvCallerMemo)
-                        ArrDvRxRpt1(StackBuf) = CStr(BufDvRxRpt1)
-                        ArrDvCallerMessage(StackBuf) = CStr(BufDvCallerMessage)
-                        ArrDvCallerDate(StackBuf) = CDate(BufDvCallerDate)
+                        ArrDvCalled(StackBuf) = BufDvCalled
+                        ArrDvCaller(StackBuf) = BufDvCaller
+                        ArrDvCallerMemo(StackBuf) = BufDvCallerMemo
+                        ArrDvRxRpt1(StackBuf) = BufDvRxRpt1
+                        ArrDvCallerMessage(StackBuf) = BufDvCallerMessage
+                        ArrDvCallerDate(StackBuf) = BufDvCallerDate
                         Application.DoEvents()
                         Delay(6)
                         'Call Add list to DialogDvRxList Datagridview
@@ -214,7 +214,7 @@ Partial Public Class FormMain
                 Next
                 ReDim tmpByte(tempByteAry.Length)
                 For j = 0 To tempByteAry.Length - 1
-                    tmpByte(j) = Convert.ToByte(CStr(tempByteAry(j)), 10)
+                    tmpByte(j) = tempByteAry(j)
                 Next j
                 ' The raw copied bytes are decoded as UTF-8, not tmpByte.
                 GetStringArray = System.Text.Encoding.UTF8.GetString(tempByteAry)
@@ -229,7 +229,7 @@ Partial Public Class FormMain
                 Next m
                 ReDim tmpByte(tempByteAry.Length)
                 For k = 0 To tempByteAry.Length - 1
-                    tmpByte(k) = Convert.ToByte(CStr(tempByteAry(k)), 10)
+                    tmpByte(k) = tempByteAry(k)
                 Next k
                 GetStringArray2 = System.Text.Encoding.UTF8.GetString(tempByteAry)
         End Select

@@ -380,7 +380,7 @@ Partial Public Class FormMain
                         IntSelectBuffer = 2
 
                         'シリアル受信
-                        Call SerialPort1.Read(BytRxBufRig1, CInt(RxBufLenRig), SerialPort1.BytesToRead)
+                        Call SerialPort1.Read(BytRxBufRig1, RxBufLenRig, SerialPort1.BytesToRead)
 
 
                         'Bufをクリア
@@ -402,7 +402,7 @@ Partial Public Class FormMain
                         IntSelectBuffer = 3
 
                         'シリアル受信
-                        Call SerialPort1.Read(BytRxBufRig2, CInt(RxBufLenRig), SerialPort1.BytesToRead)
+                        Call SerialPort1.Read(BytRxBufRig2, RxBufLenRig, SerialPort1.BytesToRead)
 
 
                         'Bufをクリア
@@ -423,7 +423,7 @@ Partial Public Class FormMain
                         IntSelectBuffer = 1
 
                         'シリアル受信
-                        Call SerialPort1.Read(BytRxBufRig3, CInt(RxBufLenRig), SerialPort1.BytesToRead)
+                        Call SerialPort1.Read(BytRxBufRig3, RxBufLenRig, SerialPort1.BytesToRead)
 
 
                         'Bufをクリア

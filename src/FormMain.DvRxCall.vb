@@ -95,12 +95,12 @@ Partial Public Class FormMain
         Dim StrCombobox As String
         Dim BytByteRxD0004 As Byte
 
-        Dim StrDvCaller42 As String
-        Dim StrDvCallerMemo71 As String
+        Dim StrBalloonCaller As String
+        Dim StrBalloonCallerMemo As String
         Dim StrDvRxCaller2 As String
         ' Static, so the last ten callers that opened a map survive between calls.
-        Static StrDvMatchTempCallerMemo(0 To 9) As String
-        Static BytDvMatchCount As Integer
+        Static StrDvAprsCaller(0 To 9) As String
+        Static IntDvAprsIndex As Integer
         Static StrLetterPrev1 As String
         Dim BlMatchCaller As Boolean = False
 
@@ -160,14 +160,12 @@ LabelRcvDvRxData:
                 ReDim byteDtConverted(0 To 7)
                 ' Bytes 9 to 16 hold the eight-character caller callsign.
                 For IntDvRxList = 9 To 16
-                    ' Each byte goes through decimal text and back unchanged, e.g. 65 -> "65" ->
-                    ' 65, which decodes as "A".
-                    byteDtConverted(IntCount) = Convert.ToInt16(CStr(BytRxBufRig1(IntDvRxList)), 10)
+                    byteDtConverted(IntCount) = BytRxBufRig1(IntDvRxList)
                     IntCount += 1
                 Next
                 strDtConverted = System.Text.Encoding.ASCII.GetString(byteDtConverted)
                 StrDvCaller = strDtConverted
-                StrDvCaller42 = strDtConverted
+                StrBalloonCaller = strDtConverted
 
 
                 IntCount = 0
@@ -180,7 +178,7 @@ LabelRcvDvRxData:
                         strDtConverted = ""
                         Exit For
                     End If
-                    byteDtConverted(IntCount) = Convert.ToInt16(CStr(BytRxBufRig1(IntDvRxList)), 10)
+                    byteDtConverted(IntCount) = BytRxBufRig1(IntDvRxList)
                     IntCount += 1
                 Next
                 ' strDtConverted still holds the eight-character caller text here, so it is only
@@ -190,7 +188,7 @@ LabelRcvDvRxData:
                 End If
 
                 StrDvCallerMemo = strDtConverted
-                StrDvCallerMemo71 = strDtConverted
+                StrBalloonCallerMemo = strDtConverted
 
                 '相手局
 
@@ -198,7 +196,7 @@ LabelRcvDvRxData:
                 ReDim byteDtConverted(0 To 7)
                 ' Bytes 21 to 28 hold the eight-character called station.
                 For IntDvRxList = 21 To 28
-                    byteDtConverted(IntCount) = Convert.ToInt16(CStr(BytRxBufRig1(IntDvRxList)), 10)
+                    byteDtConverted(IntCount) = BytRxBufRig1(IntDvRxList)
                     IntCount += 1
                 Next
                 strDtConverted = System.Text.Encoding.ASCII.GetString(byteDtConverted)
@@ -211,7 +209,7 @@ LabelRcvDvRxData:
                 ReDim byteDtConverted(0 To 7)
                 ' Bytes 29 to 36 hold repeater 1, and 37 to 44 hold repeater 2.
                 For IntDvRxList = 29 To 36
-                    byteDtConverted(IntCount) = Convert.ToInt16(CStr(BytRxBufRig1(IntDvRxList)), 10)
+                    byteDtConverted(IntCount) = BytRxBufRig1(IntDvRxList)
                     IntCount += 1
                 Next
                 strDtConverted = System.Text.Encoding.ASCII.GetString(byteDtConverted)
@@ -223,7 +221,7 @@ LabelRcvDvRxData:
                 IntCount = 0
                 ReDim byteDtConverted(0 To 7)
                 For IntDvRxList = 37 To 44
-                    byteDtConverted(IntCount) = Convert.ToInt16(CStr(BytRxBufRig1(IntDvRxList)), 10)
+                    byteDtConverted(IntCount) = BytRxBufRig1(IntDvRxList)
                     IntCount += 1
                 Next
                 strDtConverted = System.Text.Encoding.ASCII.GetString(byteDtConverted)
@@ -283,7 +281,7 @@ LabelRcvDvRxData:
                         For IntR2 = 0 To 9
                             ' The match uses the untrimmed eight-character callsign, the same form
                             ' that is stored in the ring.
-                            If StrDvCaller = StrDvMatchTempCallerMemo(IntR2) Then
+                            If StrDvCaller = StrDvAprsCaller(IntR2) Then
                                 BlMatchCaller = True
                             End If
                         Next
@@ -294,29 +292,29 @@ LabelRcvDvRxData:
                             ' The ten slots form a ring. After slot 9 the index goes back to 0 and
                             ' the oldest caller is overwritten, so that caller can open a map
                             ' again.
-                            StrDvMatchTempCallerMemo(BytDvMatchCount) = StrDvCaller
-                            ' Same as (BytDvMatchCount + 1) Mod 10.
-                            Select Case BytDvMatchCount
+                            StrDvAprsCaller(IntDvAprsIndex) = StrDvCaller
+                            ' Same as (IntDvAprsIndex + 1) Mod 10.
+                            Select Case IntDvAprsIndex
                                 Case 0
-                                    BytDvMatchCount += 1
+                                    IntDvAprsIndex += 1
                                 Case 1
-                                    BytDvMatchCount += 1
+                                    IntDvAprsIndex += 1
                                 Case 2
-                                    BytDvMatchCount += 1
+                                    IntDvAprsIndex += 1
                                 Case 3
-                                    BytDvMatchCount += 1
+                                    IntDvAprsIndex += 1
                                 Case 4
-                                    BytDvMatchCount += 1
+                                    IntDvAprsIndex += 1
                                 Case 5
-                                    BytDvMatchCount += 1
+                                    IntDvAprsIndex += 1
                                 Case 6
-                                    BytDvMatchCount += 1
+                                    IntDvAprsIndex += 1
                                 Case 7
-                                    BytDvMatchCount += 1
+                                    IntDvAprsIndex += 1
                                 Case 8
-                                    BytDvMatchCount += 1
+                                    IntDvAprsIndex += 1
                                 Case 9
-                                    BytDvMatchCount = 0
+                                    IntDvAprsIndex = 0
 
                             End Select
 
@@ -330,7 +328,7 @@ LabelRcvDvRxData:
                     ' again once APRS is back on. The ring index is kept.
                     If CheckBoxAprsOnOff.CheckState = CheckState.Unchecked Then
                         For IntR2 = 0 To 9
-                            StrDvMatchTempCallerMemo(IntR2) = ""
+                            StrDvAprsCaller(IntR2) = ""
                         Next
                     End If
                 End If
@@ -358,7 +356,7 @@ LabelRcvDvRxData:
 
                     If StrDvRxData <> "" Then
 
-                        Call BalloonTipBufTask(StrDvCalled, StrDvCaller42, StrDvCallerMemo71,
+                        Call BalloonTipBufTask(StrDvCalled, StrBalloonCaller, StrBalloonCallerMemo,
                                               StrDvRxRpt1, StrLetter1, Now)
                         NotifyIcon1.Visible = True
                         ' The duration is IntOptionBaloonDisp units of 1100 ms, e.g. 5 gives 5500
@@ -376,7 +374,7 @@ LabelRcvDvRxData:
                         '==============================================================================
 
                         If StrLetterPrev1 = "" Or StrLetter1 <> StrLetterPrev1 Then
-                            Call BalloonTipBufTask(StrDvCalled, StrDvCaller42, StrDvCallerMemo71,
+                            Call BalloonTipBufTask(StrDvCalled, StrBalloonCaller, StrBalloonCallerMemo,
                                                   StrDvRxRpt1, StrLetter1, Now)
 
                             NotifyIcon1.Visible = True
@@ -401,7 +399,7 @@ LabelRcvDvRxData:
                         'Baloon Tip & Dialog非表示処理途中割込 RX MSG-Setは表示
                         '==============================================================================
 
-                        Call BalloonTipBufTask(StrDvCalled, StrDvCaller42, StrDvCallerMemo71,
+                        Call BalloonTipBufTask(StrDvCalled, StrBalloonCaller, StrBalloonCallerMemo,
                                             StrDvRxRpt1, StrLetter1, Now)
 
 
@@ -416,7 +414,7 @@ LabelRcvDvRxData:
 
                         If StrLetterPrev1 = "" Or StrLetter1 <> StrLetterPrev1 Then
 
-                            Call BalloonTipBufTask(StrDvCalled, StrDvCaller42, StrDvCallerMemo71,
+                            Call BalloonTipBufTask(StrDvCalled, StrBalloonCaller, StrBalloonCallerMemo,
                                                     StrDvRxRpt1, StrLetter1, Now)
                             ToolStripStatusLabel1.Text = StrDvMatchedCall
                             ToolStripStatusLabel1.Visible = True
@@ -438,9 +436,9 @@ LabelRcvDvRxData:
     Private Sub RcvDataToRadioDvRxCallMessage(ByVal BytRxBufRig1 As Byte())
         Dim IntCount As Integer = 0
         Dim StrMsg As String = ""
-        Dim StrL1 As String
-        Dim StrL2 As String
-        Dim StrL3 As String
+        Dim StrMsgCaller As String
+        Dim StrMsgCallerMemo As String
+        Dim StrMsgText As String
         Dim StrDvTaskMessage As String = ""
         Dim byteDtConverted() As Byte
         Dim strDtConverted As String
@@ -474,7 +472,7 @@ LabelRcvDvRxData:
                 ReDim byteDataConvertedA01(0 To 19)
                 ' Bytes 7 to 26 hold the 20-byte message text.
                 For intRepNum = 7 To 26
-                    byteDataConvertedA01(IntCount) = Convert.ToInt16(CStr(BytRxBufRig1(intRepNum)), 10)
+                    byteDataConvertedA01(IntCount) = BytRxBufRig1(intRepNum)
                     IntCount += 1
                 Next
 
@@ -485,18 +483,18 @@ LabelRcvDvRxData:
                     ' survives. The trial path uses ASCII, which turns bytes above 127 into "?".
                     strDataConvertedA01 = System.Text.Encoding.GetEncoding(932).GetString(byteDataConvertedA01)
                     StrDvRxCallerMessage = strDataConvertedA01
-                    StrL3 = strDataConvertedA01
+                    StrMsgText = strDataConvertedA01
 
                     IntCount = 0
                     ReDim byteDataConvertedA02(0 To 7)
                     ' Bytes 27 to 34 hold the caller and bytes 35 to 38 hold the memo.
                     For intRepNum = 27 To 34
-                        byteDataConvertedA02(IntCount) = Convert.ToInt16(CStr(BytRxBufRig1(intRepNum)), 10)
+                        byteDataConvertedA02(IntCount) = BytRxBufRig1(intRepNum)
                         IntCount += 1
                     Next
                     strDataConvertedA02 = System.Text.Encoding.ASCII.GetString(byteDataConvertedA02)
                     StrDvRxCaller = strDataConvertedA02
-                    StrL1 = strDataConvertedA02
+                    StrMsgCaller = strDataConvertedA02
 
                     IntCount = 0
                     ReDim byteDataConvertedA03(0 To 3)
@@ -506,7 +504,7 @@ LabelRcvDvRxData:
                             strDataConvertedA03 = ""
                             Exit For
                         End If
-                        byteDataConvertedA03(IntCount) = Convert.ToInt16(CStr(BytRxBufRig1(intRepNum)), 10)
+                        byteDataConvertedA03(IntCount) = BytRxBufRig1(intRepNum)
                         IntCount += 1
                     Next
                     ' IntCount stays 0 when the blank marker was found above.
@@ -514,7 +512,7 @@ LabelRcvDvRxData:
                         strDataConvertedA03 = System.Text.Encoding.ASCII.GetString(byteDataConvertedA03)
                     End If
                     StrDvRxCallerMemo = strDataConvertedA03
-                    StrL2 = strDataConvertedA03
+                    StrMsgCallerMemo = strDataConvertedA03
 
                     ' With chat on, the new line goes before the existing text, so the newest
                     ' message is on top. No balloon or status update follows.
@@ -571,7 +569,7 @@ LabelRcvDvRxData:
                     IntCount = 0
                     ReDim byteDtConverted(0 To 7)
                     For intR = 27 To 34
-                        byteDtConverted(IntCount) = Convert.ToInt16(CStr(BytRxBufRig1(intR)), 10)
+                        byteDtConverted(IntCount) = BytRxBufRig1(intR)
                         IntCount += 1
                     Next
                     strDtConverted = System.Text.Encoding.ASCII.GetString(byteDtConverted)
@@ -585,7 +583,7 @@ LabelRcvDvRxData:
                             strDtConverted = ""
                             Exit For
                         End If
-                        byteDtConverted(IntCount) = Convert.ToInt16(CStr(BytRxBufRig1(intR)), 10)
+                        byteDtConverted(IntCount) = BytRxBufRig1(intR)
                         IntCount += 1
                     Next
                     If IntCount > 0 Then
@@ -625,14 +623,14 @@ LabelRcvDvRxData:
 
                 ' A message equal to the last one shown is skipped. StrLetterPrev2 is Static and
                 ' starts as Nothing, which equals "", so the first message passes. In normal mode
-                ' StrL3 and StrDvRxCallerMessage hold the same text.
+                ' StrMsgText and StrDvRxCallerMessage hold the same text.
                 If CheckBoxDvChatOnOff.Checked = False And IntOptionBaloonDisp = 0 Then
 
                     '==============================================================================
                     'Baloon Tip & Dialog非表示処理 RX MSG-SET'は表示
                     '==============================================================================
-                    If StrLetterPrev2 = "" Or StrL3 <> StrLetterPrev2 Then
-                        Call BalloonTipBufTask(StrDvCalled, StrL1, StrL2,
+                    If StrLetterPrev2 = "" Or StrMsgText <> StrLetterPrev2 Then
+                        Call BalloonTipBufTask(StrDvCalled, StrMsgCaller, StrMsgCallerMemo,
                                             StrDvRxRpt1, StrDvRxCallerMessage, Now)
 
                         ' StrDvTaskMessage is only filled on the normal-mode path, so in trial
@@ -652,9 +650,9 @@ LabelRcvDvRxData:
                     '==============================================================================
 
 
-                    If StrLetterPrev2 = "" Or StrL3 <> StrLetterPrev2 Then
+                    If StrLetterPrev2 = "" Or StrMsgText <> StrLetterPrev2 Then
 
-                        Call BalloonTipBufTask(StrDvCalled, StrL1, StrL2,
+                        Call BalloonTipBufTask(StrDvCalled, StrMsgCaller, StrMsgCallerMemo,
                                                StrDvRxRpt1, StrDvRxCallerMessage, Now)
                         ToolStripStatusLabel1.Text = StrDvTaskMessage
                         ToolStripStatusLabel1.Visible = True
@@ -679,7 +677,7 @@ LabelRcvDvRxData:
     Private Sub RcvDataToRadioDvRxCallStatus(ByVal BytRxBufRig1 As Byte())
         Dim IntCount As Integer = 0
         Dim StrDvRxData As String = ""
-        Dim Rtn(0) As Byte
+        Dim BytRxStatus(0) As Byte
         Dim StrCombobox As String
         Dim BytByteRxD0004 As Byte
 
@@ -705,9 +703,9 @@ LabelRcvDvRxData:
                 ' The byte is written as hex digits and read back as a decimal number, so 0x12
                 ' becomes 12 and 0x50 becomes the case 50 below. A byte with a hex digit a to f
                 ' gives text that CByte cannot read, and it throws.
-                Rtn(0) = CByte(Convert.ToString(BytRxBufRig1(7), 16))
+                BytRxStatus(0) = CByte(Convert.ToString(BytRxBufRig1(7), 16))
 
-                Select Case Rtn(0)
+                Select Case BytRxStatus(0)
                     Case 0
                         StrDvRxData = ""
                         ' Only status 0 resets the signal bar. Statuses 50, 6, 7 and unlisted

@@ -27,7 +27,7 @@ Partial Public Class FormMain
         Dim Data As String = ""
 
         If BytRxBufRig2(0) <> 0 Then
-            Debug.Print("Volume(0) = " & CStr(BytRxBufRig1(0)) & CStr(BytRxBufRig2(0)))
+            Debug.Print("Volume(0) = " & BytRxBufRig1(0) & BytRxBufRig2(0))
         End If
 
         Select Case ComboBoxSelectRig.Text
@@ -71,7 +71,7 @@ Partial Public Class FormMain
         RadioButtonSqAuto.Enabled = True
 
         If (BytRxBufRig2(0) = 254) And (BytRxBufRig1(0) <> 254) Then
-            Debug.Print("Squelch(0x56) = " & CStr(BytRxBufRig1(86)) & CStr(BytRxBufRig2(86)))
+            Debug.Print("Squelch(0x56) = " & BytRxBufRig1(86) & BytRxBufRig2(86))
         End If
 
         Select Case ComboBoxSelectRig.Text
@@ -106,7 +106,7 @@ Partial Public Class FormMain
         RadioButtonModeDr.Enabled = True
 
         If BytRxBufRig2(0) <> 0 Then
-            Debug.Print("Mode(0) = 0x01 " & CStr(BytRxBufRig1(0)) & CStr(BytRxBufRig2(0)))
+            Debug.Print("Mode(0) = 0x01 " & BytRxBufRig1(0) & BytRxBufRig2(0))
         End If
 
         Select Case ComboBoxSelectRig.Text
@@ -147,7 +147,7 @@ Partial Public Class FormMain
         RadioButtonRfSLow.Enabled = True
 
         If BytRxBufRig2(0) <> 0 Then
-            Debug.Print("RF(0) = " & CStr(BytRxBufRig1(0)) & CStr(BytRxBufRig2(0)))
+            Debug.Print("RF(0) = " & BytRxBufRig1(0) & BytRxBufRig2(0))
         End If
 
         Select Case ComboBoxSelectRig.Text
@@ -191,7 +191,7 @@ Partial Public Class FormMain
         ButtonTuning.Enabled = True
 
         If BytRxBufRig2(0) <> 0 Then
-            Debug.Print("Freq(0) = " & CStr(BytRxBufRig1(0)) & CStr(BytRxBufRig2(0)))
+            Debug.Print("Freq(0) = " & BytRxBufRig1(0) & BytRxBufRig2(0))
         End If
 
         Select Case ComboBoxSelectRig.Text
@@ -255,7 +255,7 @@ Partial Public Class FormMain
         Static NoCallSign As String = "NOCALL"
 
         If BytRxBufRig2(0) <> 0 Then
-            Debug.Print("Signal(0) = " & CStr(BytRxBufRig1(0)) & CStr(BytRxBufRig2(0)))
+            Debug.Print("Signal(0) = " & BytRxBufRig1(0) & BytRxBufRig2(0))
         End If
 
         Select Case ComboBoxSelectRig.Text
