@@ -30,7 +30,7 @@ Partial Public Class FormMain
     Private Sub RadioButtonChMemo2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonChMemo2.CheckedChanged
         If RadioButtonChMemo2.Checked = True And Me.TextBoxChMemo2.Text <> "" Then
             PvStopGetSignal()
-            Dim StrChFreq() As Byte
+            Dim BytAryCmd() As Byte
             Dim sendList As New List(Of Byte)
             Dim IntFreq(2) As Integer
             Dim BtFreq(2) As Byte
@@ -51,12 +51,12 @@ Partial Public Class FormMain
 
                 ' Frequency bytes go least significant first, so "433.500" yields 05 00 00 50 33
                 ' 04 between header and footer.
-                StrChFreq = New Byte() {&H5, &H0, &H0, BtFreq(2), BtFreq(1), BtFreq(0)}
+                BytAryCmd = New Byte() {&H5, &H0, &H0, BtFreq(2), BtFreq(1), BtFreq(0)}
 
                 ' Every frame is header, command bytes, then footer; both arrays must be set
                 ' before any send.
                 sendList.InsertRange(0, header)
-                sendList.AddRange(StrChFreq)
+                sendList.AddRange(BytAryCmd)
                 sendList.AddRange(footer)
                 SerialPort1.Write(sendList.ToArray, 0, sendList.Count)
                 ' The display is updated only after the write succeeds.
@@ -77,7 +77,7 @@ Partial Public Class FormMain
     Private Sub RadioButtonChMemo3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonChMemo3.CheckedChanged
         If RadioButtonChMemo3.Checked = True And Me.TextBoxChMemo3.Text <> "" Then
             PvStopGetSignal()
-            Dim StrChFreq() As Byte
+            Dim BytAryCmd() As Byte
             Dim sendList As New List(Of Byte)
             Dim IntFreq(2) As Integer
             Dim BtFreq(2) As Byte
@@ -92,10 +92,10 @@ Partial Public Class FormMain
                     BtFreq(i) = CByte(Convert.ToInt32(CStr(IntFreq(i)), 16))
                 Next
 
-                StrChFreq = New Byte() {&H5, &H0, &H0, BtFreq(2), BtFreq(1), BtFreq(0)}
+                BytAryCmd = New Byte() {&H5, &H0, &H0, BtFreq(2), BtFreq(1), BtFreq(0)}
 
                 sendList.InsertRange(0, header)
-                sendList.AddRange(StrChFreq)
+                sendList.AddRange(BytAryCmd)
                 sendList.AddRange(footer)
                 SerialPort1.Write(sendList.ToArray, 0, sendList.Count)
                 NumericUpDownFreq.Value = Decimal.Parse(TextBoxChMemo3.Text)
@@ -114,7 +114,7 @@ Partial Public Class FormMain
     Private Sub RadioButtonChMemo4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonChMemo4.CheckedChanged
         If RadioButtonChMemo4.Checked = True And Me.TextBoxChMemo4.Text <> "" Then
             PvStopGetSignal()
-            Dim StrChFreq() As Byte
+            Dim BytAryCmd() As Byte
             Dim sendList As New List(Of Byte)
             Dim IntFreq(2) As Integer
             Dim BtFreq(2) As Byte
@@ -129,10 +129,10 @@ Partial Public Class FormMain
                     BtFreq(i) = CByte(Convert.ToInt32(CStr(IntFreq(i)), 16))
                 Next
 
-                StrChFreq = New Byte() {&H5, &H0, &H0, BtFreq(2), BtFreq(1), BtFreq(0)}
+                BytAryCmd = New Byte() {&H5, &H0, &H0, BtFreq(2), BtFreq(1), BtFreq(0)}
 
                 sendList.InsertRange(0, header)
-                sendList.AddRange(StrChFreq)
+                sendList.AddRange(BytAryCmd)
                 sendList.AddRange(footer)
                 SerialPort1.Write(sendList.ToArray, 0, sendList.Count)
                 NumericUpDownFreq.Value = Decimal.Parse(TextBoxChMemo4.Text)
@@ -173,7 +173,7 @@ Partial Public Class FormMain
     ''' </summary>
     Private Sub TimerTxTot_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerTxTot.Tick
         '対象バイナリ
-        Dim StrChOff() As Byte
+        Dim BytAryCmd() As Byte
 
         '汎用
         Dim i As Integer
@@ -207,14 +207,14 @@ Partial Public Class FormMain
         ElseIf NumericUpDownTxTot.Value = 0 And LabelTxTot.Text = "sec" Then
             '発信電波停止
             Dim listDe As New List(Of Byte)
-            ReDim StrChOff(2)
-            StrChOff(0) = &H1C '発信電波状態
-            StrChOff(1) = &H0
-            StrChOff(2) = &H0 '0停止です
+            ReDim BytAryCmd(2)
+            BytAryCmd(0) = &H1C '発信電波状態
+            BytAryCmd(1) = &H0
+            BytAryCmd(2) = &H0 '0停止です
 
             Try
                 listDe.InsertRange(0, header)
-                listDe.AddRange(StrChOff)
+                listDe.AddRange(BytAryCmd)
                 listDe.AddRange(footer)
                 SerialPort1.Write(listDe.ToArray, 0, listDe.Count)
 
@@ -360,7 +360,7 @@ Partial Public Class FormMain
 
         Dim sendList As New List(Of Byte)
         Dim i As Integer
-        Dim StrChOn() As Byte
+        Dim BytAryCmd() As Byte
 
         Dim temp As Char()
         Dim temstr As String
@@ -388,11 +388,11 @@ Partial Public Class FormMain
                 ProgressBarSignal.Value = &H32
         End Select
 
-        ReDim StrChOn(2)
+        ReDim BytAryCmd(2)
         ' 1C 00 01 keys the transmitter; TimerTxTot_Tick sends 1C 00 00 to stop it.
-        StrChOn(0) = &H1C '発信電波状態（ON）
-        StrChOn(1) = &H0 '発信状態
-        StrChOn(2) = &H1 '発信状態
+        BytAryCmd(0) = &H1C '発信電波状態（ON）
+        BytAryCmd(1) = &H0 '発信状態
+        BytAryCmd(2) = &H1 '発信状態
 
         ' The countdown starts before the offset and send steps below.
         If CheckBoxTxTot.CheckState = CheckState.Checked Then
@@ -431,7 +431,7 @@ Partial Public Class FormMain
             End If
 
             sendList.InsertRange(0, header)
-            sendList.AddRange(StrChOn)
+            sendList.AddRange(BytAryCmd)
             sendList.AddRange(footer)
             SerialPort1.Write(sendList.ToArray, 0, sendList.Count)
             ' Disabling the panel blocks keying again until the stop sequence in TimerTxTot_Tick
@@ -461,7 +461,7 @@ Partial Public Class FormMain
 
         Dim sendList As New List(Of Byte)
         Dim i As Integer
-        Dim StrChOn() As Byte
+        Dim BytAryCmd() As Byte
 
         Dim temp As Char()
         Dim temstr As String
@@ -487,10 +487,10 @@ Partial Public Class FormMain
                 ProgressBarSignal.Value = &H32
         End Select
 
-        ReDim StrChOn(2)
-        StrChOn(0) = &H1C '発信電波状態（ON）
-        StrChOn(1) = &H0 '発信状態
-        StrChOn(2) = &H1 '発信状態
+        ReDim BytAryCmd(2)
+        BytAryCmd(0) = &H1C '発信電波状態（ON）
+        BytAryCmd(1) = &H0 '発信状態
+        BytAryCmd(2) = &H1 '発信状態
 
         If CheckBoxTxTot.CheckState = CheckState.Checked Then
             StrOptionTxTot = NumericUpDownTxTot.Value
@@ -528,7 +528,7 @@ Partial Public Class FormMain
             End If
 
             sendList.InsertRange(0, header)
-            sendList.AddRange(StrChOn)
+            sendList.AddRange(BytAryCmd)
             sendList.AddRange(footer)
             SerialPort1.Write(sendList.ToArray, 0, sendList.Count)
             PanelPTTLock.Enabled = False

@@ -408,8 +408,7 @@ Partial Public Class FormMain
         If (RadioButtonModeDv.Checked = True Or RadioButtonModeDr.Checked = True) And CheckBoxDvTxMessageRandom.CheckState = CheckState.Checked And ComboBoxDvTxMessage.Items.Count > 0 Then      '  選択肢数次第で再度選択
             Dim intItem As Integer = Me.ComboBoxDvTxMessage.Items.Count
             ' SelectedIndex throws unless the returned value is from 0 to Count - 1.
-            Dim vvv As Object = PvRandomSelectDvText(0, intItem)
-            ComboBoxDvTxMessage.SelectedIndex = CInt(vvv)
+            ComboBoxDvTxMessage.SelectedIndex = CInt(PvRandomSelectDvText(0, intItem))
         End If
     End Sub
 #End Region

@@ -56,12 +56,12 @@ Partial Public Class FormMain
 
             ' 16進に入れる
             MessageLength = ByteMessageOriginal.Count
-            Dim ByteMessageOriginal_2 As String = BitConverter.ToString(ByteMessageOriginal)
-            Dim ByteMessage() As String = ByteMessageOriginal_2.Split("-")
-            Dim Byte_TX() As Byte
-            ReDim Byte_TX(ByteMessage.Length)
-            For i As Integer = 0 To ByteMessage.Length - 1
-                Byte_TX(i) = CType("&H" & ByteMessage(i), Byte)
+            Dim StrMessageHex As String = BitConverter.ToString(ByteMessageOriginal)
+            Dim StrAryMessageHex() As String = StrMessageHex.Split("-")
+            Dim BytAryMessageHex() As Byte
+            ReDim BytAryMessageHex(StrAryMessageHex.Length)
+            For i As Integer = 0 To StrAryMessageHex.Length - 1
+                BytAryMessageHex(i) = CType("&H" & StrAryMessageHex(i), Byte)
             Next
 
             ' シリアルポートに送信データを書き込む
@@ -112,14 +112,13 @@ Partial Public Class FormMain
                 SerialPort1.Write(send.ToArray, 0, send.Count)
 
             Catch ex As Exception
-                Dim strEx As String = ex.Message
 
                 ' A closed port shuts the program down; any other error goes to MsgBox.
                 If Not SerialPort1.IsOpen Then
                     TimerGetSignal.Enabled = False
                     EndTask()
                 Else
-                    MsgBox(strEx)
+                    MsgBox(ex.Message)
                 End If
             End Try
 
@@ -234,14 +233,13 @@ Partial Public Class FormMain
                 StateSetRxCall = 2
 
             Catch ex As Exception
-                Dim strEx As String = ex.Message
 
                 If Not SerialPort1.IsOpen Then
 
                     TimerGetSignal.Enabled = False
                     EndTask()
                 Else
-                    MsgBox(strEx)
+                    MsgBox(ex.Message)
                 End If
 
             End Try
@@ -262,14 +260,13 @@ Partial Public Class FormMain
                 StateSetRxCall = 3
 
             Catch ex As Exception
-                Dim strEx As String = ex.Message
 
                 If Not SerialPort1.IsOpen Then
 
                     TimerGetSignal.Enabled = False
                     EndTask()
                 Else
-                    MsgBox(strEx)
+                    MsgBox(ex.Message)
                 End If
 
             End Try
@@ -294,14 +291,13 @@ Partial Public Class FormMain
                 BlTimerSetRxCall_sub = False
 
             Catch ex As Exception
-                Dim strEx As String = ex.Message
 
                 If Not SerialPort1.IsOpen Then
 
                     TimerGetSignal.Enabled = False
                     EndTask()
                 Else
-                    MsgBox(strEx)
+                    MsgBox(ex.Message)
                 End If
 
             End Try
@@ -423,14 +419,13 @@ Partial Public Class FormMain
                 TimerResetRxCall.Enabled = False
 
             Catch ex As Exception
-                Dim strEx As String = ex.Message
 
                 If Not SerialPort1.IsOpen Then
 
                     TimerGetSignal.Enabled = False
                     EndTask()
                 Else
-                    MsgBox(strEx)
+                    MsgBox(ex.Message)
                 End If
 
             End Try
@@ -452,14 +447,13 @@ Partial Public Class FormMain
                 TimerResetRxCall.Enabled = False
 
             Catch ex As Exception
-                Dim strEx As String = ex.Message
 
                 If Not SerialPort1.IsOpen Then
 
                     TimerGetSignal.Enabled = False
                     EndTask()
                 Else
-                    MsgBox(strEx)
+                    MsgBox(ex.Message)
                 End If
 
             End Try
@@ -484,14 +478,13 @@ Partial Public Class FormMain
                 BlTimerResetRxCall_sub = False
 
             Catch ex As Exception
-                Dim strEx As String = ex.Message
 
                 If Not SerialPort1.IsOpen Then
 
                     TimerGetSignal.Enabled = False
                     EndTask()
                 Else
-                    MsgBox(strEx)
+                    MsgBox(ex.Message)
                 End If
 
             End Try
