@@ -15,15 +15,15 @@ Partial Public Class FormMain
         StrOptionComPort = CStr(ComboBoxCom.SelectedItem)
         StrOptionBaudrate = CStr(ComboBoxBaudrate.SelectedItem)
         StrOptionCivAdress = TextBoxCivadress.Text
-        If RadioButtonModeDr.Checked = True Then StrOptionSelectDr = CStr(1) Else If RadioButtonModeDr.Checked = False Then StrOptionSelectDr = CStr(0)
-        If CheckBoxChMemo.CheckState = CheckState.Checked Then StrOptionFreqMemoOn = CStr(1) Else If CheckBoxChMemo.CheckState = CheckState.Unchecked Then StrOptionFreqMemoOn = CStr(0)
-        If CheckBoxTxTot.CheckState = CheckState.Checked Then StrOptionTxTotOn = CStr(1) Else If CheckBoxTxTot.CheckState = CheckState.Unchecked Then StrOptionTxTotOn = CStr(0)
+        If RadioButtonModeDr.Checked = True Then StrOptionSelectDr = "1" Else If RadioButtonModeDr.Checked = False Then StrOptionSelectDr = "0"
+        If CheckBoxChMemo.CheckState = CheckState.Checked Then StrOptionFreqMemoOn = "1" Else If CheckBoxChMemo.CheckState = CheckState.Unchecked Then StrOptionFreqMemoOn = "0"
+        If CheckBoxTxTot.CheckState = CheckState.Checked Then StrOptionTxTotOn = "1" Else If CheckBoxTxTot.CheckState = CheckState.Unchecked Then StrOptionTxTotOn = "0"
         If StrOptionTxTot = "" Then StrOptionTxTot = CStr(NumericUpDownTxTot.Value)
         StrOptionDvMyCall = TextBoxDvMyCall.Text
         StrOptionDvMyCallTl = CStr(ComboBoxDvCallAtoF.SelectedItem)
         StrOptionDvMyCallMemo = TextBoxDvCallMemo.Text
         StrOptionDvMyText = CStr(ComboBoxDvTxMessage.SelectedItem)
-        If CheckBoxDvTxMessageRandom.Checked = True Then StroptionDvTextRandomOn = CStr(1) Else If CheckBoxDvTxMessageRandom.Checked = False Then StroptionDvTextRandomOn = CStr(0)
+        If CheckBoxDvTxMessageRandom.Checked = True Then StroptionDvTextRandomOn = "1" Else If CheckBoxDvTxMessageRandom.Checked = False Then StroptionDvTextRandomOn = "0"
         StrOptionDvUrCall = TextBoxDvUrCall.Text
         StrOptionDvUrCallName = LabelDvUrCallName.Text
         StrOptionDvAccessCall = TextBoxDvAccessR1.Text
@@ -103,80 +103,80 @@ Partial Public Class FormMain
 
     '■オプションの読込
     Public Sub PlLoadOptions()
-        Dim intFirstPage As Integer
-        Dim intSecondPage As Integer
+        Dim intLine As Integer
+        Dim intEqualPos As Integer
 
-        Dim StrBufFirst() As String
-        Dim StrBufSecond() As String
+        Dim StrLines() As String
+        Dim StrValues() As String
         Try
             ' A missing file is created empty and every control keeps its value. Other read errors
             ' are not caught here. An empty file gives the loop nothing to do.
-            StrBufFirst = IO.File.ReadAllLines(Application.StartupPath + StrSaveMainOptionsPath)
+            StrLines = IO.File.ReadAllLines(Application.StartupPath + StrSaveMainOptionsPath)
         Catch ex As FileNotFoundException
             My.Computer.FileSystem.WriteAllText(Application.StartupPath + StrSaveMainOptionsPath, "", False)
             Return
         End Try
-        ReDim StrBufSecond(24)
+        ReDim StrValues(24)
 
-        intFirstPage = 1
+        intLine = 1
         ' Lines are matched by position, not by key, and the text up to the first "=" is dropped.
         ' Adding, removing or reordering a line in PlSaveOptions shifts every later setting. A
         ' line with no "=" is taken whole, since InStr returns 0 and Mid from 1 keeps everything.
-        For Each buf As String In StrBufFirst
-            StrBufSecond(intFirstPage) = buf
-            intSecondPage = InStr(StrBufSecond(intFirstPage), "=")
-            StrBufSecond(intFirstPage) = Mid(StrBufSecond(intFirstPage), intSecondPage + 1)
+        For Each buf As String In StrLines
+            StrValues(intLine) = buf
+            intEqualPos = InStr(StrValues(intLine), "=")
+            StrValues(intLine) = Mid(StrValues(intLine), intEqualPos + 1)
 
-            Select Case intFirstPage
+            Select Case intLine
                 Case 1
-                    StrOptionUseRig = StrBufSecond(intFirstPage)
+                    StrOptionUseRig = StrValues(intLine)
                     ComboBoxSelectRig.SelectedIndex = CInt(StrOptionUseRig)
                 Case 2
-                    StrOptionComPort = StrBufSecond(intFirstPage)
+                    StrOptionComPort = StrValues(intLine)
                     ComboBoxCom.SelectedItem = StrOptionComPort
                 Case 3
-                    StrOptionBaudrate = StrBufSecond(intFirstPage)
+                    StrOptionBaudrate = StrValues(intLine)
                     ComboBoxBaudrate.SelectedItem = StrOptionBaudrate
                 Case 4
-                    StrOptionCivAdress = StrBufSecond(intFirstPage)
+                    StrOptionCivAdress = StrValues(intLine)
                     TextBoxCivadress.Text = StrOptionCivAdress
                 Case 5
-                    StrOptionSelectDr = StrBufSecond(intFirstPage)
+                    StrOptionSelectDr = StrValues(intLine)
                     If StrOptionSelectDr = "1" Then
                     ElseIf StroptionDvTextRandomOn = "0" Then
                     End If
                 Case 6
-                    StrOptionFreqMemoOn = StrBufSecond(intFirstPage)
+                    StrOptionFreqMemoOn = StrValues(intLine)
                     ' Only "1" changes the checkbox. "0" leaves it as it already is.
                     If StrOptionFreqMemoOn = "1" Then
                         CheckBoxChMemo.Checked = True
                     ElseIf StrOptionFreqMemoOn = "0" Then
                     End If
                 Case 7
-                    StrOptionTxTotOn = StrBufSecond(intFirstPage)
+                    StrOptionTxTotOn = StrValues(intLine)
                     If StrOptionTxTotOn = "1" Then
                         CheckBoxTxTot.Checked = True
                     ElseIf StrOptionTxTotOn = "0" Then
                     End If
                 Case 8
-                    StrOptionTxTot = StrBufSecond(intFirstPage)
+                    StrOptionTxTot = StrValues(intLine)
                     NumericUpDownTxTot.Value = CDec(StrOptionTxTot)
                 Case 9
-                    StrOptionDvMyCall = StrBufSecond(intFirstPage)
+                    StrOptionDvMyCall = StrValues(intLine)
                     TextBoxDvMyCall.Text = StrOptionDvMyCall
                 Case 10
-                    StrOptionDvMyCallTl = StrBufSecond(intFirstPage)
+                    StrOptionDvMyCallTl = StrValues(intLine)
                     ComboBoxDvCallAtoF.SelectedItem = StrOptionDvMyCallTl
                 Case OPTION_DVMYCALLMEMO
-                    StrOptionDvMyCallMemo = StrBufSecond(intFirstPage)
+                    StrOptionDvMyCallMemo = StrValues(intLine)
                     TextBoxDvCallMemo.Text = StrOptionDvMyCallMemo
                 Case OPTION_DVMYTEXT
-                    StrOptionDvMyText = StrBufSecond(intFirstPage)
+                    StrOptionDvMyText = StrValues(intLine)
                     ' The saved message is selected only if that text is already in the list,
                     ' which also depends on PlLoadDvText having run first.
                     ComboBoxDvTxMessage.SelectedItem = StrOptionDvMyText
                 Case OPTION_DVMYTEXTRANDOM
-                    StroptionDvTextRandomOn = StrBufSecond(intFirstPage)
+                    StroptionDvTextRandomOn = StrValues(intLine)
                     ' Random sending is turned on only when the message list already has entries,
                     ' so PlLoadDvText must run before this method for a saved "1" to take effect.
                     If StroptionDvTextRandomOn = "1" And ComboBoxDvTxMessage.Items.Count > 0 Then
@@ -187,31 +187,31 @@ Partial Public Class FormMain
                         CheckBoxDvTxMessageRandom.Enabled = True
                     End If
                 Case OPTION_DVURCALL
-                    StrOptionDvUrCall = StrBufSecond(intFirstPage)
+                    StrOptionDvUrCall = StrValues(intLine)
                     ' An empty UR call keeps the text already in the box.
                     If StrOptionDvUrCall = "" Then
                     Else
                         TextBoxDvUrCall.Text = StrOptionDvUrCall
                     End If
                 Case OPTION_DVURCALLNAME
-                    StrOptionDvUrCallName = StrBufSecond(intFirstPage)
+                    StrOptionDvUrCallName = StrValues(intLine)
                     LabelDvUrCallName.Text = StrOptionDvUrCallName
                 Case 16
-                    StrOptionDvAccessCall = StrBufSecond(intFirstPage)
+                    StrOptionDvAccessCall = StrValues(intLine)
                     TextBoxDvAccessR1.Text = StrOptionDvAccessCall
                 Case OPTION_DVACCESSCALLNAME
-                    StrOptionDvAccessCallName = StrBufSecond(intFirstPage)
+                    StrOptionDvAccessCallName = StrValues(intLine)
                     LabelDvAccessRepeaterName.Text = StrOptionDvAccessCallName  'repeaterlist.csv　読込後に表示
                 Case OPTION_DVACCESSCALLFREQ
-                    StrOptionDvAccessCallFreq = StrBufSecond(intFirstPage)
+                    StrOptionDvAccessCallFreq = StrValues(intLine)
                     LabelDvRepeaterFreq.Text = StrOptionDvAccessCallFreq
                 Case OPTION_DVGATEWAYCALL
-                    StrOptionDvGatewayCall = StrBufSecond(intFirstPage)
+                    StrOptionDvGatewayCall = StrValues(intLine)
                     If StrOptionDvUrCall <> "CQ CQ CQ" Then TextBoxDvGatewayR2.Text = StrOptionDvGatewayCall
                 Case OPTION_DVREPEATERDUP
-                    StrOptionDvRepeaterDup = StrBufSecond(intFirstPage)
+                    StrOptionDvRepeaterDup = StrValues(intLine)
                 Case OPTION_DVREPEATEROFFSET
-                    StrOptionDvRepeaterOffset = StrBufSecond(intFirstPage)
+                    StrOptionDvRepeaterOffset = StrValues(intLine)
                     Select Case StrOptionDvRepeaterOffset
                         Case "5"
                             RadioButtonOffset5M.Checked = True
@@ -219,12 +219,12 @@ Partial Public Class FormMain
                             RadioButtonOffsetZero.Checked = True
                     End Select
                 Case OPTION_DVREPEATERFILEPATH
-                    StrOptionDvRepeaterFilePath = StrBufSecond(intFirstPage)
+                    StrOptionDvRepeaterFilePath = StrValues(intLine)
                     ' The path is only shown in DialogDrSet. PlSaveOptions writes
                     ' StrOptionDvRepeaterFilePath, not that text box.
                     DialogDrSet.TextBoxFilePathRepeaterList.Text = StrOptionDvRepeaterFilePath
                 Case OPTION_FREQ_STEP
-                    StrOptionFreqStep = StrBufSecond(intFirstPage)
+                    StrOptionFreqStep = StrValues(intLine)
                     Select Case StrOptionFreqStep
                         Case "10k"
                             RadioButtonFreqStep10k.Checked = True
@@ -232,14 +232,14 @@ Partial Public Class FormMain
                             RadioButtonFreqStep20k.Checked = True
                     End Select
                 Case 24
-                    IntOptionBaloonDisp = CInt(StrBufSecond(intFirstPage))
+                    IntOptionBaloonDisp = CInt(StrValues(intLine))
                     NumericUpDownBaloonDisp.Value = IntOptionBaloonDisp
                 Case Else
             End Select
-            intFirstPage += 1
+            intLine += 1
             ' Lines after the 24th are ignored. A shorter file leaves the remaining settings as
             ' they were.
-            If intFirstPage = 25 Then Exit For
+            If intLine = 25 Then Exit For
         Next
     End Sub
 
@@ -293,43 +293,43 @@ Partial Public Class FormMain
 
     '■フリーメモリーの読込
     Public Sub PlLoadFreqMemory()
-        Dim intFirstPage As Integer
-        Dim intSecondPage As Integer
+        Dim intLine As Integer
+        Dim intEqualPos As Integer
 
-        Dim StrBufFirst() As String
-        Dim StrBufSecond() As String
+        Dim StrLines() As String
+        Dim StrValues() As String
         Try
-            StrBufFirst = IO.File.ReadAllLines(Application.StartupPath + StrSaveFreqMemoryOptionPath)
+            StrLines = IO.File.ReadAllLines(Application.StartupPath + StrSaveFreqMemoryOptionPath)
         Catch ex As FileNotFoundException
             My.Computer.FileSystem.WriteAllText(Application.StartupPath + StrSaveFreqMemoryOptionPath, "", False)
             Return
         End Try
-        ReDim StrBufSecond(4)
+        ReDim StrValues(4)
 
-        intFirstPage = 1
-        For Each buf As String In StrBufFirst
-            StrBufSecond(intFirstPage) = buf
-            intSecondPage = InStr(StrBufSecond(intFirstPage), "=")
-            StrBufSecond(intFirstPage) = Mid(StrBufSecond(intFirstPage), intSecondPage + 1)
+        intLine = 1
+        For Each buf As String In StrLines
+            StrValues(intLine) = buf
+            intEqualPos = InStr(StrValues(intLine), "=")
+            StrValues(intLine) = Mid(StrValues(intLine), intEqualPos + 1)
 
-            Select Case intFirstPage
+            Select Case intLine
                 Case 1
-                    StrOptionFreqMemo1 = StrBufSecond(intFirstPage)
+                    StrOptionFreqMemo1 = StrValues(intLine)
                     TextBoxChMemo1.Text = StrOptionFreqMemo1
                 Case 2
-                    StrOptionFreqMemo2 = StrBufSecond(intFirstPage)
+                    StrOptionFreqMemo2 = StrValues(intLine)
                     TextBoxChMemo2.Text = StrOptionFreqMemo2
                 Case 3
-                    StrOptionFreqMemo3 = StrBufSecond(intFirstPage)
+                    StrOptionFreqMemo3 = StrValues(intLine)
                     TextBoxChMemo3.Text = StrOptionFreqMemo3
                 Case 4
-                    StrOptionFreqMemo4 = StrBufSecond(intFirstPage)
+                    StrOptionFreqMemo4 = StrValues(intLine)
                     TextBoxChMemo4.Text = StrOptionFreqMemo4
                 Case Else
             End Select
-            intFirstPage += 1
+            intLine += 1
             ' Only the first four lines are used.
-            If intFirstPage = 5 Then Exit For
+            If intLine = 5 Then Exit For
         Next
     End Sub
 
@@ -422,70 +422,70 @@ Partial Public Class FormMain
 
     '■ダイアログテキストの読込
     Public Sub PlLoadDvText()
-        Dim intFirstPage As Integer
-        Dim intSecondPage As Integer
+        Dim intLine As Integer
+        Dim intEqualPos As Integer
 
-        Dim strBufFirst() As String
-        Dim strBufSecond() As String
+        Dim StrLines() As String
+        Dim StrValues() As String
         Try
-            strBufFirst = IO.File.ReadAllLines(Application.StartupPath + StrSaveDvTextOptionPath)
+            StrLines = IO.File.ReadAllLines(Application.StartupPath + StrSaveDvTextOptionPath)
         Catch ex As FileNotFoundException
             My.Computer.FileSystem.WriteAllText(Application.StartupPath + StrSaveDvTextOptionPath, "", False)
             Return
         End Try
         ' Indexes up to 10 are written. The exit at the bottom of the loop
-        ' keeps intFirstPage within that bound.
-        ReDim strBufSecond(10)
+        ' keeps intLine within that bound.
+        ReDim StrValues(10)
 
-        intFirstPage = 1
-        For Each buf As String In strBufFirst
-            strBufSecond(intFirstPage) = buf
+        intLine = 1
+        For Each buf As String In StrLines
+            StrValues(intLine) = buf
 
-            intSecondPage = InStr(strBufSecond(intFirstPage), "=")
-            strBufSecond(intFirstPage) = Mid(strBufSecond(intFirstPage), intSecondPage + 1)
+            intEqualPos = InStr(StrValues(intLine), "=")
+            StrValues(intLine) = Mid(StrValues(intLine), intEqualPos + 1)
 
-            If strBufSecond(intFirstPage) = "" Then
+            If StrValues(intLine) = "" Then
                 '　どれかが空白の場合は終了　このため2行目にはデータを入れること
-                If intFirstPage >= 2 Then CheckBoxDvTxMessageRandom.Enabled = True
+                If intLine >= 2 Then CheckBoxDvTxMessageRandom.Enabled = True
                 Return
             End If
 
-            Select Case intFirstPage
+            Select Case intLine
                 Case 1
-                    StrOptionDvText1 = strBufSecond(intFirstPage)
+                    StrOptionDvText1 = StrValues(intLine)
                     ' Each entry is added at the end, so the list keeps the order it was saved in:
                     ' DVTEXT1, 2 and 3 give the items 1, 2, 3.
                     ComboBoxDvTxMessage.Items.Add(StrOptionDvText1)
                 Case 2
-                    StrOptionDvText2 = strBufSecond(intFirstPage)
+                    StrOptionDvText2 = StrValues(intLine)
                     ComboBoxDvTxMessage.Items.Add(StrOptionDvText2)
                 Case 3
-                    StrOptionDvText3 = strBufSecond(intFirstPage)
+                    StrOptionDvText3 = StrValues(intLine)
                     ComboBoxDvTxMessage.Items.Add(StrOptionDvText3)
                 Case 4
-                    StrOptionDvText4 = strBufSecond(intFirstPage)
+                    StrOptionDvText4 = StrValues(intLine)
                     ComboBoxDvTxMessage.Items.Add(StrOptionDvText4)
                 Case 5
-                    StrOptionDvText5 = strBufSecond(intFirstPage)
+                    StrOptionDvText5 = StrValues(intLine)
                     ComboBoxDvTxMessage.Items.Add(StrOptionDvText5)
                 Case 6
-                    StrOptionDvText6 = strBufSecond(intFirstPage)
+                    StrOptionDvText6 = StrValues(intLine)
                     ComboBoxDvTxMessage.Items.Add(StrOptionDvText6)
                 Case 7
-                    StrOptionDvText7 = strBufSecond(intFirstPage)
+                    StrOptionDvText7 = StrValues(intLine)
                     ComboBoxDvTxMessage.Items.Add(StrOptionDvText7)
                 Case 8
-                    StrOptionDvText8 = strBufSecond(intFirstPage)
+                    StrOptionDvText8 = StrValues(intLine)
                     ComboBoxDvTxMessage.Items.Add(StrOptionDvText8)
                 Case 9
-                    StrOptionDvText9 = strBufSecond(intFirstPage)
+                    StrOptionDvText9 = StrValues(intLine)
                     ComboBoxDvTxMessage.Items.Add(StrOptionDvText9)
                 Case 10
-                    StrOptionDvText10 = strBufSecond(intFirstPage)
+                    StrOptionDvText10 = StrValues(intLine)
                     ComboBoxDvTxMessage.Items.Add(StrOptionDvText10)
             End Select
-            intFirstPage += 1
-            If intFirstPage = 11 Then Exit For
+            intLine += 1
+            If intLine = 11 Then Exit For
         Next
     End Sub
 
@@ -551,9 +551,10 @@ Partial Public Class FormMain
 
     '■テキストをセットするための乱数
     Private Function PvRandomSelectDvText(ByVal intLower As Integer, ByVal intUpper As Integer)
-        ' Next excludes intUpper: (0, 3) gives 0, 1 or 2. A draw equal to IntPrevRandomDvText causes one more draw,
-        ' which is returned without updating IntPrevRandomDvText and can still match. A new Random seeded from the
-        ' clock is made on each call, so calls within the same clock tick draw the same numbers.
+        ' Next excludes intUpper: (0, 3) gives 0, 1 or 2. A draw equal to IntPrevRandomDvText causes
+        ' one more draw, which is returned without updating IntPrevRandomDvText and can still match.
+        ' A new Random seeded from the clock is made on each call, so calls within the same clock
+        ' tick draw the same numbers.
         Dim randomNumbers As New Random()
         Dim intSelect As Integer
         intSelect = randomNumbers.Next(intLower, intUpper)
