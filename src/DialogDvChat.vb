@@ -223,7 +223,7 @@ Public Class DialogDvChat
 
         Delay(50)
         Dim str_space As String = ""
-        Dim space_num As Integer = 0
+        Dim dropped_ef_count As Integer = 0
 
         lengthbuf = Encoding.GetEncoding(932).GetByteCount(TextBoxSendChat.Text)
 
@@ -238,16 +238,16 @@ Public Class DialogDvChat
 
         'Carrage Return and minus value check
         For i = 0 To byte_text_check.Count - 1
-            ' Byte EF is dropped. space_num counts it so the kept bytes stay packed.
+            ' Byte EF is dropped. dropped_ef_count counts it so the kept bytes stay packed.
             If byte_text_check(0) = &HEF And i = 0 Then
-                space_num = space_num + 1
+                dropped_ef_count = dropped_ef_count + 1
                 Continue For
             ElseIf byte_text_check(i) = &HEF Then
-                space_num = space_num + 1
+                dropped_ef_count = dropped_ef_count + 1
                 Continue For
             End If
-            ReDim Preserve byte_text(i - space_num)
-            byte_text(i - space_num) = byte_text_check(i)
+            ReDim Preserve byte_text(i - dropped_ef_count)
+            byte_text(i - dropped_ef_count) = byte_text_check(i)
         Next
 
         lengthcw = byte_text_check.Count
@@ -266,8 +266,6 @@ Public Class DialogDvChat
 
         'address title
         Dim address_title_byte() As Byte = New Byte() {&H1F, &H2}
-        'data length
-        Dim data_length_byte() As Byte = byte_text
 
         Try
             'Header
@@ -276,7 +274,7 @@ Public Class DialogDvChat
             ' The frame is header, then 1F 02, then the filtered text bytes, then footer. There is
             ' no separate length byte.
             lcmd.AddRange(address_title_byte)
-            lcmd.AddRange(data_length_byte)
+            lcmd.AddRange(byte_text)
 
             'footer
             lcmd.AddRange(FormMain.footer)
@@ -391,7 +389,7 @@ Public Class DialogDvChat
     Private Sub ButtonAdd_Click(sender As Object, e As EventArgs) Handles ButtonAdd.Click
 
         Dim count As Integer = ComboBoxMsgSelector.Items.Count
-        Dim cc As Boolean = False
+        Dim BlFoundDuplicate As Boolean = False
 
         ' Empty text is never added.
         If ComboBoxMsgSelector.Text = "" Then Exit Sub
@@ -399,14 +397,14 @@ Public Class DialogDvChat
         For i As Integer = 0 To count - 1
             ' Duplicates are found by exact, case-sensitive string match.
             If ComboBoxMsgSelector.Text = ComboBoxMsgSelector.Items(i) Then
-                cc = True
+                BlFoundDuplicate = True
             End If
         Next
-        If cc = False Then
+        If BlFoundDuplicate = False Then
             ' New messages go to the top. The list size is not capped here, but only the first ten
             ' items are saved.
             ComboBoxMsgSelector.Items.Insert(0, ComboBoxMsgSelector.Text)
-        ElseIf cc = True Then
+        ElseIf BlFoundDuplicate = True Then
             MsgBox("This is a duplicate Message.", MsgBoxStyle.Critical, "Can't add the Message...")
             Exit Sub
         End If

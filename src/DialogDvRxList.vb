@@ -1,19 +1,19 @@
 Public Class DialogDvRxList
     Private Sub DataGridViewDvRxList_CellContentDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridViewDvRxList.CellContentDoubleClick
-        Dim str As String
+        Dim strCaller As String
 
         Try
             ' Cells(1) is the CALLER column. With no current row this throws, and the dialog stays
             ' open.
-            str = DataGridViewDvRxList.CurrentRow.Cells(1).Value
+            strCaller = DataGridViewDvRxList.CurrentRow.Cells(1).Value
         Catch ex As Exception
             Exit Sub
         End Try
 
         ' An empty cell yields Nothing, which VB compares equal to "", so blank callers are
         ' ignored.
-        If str <> "" Then
-            FormMain.TextBoxDvUrCall.Text = str
+        If strCaller <> "" Then
+            FormMain.TextBoxDvUrCall.Text = strCaller
             FormMain.TextBoxDvGatewayR2.Text = FormMain.StrOptionDvGatewayCall
             FormMain.LabelDvUrCallName.Text = ""
             ' The form is hidden, not closed, so its rows stay for the next showing.
@@ -34,16 +34,16 @@ Public Class DialogDvRxList
     End Sub
 
     Private Sub Select_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Select_Button.Click
-        Dim str As String
+        Dim strCaller As String
 
         Try
-            str = DataGridViewDvRxList.CurrentRow.Cells(1).Value
+            strCaller = DataGridViewDvRxList.CurrentRow.Cells(1).Value
         Catch ex As Exception
             Exit Sub
         End Try
 
-        If str <> "" Then
-            FormMain.TextBoxDvUrCall.Text = str
+        If strCaller <> "" Then
+            FormMain.TextBoxDvUrCall.Text = strCaller
             FormMain.TextBoxDvGatewayR2.Text = FormMain.StrOptionDvGatewayCall
             FormMain.LabelDvUrCallName.Text = ""
             Me.Visible = False

@@ -73,25 +73,25 @@ Public Class DialogStationsList
             Application.StartupPath & "\StationsList.csv", False, _
             System.Text.Encoding.GetEncoding("shift_jis"))
 
-            Dim dataintMax As Integer
-            dataintMax = DataGridViewStationsList.Rows.Count
+            Dim intRowCount As Integer
+            intRowCount = DataGridViewStationsList.Rows.Count
             ' The trailing new-entry row is never saved.
             If DataGridViewStationsList.AllowUserToAddRows = True Then
-                dataintMax -= 1
+                intRowCount -= 1
             End If
 
             'すべての行データを書き込む
             Dim line As String()
             Dim sCSV As String
             Dim LineWork As List(Of String)
-            For L_outer As Integer = 0 To dataintMax - 1
+            For intRow As Integer = 0 To intRowCount - 1
                 LineWork = New List(Of String)
-                For L_inner As Integer = 0 To DataGridViewStationsList.Columns.Count - 1
+                For intCol As Integer = 0 To DataGridViewStationsList.Columns.Count - 1
                     ' Empty cells are written as blank fields, so a row with no station and memo
                     ' "x" reloads with "x" as the memo. Values are quoted, inner quotes doubled, so
                     ' the parser in Load keeps a comma inside a memo in its field.
-                    If DataGridViewStationsList.Item(L_inner, L_outer).Value <> Nothing Then
-                        LineWork.Add("""" & DataGridViewStationsList.Item(L_inner, L_outer).Value.ToString().Replace("""", """""") & """")
+                    If DataGridViewStationsList.Item(intCol, intRow).Value <> Nothing Then
+                        LineWork.Add("""" & DataGridViewStationsList.Item(intCol, intRow).Value.ToString().Replace("""", """""") & """")
                     Else
                         LineWork.Add("")
                     End If
