@@ -233,8 +233,8 @@ Partial Public Class FormMain
     End Sub
 
     ''' <summary>
-    ''' The first tick only sets TimerGetVolumeBusy, so the read goes out one interval later. The request goes
-    ''' out only while IntTaskPass is 0.
+    ''' The first tick only sets TimerGetVolumeBusy, so the read goes out one interval later. The
+    ''' request goes out only while IntTaskPass is 0.
     ''' </summary>
     Private Sub TimerGetVolume_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerGetVolume.Tick
         If TimerGetVolumeBusy = False Then
@@ -461,8 +461,8 @@ Partial Public Class FormMain
     End Sub
 
     ''' <summary>
-    ''' The first tick only sets TimerGetRfPowerBusy. Unlike volume and squelch, this read does not wait on
-    ''' IntTaskPass.
+    ''' The first tick only sets TimerGetRfPowerBusy. Unlike volume and squelch, this read does not
+    ''' wait on IntTaskPass.
     ''' </summary>
     Private Sub TimerGetRfPower_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerGetRfPower.Tick
         If TimerGetRfPowerBusy = False Then
@@ -532,8 +532,8 @@ Partial Public Class FormMain
     End Sub
 
     ''' <summary>
-    ''' The first tick only sets TimerGetSquelchBusy. The read goes out only while IntTaskPass is 1, which keeps
-    ''' it apart from the volume read that needs 0.
+    ''' The first tick only sets TimerGetSquelchBusy. The read goes out only while IntTaskPass is 1,
+    ''' which keeps it apart from the volume read that needs 0.
     ''' </summary>
     Private Sub TimerGetSquelch_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerGetSquelch.Tick
         If TimerGetSquelchBusy = False Then

@@ -883,8 +883,9 @@ Partial Public Class FormMain
 
                             Dim i As Integer
 
-                            ' The digits are taken from positions 13 to 15. These are the positions the RIG_ID51
-                            ' case below assembles, so the two ranges must stay the same.
+                            ' The digits are taken from positions 13 to 15. These are the positions
+                            ' the RIG_ID51 case below assembles, so the two ranges must stay the
+                            ' same.
                             For i = 13 To 15
 
                                 intFreqDigits(i) = Hex(BytRxBufRig2(i))
