@@ -19,7 +19,6 @@ Public Class DialogDvJarlMultiForwardList
         Dim strConnect As String
         Dim strTransmit As String
         Dim strReceive As String
-        Dim dgvcCell As DataGridViewTextBoxCell
         Dim intPercent As Integer
         Dim strSave As String
 
@@ -76,7 +75,6 @@ Public Class DialogDvJarlMultiForwardList
                             strTransmit = vbNullString
                         End If
                         If (strRptNum <> vbNullString) Then
-                            dgvcCell = New DataGridViewTextBoxCell
                             ' Values fill columns by position, and the select handlers read
                             ' Cells(1), Cells(2) and Cells(3), so changing this order changes what
                             ' they copy.
@@ -150,14 +148,14 @@ Public Class DialogDvJarlMultiForwardList
     End Sub
 
     Private Sub TimerJarlMultiForwardList_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerJarlMultiForwardList.Tick
-        Static intJarlMulti As Integer
+        Static intElapsedMinutes As Integer
         ' Each tick is 60 s. The static counter is never reset, so once it reaches 30 every later
         ' tick allows a reload.
-        If (intJarlMulti = 30) Then
+        If (intElapsedMinutes = 30) Then
             FormMain.BlPastMin = False
-        ElseIf (intJarlMulti < 30) Then
+        ElseIf (intElapsedMinutes < 30) Then
             FormMain.BlPastMin = True
-            intJarlMulti += 1
+            intElapsedMinutes += 1
         End If
     End Sub
 

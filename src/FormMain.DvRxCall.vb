@@ -67,7 +67,6 @@ Partial Public Class FormMain
     ''' fields. It then drives the map lookup, the balloon and the status bar.
     ''' </summary>
     Private Sub RcvDataToRadioDvRxCallData(ByVal BytRxBufRig1 As Byte())
-        Dim BlMatchCall As Boolean = True
         Dim BlMatchCall2 As Boolean
         Dim IntCount As Integer = 0
         Dim StrDvRxData As String = ""
@@ -97,7 +96,7 @@ Partial Public Class FormMain
 
         Dim StrBalloonCaller As String
         Dim StrBalloonCallerMemo As String
-        Dim StrDvRxCaller2 As String
+        Dim StrDvCallerTrimmed As String
         ' Static, so the last ten callers that opened a map survive between calls.
         Static StrDvAprsCaller(0 To 9) As String
         Static IntDvAprsIndex As Integer
@@ -266,17 +265,17 @@ LabelRcvDvRxData:
                 'APRSより、CALL参照
                 '==============================================================================
 
-                StrDvRxCaller2 = Trim(StrDvCaller)
+                StrDvCallerTrimmed = Trim(StrDvCaller)
 
 
                 ' The map opens only with the APRS box checked. A caller that trims to empty is
                 ' kept out by the test below.
                 If ((StrDvCaller <> TextBoxDvAccessR1.Text) And (StrDvCaller <> TextBoxDvGatewayR2.Text)) _
-                    And ((StrDvRxCaller2 <> " " Or StrDvRxCaller2 <> "") _
+                    And ((StrDvCallerTrimmed <> " " Or StrDvCallerTrimmed <> "") _
                     And CheckBoxAprsOnOff.CheckState = CheckState.Checked) Then
 
                     ' Trim drops spaces only, so a caller of eight spaces is skipped here.
-                    If StrDvRxCaller2 = "" Or StrDvRxCaller2 = " " Then
+                    If StrDvCallerTrimmed = "" Or StrDvCallerTrimmed = " " Then
                     Else
                         For IntR2 = 0 To 9
                             ' The match uses the untrimmed eight-character callsign, the same form
@@ -318,7 +317,7 @@ LabelRcvDvRxData:
 
                             End Select
 
-                        ElseIf BlMatchCaller = BlMatchCall Then
+                        ElseIf BlMatchCaller = True Then
                             'Do nothing
                         End If
                     End If
@@ -453,7 +452,7 @@ LabelRcvDvRxData:
         Dim intR As Integer
         Dim IntDvRxList As Integer
         Dim StrCombobox As String
-        Static StrLetterPrev2 As String
+        Static StrDvRxCallerMessagePrev As String
 
         BlTaskClick = True
         '==============================================================================
@@ -621,15 +620,15 @@ LabelRcvDvRxData:
                 End If
 
 
-                ' A message equal to the last one shown is skipped. StrLetterPrev2 is Static and
-                ' starts as Nothing, which equals "", so the first message passes. In normal mode
-                ' StrMsgText and StrDvRxCallerMessage hold the same text.
+                ' A message equal to the last one shown is skipped. StrDvRxCallerMessagePrev is
+                ' Static and starts as Nothing, which equals "", so the first message passes. In
+                ' normal mode StrMsgText and StrDvRxCallerMessage hold the same text.
                 If CheckBoxDvChatOnOff.Checked = False And IntOptionBaloonDisp = 0 Then
 
                     '==============================================================================
                     'Baloon Tip & Dialog非表示処理 RX MSG-SET'は表示
                     '==============================================================================
-                    If StrLetterPrev2 = "" Or StrMsgText <> StrLetterPrev2 Then
+                    If StrDvRxCallerMessagePrev = "" Or StrMsgText <> StrDvRxCallerMessagePrev Then
                         Call BalloonTipBufTask(StrDvCalled, StrMsgCaller, StrMsgCallerMemo,
                                             StrDvRxRpt1, StrDvRxCallerMessage, Now)
 
@@ -638,7 +637,7 @@ LabelRcvDvRxData:
                         ToolStripStatusLabel1.Text = StrDvTaskMessage
                         ToolStripStatusLabel1.Visible = True
 
-                        StrLetterPrev2 = StrDvRxCallerMessage
+                        StrDvRxCallerMessagePrev = StrDvRxCallerMessage
                     End If
 
 
@@ -650,7 +649,7 @@ LabelRcvDvRxData:
                     '==============================================================================
 
 
-                    If StrLetterPrev2 = "" Or StrMsgText <> StrLetterPrev2 Then
+                    If StrDvRxCallerMessagePrev = "" Or StrMsgText <> StrDvRxCallerMessagePrev Then
 
                         Call BalloonTipBufTask(StrDvCalled, StrMsgCaller, StrMsgCallerMemo,
                                                StrDvRxRpt1, StrDvRxCallerMessage, Now)
@@ -660,7 +659,7 @@ LabelRcvDvRxData:
                         ' The balloon is shown only in this branch. With the display option at
                         ' zero, only the status bar changes.
                         NotifyIcon1.ShowBalloonTip(IntOptionBaloonDisp * 1100)
-                        StrLetterPrev2 = StrDvRxCallerMessage
+                        StrDvRxCallerMessagePrev = StrDvRxCallerMessage
 
                     End If
 
